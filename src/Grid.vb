@@ -1,0 +1,281 @@
+Namespace FenlaRen
+''' <summary>
+''' Holds a grid's colours, fonts, header captions and a two-dimensional array of cells indexed by
+''' row and column.
+''' </summary>
+Public Class Grid
+    Private m_Font As Font 'Grid font
+    Private m_HeaderFont As Font 'Header font
+    Public HeaderBackColor, HeaderForeColor, LineColor, ForeColor, BackColor, CaptionBackColor As Color
+    Public CaptionForeColor, AlternatingBackColor As Color
+    Public CaptionFont As Font, CaptionText As String
+    Private m_Rows, m_Columns As Integer
+
+    Public Property Font() As Font
+        Get
+            Return m_Font
+        End Get
+        Set(ByVal Value As Font)
+            m_Font = Value
+        End Set
+    End Property
+    Public Property HeaderFont() As Font
+        Get
+            Return m_HeaderFont
+        End Get
+        Set(ByVal Value As Font)
+            m_HeaderFont = Value
+        End Set
+    End Property
+    Public ReadOnly Property Rows() As Integer
+        Get
+            Return m_Rows
+        End Get
+    End Property
+    Public ReadOnly Property Columns() As Integer
+        Get
+            Return m_Columns
+        End Get
+    End Property
+
+    Public Cells(,) As Cell
+    Public Headers() As Header
+    Public BlackWhite As Boolean
+
+    Default Public Property DefltPrprt(ByVal RowNumber As Integer, ByVal ColumnNumber As Integer) As Cell
+        'Cells() Property
+        Get
+            ' Out-of-range indices return Nothing instead of throwing, and the setter ignores
+            ' them, so callers must check for Nothing.
+            If (RowNumber >= 0 AndAlso ColumnNumber >= 0 AndAlso RowNumber <= Cells.GetUpperBound(0) AndAlso ColumnNumber <= Cells.GetUpperBound(1)) Then
+                Return Cells(RowNumber, ColumnNumber)
+            End If
+            Return Nothing
+        End Get
+        Set(ByVal Value As Cell)
+            If (RowNumber >= 0 AndAlso ColumnNumber >= 0 AndAlso RowNumber <= Cells.GetUpperBound(0) AndAlso ColumnNumber <= Cells.GetUpperBound(1)) Then
+                Cells(RowNumber, ColumnNumber) = Value
+            End If
+        End Set
+    End Property
+    Default Public ReadOnly Property DefltPrprt(ByVal Column As Integer) As Header
+        'Headers() Property
+        Get
+            Return Headers(Column)
+        End Get
+    End Property
+    Default Public WriteOnly Property DefltPrprt(ByVal cell As Cell) As Cell
+        'Cells() Property
+        Set(ByVal Value As Cell)
+            Cells(cell.RowNumber, cell.ColumnNumber) = Value
+        End Set
+    End Property
+
+    Private Sub GetGridStyle(ByVal grd As DataGrid, ByVal tab As DataTable)
+        'Formats grid
+        Dim tbl As New DataGridTableStyle
+        Dim g As Graphics = grd.CreateGraphics
+        Dim gl As New GlobFunctions
+        Try
+            ' Clearing first leaves exactly one style after the Add below, which GetDefaults reads
+            ' as TableStyles(0).
+            grd.TableStyles.Clear()
+
+            'Get grid style
+            With tbl
+                ' The mapping name must equal the table name, because the grid applies the style
+                ' by that name and GetGridHeaders looks it up the same way.
+                .MappingName = tab.TableName
+                .BackColor = gl.StringToColor(AppDefaults.SelectionBackColor, False)
+                .ForeColor = gl.StringToColor(AppDefaults.ErrorColor, False)
+                .GridLineColor = Color.MediumSlateBlue
+                .HeaderBackColor = gl.StringToColor(AppDefaults.GridLineColor, False)
+                .HeaderForeColor = gl.StringToColor(AppDefaults.AlternateRowColor, False)
+                ' When grid lines are off, alternating rows take the back colour, and GetDefaults
+                ' relies on that equality.
+                If (AppDefaults.ShowGridLines = True) Then
+                    .AlternatingBackColor = gl.StringToColor(AppDefaults.HeaderBackColor, False)
+                Else : .AlternatingBackColor = .BackColor
+                End If
+                .RowHeaderWidth = 10
+            End With
+
+            For i As Integer = 0 To (tab.Columns.Count - 1)
+                Dim dgs As DataColumn = tab.Columns(i)
+
+                ' Hidden columns get no style, so style indices can fall behind table column
+                ' indices while i still indexes the table.
+                If (dgs.ColumnMapping <> MappingType.Hidden) Then
+                    'Get new column
+                    Dim colAddEdit As New DataGridTextBoxColumn
+                    With colAddEdit
+                        .HeaderText = dgs.ColumnName
+                        .MappingName = dgs.ColumnName
+                        .TextBox.Width = grd.GetCellBounds(0, i).Width
+                        ' Height is the header text height plus 10 pixels; for example, a measured
+                        ' 13.6 rounds to 14 and gives 24.
+                        .TextBox.Height = CInt(g.MeasureString(.HeaderText, grd.HeaderFont).Height) + 10
+                    End With
+
+                    'Add column to style
+                    tbl.GridColumnStyles.Add(colAddEdit)
+                End If
+            Next
+
+            grd.TableStyles.Add(tbl)
+        Catch ex As Exception
+        Finally
+            ' The Graphics is released even when styling fails, because errors above are caught
+            ' and ignored.
+            g.Dispose()
+        End Try
+    End Sub
+
+    Private Sub GetGridHeaders(ByVal grd As DataGrid, ByVal tab As DataTable)
+        'Determines the alignment of the text in each cell
+
+        Try
+            CaptionFont = grd.CaptionFont
+            CaptionText = grd.CaptionText
+
+            If (grd.TableStyles.Count > 0) Then
+                If (grd.TableStyles(tab.TableName).GridColumnStyles.Count > 0) Then
+                    ' This loop runs to Headers.Length - 2, so the last element of Headers is not
+                    ' filled here.
+                    For i As Integer = 0 To (Headers.Length - 2)
+                        'This loops gets the grids alignment and puts it into each cell
+                        Dim t As DataGridColumnStyle = grd.TableStyles(tab.TableName).GridColumnStyles(i)
+                        ' With more than one row, the header takes row 0's full rectangle
+                        ' including its position; with one row it is placed at 0,0 and keeps only
+                        ' row 0's size.
+                        If (Cells.GetLength(0) - 1 > 0) Then
+                            Headers(i) = New Header(i, grd.HeaderFont, t.Alignment, New RectangleF(Cells(0, i).Location.X, Cells(0, i).Location.Y, Cells(0, i).Location.Width, Cells(0, i).Location.Height), t.HeaderText)
+                        Else : Headers(i) = New Header(i, grd.HeaderFont, t.Alignment, New Rectangle(0, 0, CInt(Cells(0, i).Location.Width), CInt(Cells(0, i).Location.Height)), t.HeaderText)
+                        End If
+                    Next
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Fills the public colour fields either with a fixed black-and-white set or with the grid's
+    ''' current colours.
+    ''' </summary>
+    Private Sub GetDefaults(ByVal grd As DataGrid)
+        'Formats black and white style
+        If (BlackWhite = True) Then
+            HeaderBackColor = Color.FloralWhite
+            HeaderForeColor = Color.Black
+            LineColor = Color.Gray
+            ForeColor = Color.Black
+            BackColor = Color.White
+            CaptionBackColor = Color.GhostWhite
+            CaptionForeColor = Color.Black
+            ' GetGridStyle makes AlternatingBackColor equal BackColor when grid lines are off, so
+            ' this equality picks plain white rows instead of grey banding.
+            If grd.TableStyles(0).AlternatingBackColor.Equals(grd.TableStyles(0).BackColor) Then
+                AlternatingBackColor = Color.White
+            Else : AlternatingBackColor = Color.LightGray
+            End If
+        Else 'If return to default, restore settings
+            ' Restoring reads the first table style, so GetGridStyle must have added one
+            ' beforehand.
+            HeaderBackColor = grd.TableStyles(0).HeaderBackColor
+            HeaderForeColor = grd.TableStyles(0).HeaderForeColor
+            LineColor = grd.TableStyles(0).GridLineColor
+            ForeColor = grd.TableStyles(0).ForeColor
+            BackColor = grd.TableStyles(0).BackColor
+            CaptionBackColor = grd.CaptionBackColor
+            CaptionForeColor = grd.CaptionForeColor
+            AlternatingBackColor = grd.TableStyles(0).AlternatingBackColor
+        End If
+    End Sub
+End Class
+Public Class Header
+    Inherits Cell
+    Private m_HeaderColumnNumber As Integer
+    ''' <summary>
+    ''' A header reports its own column number field instead of the base cell's.
+    ''' </summary>
+    Public Overrides ReadOnly Property ColumnNumber() As Integer 'Assigns a column header number
+        Get
+            Return m_HeaderColumnNumber
+        End Get
+    End Property
+End Class
+Public Class Cell
+    Private m_Location As RectangleF, m_Height, m_Width, m_X, m_Y As Single, m_Font As Font, m_Alignment As HorizontalAlignment
+    Private m_ColumnNumber, m_RowNumber As Integer
+
+    Public Property Text As String
+    Public Property Font() As Font
+        'Cell font
+        Get
+            Return m_Font
+        End Get
+        Set(ByVal Value As Font)
+            m_Font = Value
+        End Set
+    End Property
+    Public ReadOnly Property Location() As RectangleF
+        'Cell location is read only (cannot be modified)
+        Get
+            Return m_Location
+        End Get
+    End Property
+    Protected WriteOnly Property RectLocation() As RectangleF
+        'Rectangle is write only (cannot be checked) but gets the starting point
+        'of each cell and assigns it into the the correct Cells.
+        Set(ByVal Value As RectangleF)
+            ' Location and the separate X, Y, Width and Height fields are set together so they
+            ' stay consistent.
+            m_Location = Value
+            m_Width = Value.Width
+            m_Height = Value.Height
+            m_X = Value.X
+            m_Y = Value.Y
+        End Set
+    End Property
+    Public ReadOnly Property Height() As Single
+        Get
+            Return m_Height
+        End Get
+    End Property
+    Public ReadOnly Property Width() As Single
+        Get
+            Return m_Width
+        End Get
+    End Property
+    Public ReadOnly Property X() As Single
+        Get
+            Return m_X
+        End Get
+    End Property
+    Public ReadOnly Property Y() As Single
+        Get
+            Return m_Y
+        End Get
+    End Property
+    Public Overridable ReadOnly Property ColumnNumber() As Integer
+        'Assigns a column number
+        Get
+            Return m_ColumnNumber
+        End Get
+    End Property
+    Public ReadOnly Property RowNumber() As Integer
+        'Assigns a row number
+        Get
+            Return m_RowNumber
+        End Get
+    End Property
+    Public Property Alignment() As HorizontalAlignment
+        Get
+            Return m_Alignment
+        End Get
+        Set(ByVal value As HorizontalAlignment)
+            m_Alignment = value
+        End Set
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,31 @@
+Imports System.Xml.Schema
+Imports System.Xml.Serialization
+
+
+Namespace FenlaRen
+Public Class HelpSystem
+	Public Sub Activate(Optional ByVal htm As String = "")
+		Try
+			' Close open help windows first so only one viewer shows the topic.
+			Close()
+			System.Diagnostics.Process.Start(HSystem, AppDefaults.ApplicationFolder + sHelpFile + IIf(htm = "", "", "::" + htm + ".htm"))
+		Catch ex As Exception
+
+		End Try
+	End Sub
+
+	Public Sub Close()
+		Try
+			Dim ps() As Process = Process.GetProcessesByName("hh")
+			Dim p As Process
+			For Each p In ps
+				p.CloseMainWindow()
+				' A viewer that has not exited is killed.
+				If p.HasExited Then p.Close() Else p.Kill()
+			Next
+		Catch ex As Exception
+
+		End Try
+	End Sub
+End Class
+End Namespace

@@ -1,0 +1,54 @@
+Imports System.Xml.Schema
+Imports System.Xml.Serialization
+
+Namespace FenlaRen
+Public Class PropertyView
+	Inherits System.Windows.Forms.PropertyGrid
+
+#Region "Fields"
+
+	Private Shared ObjArray As New ArrayList
+	Dim C As Control
+	Dim updating As Boolean
+	Dim node As Object
+#End Region
+
+	'Handle PropertyGrid selected grid item changed event to display help text
+#Region "Event Handlers"
+
+	Private Sub PropertyView_SelectedGridItemChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.SelectedGridItemChangedEventArgs)
+		Try
+			Dim s As String = e.NewSelection.Label
+			If s = "Includes" Or s = "Items" Or s = "UnhandledAttributes" _
+			   Or s = "Attributes" Or s = "Constraints" Or s = "Facets" _
+				 Or s = "BaseTypes" Or s = "MemberTypes" Or s = "Markup" Or s = "Fields" Then
+				' Collection properties cannot be selected; selection returns to the last allowed
+				' item, or to the previous one if none is stored.
+				C.Text = "You do not have an access to the """ & s & """ Property"
+				Try
+					node.Select()
+				Catch ex As Exception
+					e.OldSelection.Select()
+				End Try
+				' Reset so the reselection this triggers keeps the warning instead of clearing it.
+				updating = False
+			ElseIf s = "Value" And InStr(SelectedObject.GetType.ToString, "XmlSchemaWhiteSpaceFacet") > 0 Then
+				' The 'Value' property of the Whitespace facet is an enumerator so simulate a combo here.
+				SelectedObject.value = IIf(SelectedObject.value = "preserve", "collapse", IIf(SelectedObject.value = "collapse", "replace", "preserve"))
+				' Moving selection away lets each click on Value cycle again: preserve, collapse,
+				' replace, preserve.
+				e.OldSelection.Select()
+				AppDefaults.WordWrap = True
+				C.Text = "By clicking on the ""Value"" property you can change the value. Acceptable values are:" & vbLf & " preserve, replace, collapse"
+			Else
+				node = e.NewSelection
+				If updating Then C.Text = ""
+				updating = True
+			End If
+		Catch ex As Exception
+
+		End Try
+	End Sub
+#End Region
+End Class
+End Namespace

@@ -1,0 +1,808 @@
+Imports System.IO
+Imports System.Xml
+Imports System.Xml.Schema
+
+Namespace FenlaRen
+Partial Public Class XMLView
+    Inherits System.Windows.Forms.UserControl
+
+
+    Public Sub PopulateTabs(ByVal filename As String, Optional ByVal Except As Integer = 0, Optional ByVal FileExtn As String = "")
+
+        Except = 0
+
+        Try
+
+
+            ' Any running indicator is stopped before the bar is shown. Each Refresh repaints at
+            ' once because the load runs on the UI thread and blocks painting until it returns.
+            EndCircularProgress()
+
+
+            OpenProgressActivate()
+            OpenProgress.Width = BottomPanel.Width
+
+
+            OpenProgress.Value = 10
+            Refresh()
+
+
+            Dim OldFile As String
+            ' With FileExtn given, filename carries the text itself. It is written to a conversion
+            ' file in the user data folder, and that path replaces it for the rest of the load. If
+            ' the write fails, filename is left unchanged.
+            If FileExtn <> "" Then
+                OldFile = AppDefaults.UserDataFolder & StringConstants.strConvFile & FileExtn
+                Try
+                    ' FilePut in binary mode writes from the start without truncating, so an
+                    ' older, longer file would keep its tail. The delete comes first, and its
+                    ' failure when no file exists yet is ignored.
+                    Kill(OldFile)
+                Catch exFile As Exception
+                End Try
+                Try
+                    Dim intLoadFile As Integer = FreeFile()
+                    FileOpen(intLoadFile, OldFile, OpenMode.Binary)
+                    FilePut(intLoadFile, filename)
+                    FileClose(intLoadFile)
+                    filename = OldFile
+                Catch exFile As Exception
+                    BottomPanelActivate(exFile.Message, 0, 0)
+                End Try
+
+            End If
+
+            OpenProgress.Value = 20
+            Refresh()
+
+
+            XMLTrVw.Visible = False
+
+            ' Clears tree data from the previous file and applies the saved editor and tree fonts.
+            If Except = 0 Then
+                DGXML.Visible = False
+                Panel1.Visible = False
+                TabXML.SelectedTab = TabXML.TabPages(AppDefaults.DefaultTabName)
+
+                XMLTrVw.DBtrVw.Nodes.Clear()
+                Dim tmpString(0) As String
+                XMLTrVw.TopStrings = tmpString
+
+                Dim tmpStringsEdit(0, 3) As String
+                XMLTrVw.TopStringsEdit = tmpStringsEdit
+
+                ' CInt rounds half to even, so a saved size of 10.5 gives 10 and 11.5 gives 12.
+                Dim fnt As New Font(AppDefaults.DefaultFontFamily, CInt(AppDefaults.DefaultFontSize), XMLTrVw.FontValue(AppDefaults.DefaultFontStyle))
+                rchTextBox.Font = CType(fnt, Font)
+
+                fnt = New Font(AppDefaults.GridFontFamily, CInt(AppDefaults.GridFontSize), XMLTrVw.FontValue(AppDefaults.GridFontStyle))
+
+                XMLTrVw.DBtrVw.Font = CType(fnt, Font)
+
+            End If
+            lblLineNumber.Text = StringConstants.strLineNumber
+            lblColNumber.Text = StringConstants.strColNumber
+
+            lblAscii.Text = StringConstants.strAscii
+
+            lblRowsCount.Text = StringConstants.strRowsCount
+
+            OpenProgress.Value = 30
+
+
+            btnOpenTo.Visible = False
+            btnAssignTo.Visible = False
+            btnAssignFrom.Visible = False
+            Refresh()
+
+            Dim ValidateThis As StreamReader
+
+            If Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strFileExtn2 Then
+                btnAssignTo.Visible = True
+                btnOpenTo.Visible = True
+                btnOpenTo.Image = EmbeddedImages.StringImage(EmbeddedImages.gifOpenTo)
+                BtnTips.SetToolTip(btnOpenTo, StringConstants.strT6)
+                btnAssignFrom.Visible = True
+                editMode = 0
+                Try
+                    ' Each tab is removed or re-added according to a setting. Contains prevents a
+                    ' duplicate, and a re-added tab goes to the end of the tab strip. Errors are
+                    ' ignored so one tab cannot stop the rest.
+                    If AppDefaults.IsModified Then
+                        TabXML.Controls.Remove(Tab1)
+                    Else
+                        If Not TabXML.Controls.Contains(Tab1) Then
+                            TabXML.Controls.Add(Tab1)
+                        End If
+
+                    End If
+                Catch exEdit As Exception
+                End Try
+                Try
+                    If AppDefaults.ShowFormulaBar Then
+                        TabXML.Controls.Remove(Tab2)
+                    Else
+                        If Not TabXML.Controls.Contains(Tab2) Then
+                            TabXML.Controls.Add(Tab2)
+                        End If
+
+                    End If
+                Catch exXML As Exception
+                End Try
+                Try
+                    If AppDefaults.AutoCompleteEnabled Then
+                        TabXML.Controls.Remove(Tab3)
+                    Else
+                        If Not TabXML.Controls.Contains(Tab3) Then
+                            TabXML.Controls.Add(Tab3)
+                        End If
+
+                    End If
+                Catch exDB As Exception
+                End Try
+                Try
+                    If AppDefaults.IsFirstRun Then
+                        TabXML.Controls.Remove(Tab4)
+                    Else
+                        If Not TabXML.Controls.Contains(Tab4) Then
+                            TabXML.Controls.Add(Tab4)
+                        End If
+
+                    End If
+                Catch exDB As Exception
+                End Try
+
+                Try
+                    If Not AppDefaults.IsModified Then
+                        Try
+                            ' Controls(key) returns Nothing for an unknown name, so the
+                            ' NullReferenceException skips the browser preview and is reported.
+                            TabXML.Controls(StringConstants.strTab1Key).Enabled = True
+                            TabXML.Controls(StringConstants.strTab5Key).Visible = True
+                            IEXMLBrowser.Navigate(filename)
+                        Catch ex1 As Exception
+                            BottomPanelActivate(ex1.Message, 0, 0)
+                        End Try
+                    End If
+                    btnValidate.Enabled = True
+                    isDirty = True
+                    Panel1.Visible = True
+                    ' Moves the tree view into Panel1. cSize is set after the move so it takes the
+                    ' panel size.
+                    Panel1.Controls.Add(XMLTrVw)
+                    XMLTrVw.cSize = Panel1.Size
+                    If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
+                Catch ex As Exception
+                    BottomPanelActivate(ex.Message, 0, 0)
+                End Try
+
+                OpenProgress.Value = 40
+                Refresh()
+
+                ' myData starts with one slot, so a file with nothing before the root element
+                ' still yields a one-entry TopStrings whose entry is Nothing.
+                Dim myData(0) As Object
+                Dim xmlReadr As XmlTextReader = Nothing
+                Try
+                    Dim xmlDom As XmlDocument
+                    xmlDom = New XmlDocument
+                    xmlDom.Load(filename)
+                    Dim decl As Object
+                    If xmlDom.FirstChild.NodeType = XmlNodeType.XmlDeclaration Then
+                        decl = CType(xmlDom.FirstChild, XmlDeclaration)
+
+                        ' The declaration properties are read late-bound by the names in
+                        ' StringConstants, and an empty value falls back to a default constant.
+                        AppDefaults.ErrorLogPath = CallByName(decl, StringConstants.strDeclVersion, CallType.Get).ToString
+                        If AppDefaults.ErrorLogPath = String.Empty Then AppDefaults.ErrorLogPath = StringConstants.strT2
+
+                        AppDefaults.TemplateName = CallByName(decl, StringConstants.strDeclEncoding, CallType.Get).ToString
+                        If AppDefaults.TemplateName = String.Empty Then AppDefaults.TemplateName = StringConstants.strT8
+                    End If
+
+                    ' isLoading selects Unicode loading and byte-order-mark stripping below. With
+                    ' no XML declaration, ErrorLogPath and TemplateName are not touched and keep
+                    ' the values from the previous file.
+                    isLoading = UCase(AppDefaults.ErrorLogPath) = StringConstants.strT9
+
+
+                    xmlReadr = New XmlTextReader(filename)
+
+
+                    Dim intCounter As Integer = 0
+                    While xmlReadr.Read()
+                        ' Only the prolog is walked. The first element ends the scan and its local
+                        ' name goes to StylesheetPath. Every non-whitespace node before it adds
+                        ' one entry to myData.
+                        Select Case xmlReadr.NodeType
+                            Case XmlNodeType.Element, XmlNodeType.Attribute, XmlNodeType.Entity
+                                AppDefaults.StylesheetPath = xmlReadr.LocalName
+                                Exit While
+
+                            Case XmlNodeType.Whitespace
+                            Case Else
+                                ReDim Preserve myData(intCounter)
+                                myData(intCounter) = xmlReadr.NodeType.ToString & StringConstants.strT10 _
+                                        & xmlReadr.Name.ToString & StringConstants.strT11 _
+                                        & xmlReadr.Value & StringConstants.strT12
+                                ' GetAttribute returns Nothing for an absent attribute, so
+                                ' .ToString throws and the next form is tried. If the third form
+                                ' is also absent, the exception leaves the scan and TopStrings is
+                                ' not updated.
+                                If xmlReadr.NodeType = XmlNodeType.DocumentType And xmlReadr.HasAttributes Then
+                                    Try
+
+                                        myData(intCounter) += StringConstants.strT13 _
+                                                & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT14).ToString & StringConstants.strT15 _
+                                                            & xmlReadr.GetAttribute(StringConstants.strT16).ToString & """", StringConstants.strT17, "")
+                                    Catch exEntity As Exception
+                                        Try
+
+                                            myData(intCounter) += StringConstants.strT18 _
+                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT19).ToString & """", StringConstants.strT20, "")
+                                        Catch exPublic As Exception
+                                            myData(intCounter) += StringConstants.strT21 _
+                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT22).ToString & """", StringConstants.strT23, "")
+                                        End Try
+                                    End Try
+                                ElseIf xmlReadr.NodeType = XmlNodeType.ProcessingInstruction Then
+                                    Dim x, y As Integer
+                                    Dim Temp_ As String
+
+                                    ' x and y are 1-based positions in the upper-cased value, 0
+                                    ' when absent. Mid starts four characters after x and takes y
+                                    ' - x characters: with x = 7 and y = 20 it reads 13 characters
+                                    ' from position 11. Quotes, apostrophes, spaces and "=" are
+                                    ' then stripped.
+                                    x = InStr(UCase(xmlReadr.Value), StringConstants.strT24)
+                                    If x > 0 Then
+                                        y = InStr(UCase(xmlReadr.Value), StringConstants.strT25)
+                                        If y > 0 Then
+                                            Temp_ = Replace(Replace(Replace(Replace(Mid(xmlReadr.Value, x + 4, y - x), "=", ""), """", ""), " ", ""), "'", "")
+                                            ' The referenced name replaces the file name in the
+                                            ' path, giving a file beside the source. It is copied
+                                            ' into the user data folder only when that is a
+                                            ' different path and both source and target stay
+                                            ' inside their folders, so a value with ".." or a
+                                            ' rooted path is skipped.
+                                            If Replace(filename, Dir(filename), Temp_) <> AppDefaults.UserDataFolder & Temp_ _
+                                                    AndAlso IsWithinFolder(Replace(filename, Dir(filename), ""), Replace(filename, Dir(filename), Temp_)) _
+                                                    AndAlso IsWithinFolder(AppDefaults.UserDataFolder, AppDefaults.UserDataFolder & Temp_) Then
+                                                Try
+                                                    FileCopy(Replace(filename, Dir(filename), Temp_), AppDefaults.UserDataFolder & Temp_)
+                                                Catch exTransform As Exception
+                                                    BottomPanelActivate(exTransform.Message, 0, 0)
+                                                End Try
+                                            End If
+                                        End If
+                                    End If
+
+
+                                End If
+                                intCounter = intCounter + 1
+                        End Select
+
+                    End While
+                    ReDim XMLTrVw.TopStrings(myData.Length - 1)
+                    myData.CopyTo(XMLTrVw.TopStrings, 0)
+
+                Catch ex As Exception
+                    BottomPanelActivate(ex.Message, 0, 0)
+                End Try
+
+
+                xmlReadr.Close()
+
+
+                OpenProgress.Value = 50
+                Refresh()
+
+
+                ' UnicodePlainText reads the file as Unicode text, and its first character is then
+                ' saved as the byte-order mark and removed.
+                If Not isLoading Then
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
+                Else
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                    AppDefaults.ByteOrderMark = Mid(rchTextBox.Text, 1, 1)
+                    rchTextBox.Text = Mid(rchTextBox.Text, 2)
+                End If
+
+                ' Marks the freshly loaded text unmodified so the load does not count as an edit.
+                rchTextBox.Modified = False
+
+                ds = New DataSet
+
+                ds.DataSetName = XMLfileName
+
+                OpenProgress.Value = 60
+                Refresh()
+                ' The stream is opened outside the inner Try, so an unreadable file goes to the
+                ' outer handler and skips the rest of the load. A failed stream read is retried by
+                ' path.
+                Dim fsIn As New FileStream(filename, FileMode.Open, FileAccess.Read)
+                Try
+                    Try
+                        ds.ReadXml(fsIn)
+                    Catch exUni As Exception
+                        ds.ReadXml(filename)
+                    End Try
+
+                    If Not Except = 2 Then
+                        XMLTrVw.DataSet = ds
+                    End If
+                Catch exRead As Exception
+
+                    BottomPanelActivate(exRead.Message, 0, 0)
+
+                End Try
+                fsIn.Close()
+
+
+                OpenProgress.Value = 70
+                Refresh()
+
+                If Not AppDefaults.IsFirstRun Then
+
+                    With DGXM_
+                        .Visible = False
+                        .BackgroundColor = Color.Lavender
+                        .CaptionBackColor = Color.SlateBlue
+                        .CaptionForeColor = Color.LemonChiffon
+
+                        .ParentRowsBackColor = Color.Lavender
+                        .ParentRowsForeColor = Color.SlateBlue
+
+                        ' Setting names and grid properties do not line up. SelectionBackColor
+                        ' drives BackColor, ErrorColor drives ForeColor, GridLineColor drives
+                        ' HeaderBackColor, AlternateRowColor drives HeaderForeColor, and
+                        ' HeaderBackColor drives AlternatingBackColor. DGXM_ and DGXML must be
+                        ' kept in step by hand.
+                        .BackColor = Global.ColorConverter.StringToColor(AppDefaults.SelectionBackColor, False)
+                        .ForeColor = Global.ColorConverter.StringToColor(AppDefaults.ErrorColor, False)
+                        .GridLineColor = Color.MediumSlateBlue
+
+                        .HeaderBackColor = Global.ColorConverter.StringToColor(AppDefaults.GridLineColor, False)
+                        .HeaderForeColor = Global.ColorConverter.StringToColor(AppDefaults.AlternateRowColor, False)
+
+                        ' With ShowGridLines off, alternating rows take the normal back colour, so
+                        ' no banding shows.
+                        If AppDefaults.ShowGridLines Then
+                            .AlternatingBackColor = Global.ColorConverter.StringToColor(AppDefaults.HeaderBackColor, False)
+                        Else
+                            .AlternatingBackColor = .BackColor
+                        End If
+
+                        .Font = New Font(AppDefaults.TooltipFontFamily, CInt(AppDefaults.TooltipFontSize), XMLTrVw.FontValue(AppDefaults.TooltipFontStyle))
+
+                    End With
+
+
+                    With DGXML
+                        .Visible = True
+                        ' Clearing DataSource first drops the previous file's bindings before the
+                        ' new DataSet is bound.
+                        .DataSource = Nothing
+                        .DataSource = ds
+                        .BackgroundColor = Color.Lavender
+                        .CaptionBackColor = Color.SlateBlue
+                        .CaptionForeColor = Color.LemonChiffon
+
+                        .ParentRowsBackColor = Color.Lavender
+                        .ParentRowsForeColor = Color.SlateBlue
+
+                        .BackColor = Global.ColorConverter.StringToColor(AppDefaults.SelectionBackColor, False)
+                        .ForeColor = Global.ColorConverter.StringToColor(AppDefaults.ErrorColor, False)
+                        .GridLineColor = Color.MediumSlateBlue
+
+                        .HeaderBackColor = Global.ColorConverter.StringToColor(AppDefaults.GridLineColor, False)
+                        .HeaderForeColor = Global.ColorConverter.StringToColor(AppDefaults.AlternateRowColor, False)
+
+                        If AppDefaults.ShowGridLines Then
+                            .AlternatingBackColor = Global.ColorConverter.StringToColor(AppDefaults.HeaderBackColor, False)
+                        Else
+                            .AlternatingBackColor = .BackColor
+                        End If
+
+                        .Font = New Font(AppDefaults.TooltipFontFamily, CInt(AppDefaults.TooltipFontSize), XMLTrVw.FontValue(AppDefaults.TooltipFontStyle))
+                        ' Expands row 0 only.
+                        .Expand(0)
+                        AppDefaults.CellEditMode = 0
+
+                    End With
+
+
+                    With pnlToolBar
+                        .Top = SystemInformation.Border3DSize.Height
+
+                        ' Right-aligns the toolbar 50 pixels in from the grid edge. With a 2-pixel
+                        ' border, a 600-pixel grid and a 120-pixel toolbar, Left = 2 + 600 - 120 -
+                        ' 50 = 432.
+                        .Left = SystemInformation.Border3DSize.Width + DGXML.Width - .Width - 50
+                        .Visible = False
+                    End With
+
+
+                    pcbToolBar.Image = EmbeddedImages.StringImage(EmbeddedImages.gifDTOtool2)
+                    pcbToolBar.Visible = True
+
+                End If
+
+                OpenProgress.Value = 80
+                Refresh()
+
+                Dim dsForSchema As New DataSet
+                Dim OutSchema_ As String
+
+
+                ' The schema is taken from the DataSet after ReadXmlSchema, written to a fixed
+                ' temp file and read back with XmlSchema.Read. If both reads fail, whatever the
+                ' DataSet then holds is written.
+                OutSchema_ = AppDefaults.UserDataFolder & StringConstants.strTempXMLSchema
+                Dim fsIn1 As New FileStream(filename, FileMode.Open, FileAccess.Read)
+                Try
+                    Try
+                        dsForSchema.ReadXmlSchema(fsIn1)
+                    Catch ExGenSchma As Exception
+                        dsForSchema.ReadXmlSchema(filename)
+                    End Try
+                Catch ExSchma As Exception
+                    BottomPanelActivate(ExSchma.Message, 0, 0)
+                End Try
+                fsIn1.Close()
+
+
+
+                Try
+                    ' A failed delete when no earlier file exists is ignored.
+                    Kill(OutSchema_)
+                Catch exTempKill As Exception
+                End Try
+
+
+                dsForSchema.WriteXmlSchema(OutSchema_)
+                dsForSchema.Dispose()
+
+
+                OpenProgress.Value = 90
+                Refresh()
+                ' This reader stays open until after the schema tree is built below.
+                ValidateThis = New StreamReader(OutSchema_, System.Text.Encoding.UTF8)
+                Dim h_ As New ValidationEventHandler(AddressOf ValidationCallbackOne)
+
+
+                schema = XmlSchema.Read(ValidateThis, h_)
+
+
+                CompileSchemaToText(False)
+            ElseIf Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strSchemaExtn Then
+
+                btnOpenTo.Image = EmbeddedImages.StringImage(EmbeddedImages.gifxsdxml)
+                BtnTips.SetToolTip(btnOpenTo, StringConstants.strT4)
+                btnOpenTo.Visible = True
+                editMode = 1
+                Try
+                    If AppDefaults.IsModified Then
+                        TabXML.Controls.Remove(Tab1)
+                    Else
+                        If Not TabXML.Controls.Contains(Tab1) Then
+                            TabXML.Controls.Add(Tab1)
+                        End If
+
+                    End If
+                Catch exEdit As Exception
+                End Try
+                Try
+                    If AppDefaults.ShowFormulaBar Then
+                        TabXML.Controls.Remove(Tab2)
+                    Else
+                        If Not TabXML.Controls.Contains(Tab2) Then
+                            TabXML.Controls.Add(Tab2)
+                        End If
+
+                    End If
+                Catch exXML As Exception
+                End Try
+
+                ' Schema files never show Tab3 or Tab4.
+                If TabXML.Controls.Contains(Tab3) Then TabXML.Controls.Remove(Tab3)
+                If TabXML.Controls.Contains(Tab4) Then TabXML.Controls.Remove(Tab4)
+
+                OpenProgress.Value = 50
+                Refresh()
+
+
+                If Not AppDefaults.IsModified Then
+
+                    Try
+                        TabXML.Controls(StringConstants.strTab3Key).Enabled = True
+                        TabXML.Controls(StringConstants.strTab6Key).Visible = True
+                        IEXMLBrowser.Navigate(filename)
+                    Catch ex1 As Exception
+                        BottomPanelActivate(ex1.Message, 0, 0)
+                    End Try
+
+                End If
+
+                Try
+                    btnValidate.Enabled = True
+                    isDirty = True
+
+                    If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
+
+                    Dim OutSchema_ As String
+
+
+                    ' Time of day with ":" and "." removed keeps the name distinct per load, e.g.
+                    ' 13:05:27.1234567 gives 1305271234567.
+                    OutSchema_ = AppDefaults.UserDataFolder & StringConstants.strTempSchemaPrefix _
+                            & Replace(Replace(Now.TimeOfDay.ToString, ":", ""), ".", "") & StringConstants.strTempSchemaExtn
+                    Try
+                        Dim intFile As Integer = FreeFile()
+                        FileOpen(intFile, filename, OpenMode.Binary)
+                        ' The whole file is read into a string pre-sized to FileLen. A file over
+                        ' Integer.MaxValue bytes makes CInt throw, and the catch falls back to the
+                        ' original file.
+                        Dim strContent As String = New String(" "c, CInt(FileLen(filename)))
+                        FileGet(intFile, strContent)
+                        FileClose(intFile)
+                        If InStr(strContent, StringConstants.strSchemaMarker) > 0 Then
+                            ' The text between the last "<" before the schema tag and the tag
+                            ' itself becomes NameSpaceName. With "<" at 40 and the tag at 48, it
+                            ' is the 7 characters from 41. If the tag is absent, intTagEnd is 0,
+                            ' Mid gets length -1 and throws, and the original file is used.
+                            Dim intTagEnd As Integer = InStr(strContent, StringConstants.strSchemaTag)
+                            Dim intTagStart As Integer = InStrRev(Mid(strContent, 1, intTagEnd), "<")
+                            NameSpaceName = Mid(strContent, intTagStart + 1, intTagEnd - intTagStart - 1)
+                            If InStr(strContent, StringConstants.strNamespaceMarker) > 0 Then
+                                ' Rewritten tags go to the temp file only when the namespace
+                                ' marker is present; otherwise the original file is read
+                                ' unchanged.
+                                strContent = Replace(Replace(strContent, StringConstants.strOpenTag1, _
+                                        "<" & NameSpaceName & StringConstants.strOpenTagMid1 & NameSpaceName & StringConstants.strOpenTagEnd1), _
+                                        StringConstants.strCloseTag1, _
+                                        "</" & NameSpaceName & StringConstants.strCloseTagMid1 & NameSpaceName & StringConstants.strCloseTagEnd1)
+                                strContent = Replace(Replace(strContent, StringConstants.strOpenTag2, _
+                                        "<" & NameSpaceName & StringConstants.strOpenTagMid2 & NameSpaceName & StringConstants.strOpenTagEnd2), _
+                                        StringConstants.strCloseTag2, _
+                                        "</" & NameSpaceName & StringConstants.strCloseTagMid2 & NameSpaceName & StringConstants.strCloseTagEnd2)
+                                FileOpen(intFile, OutSchema_, OpenMode.Binary)
+                                FilePut(intFile, strContent)
+                                FileClose(intFile)
+                            Else
+                                OutSchema_ = filename
+                            End If
+                        Else
+                            OutSchema_ = filename
+                        End If
+                    Catch exSchemaFile As Exception
+                        OutSchema_ = filename
+                    End Try
+                    ValidateThis = New StreamReader(OutSchema_, System.Text.Encoding.UTF8)
+
+                    OpenProgress.Value = 75
+                    Refresh()
+
+                    Dim h_ As New ValidationEventHandler(AddressOf ValidationCallbackOne)
+
+
+                    schema = XmlSchema.Read(ValidateThis, h_)
+
+
+                    ' Schema-file mode is switched on only for this validation pass.
+                    CompileSchemaToText(True)
+                    SetSchemaFileMode(True)
+                    ValidateXML(False)
+                    SetSchemaFileMode(False)
+                Catch ex As Exception
+                    EndCircularProgress()
+
+                    If Not AppDefaults.AllowDragDrop Then
+                        tvSchema.Nodes.Clear()
+                        tvSchema.Refresh()
+                    End If
+
+                    If Not isLoading Then
+                        rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
+                    Else
+                        rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                        AppDefaults.ByteOrderMark = Mid(rchTextBox.Text, 1, 1)
+                        rchTextBox.Text = Mid(rchTextBox.Text, 2)
+                    End If
+
+                    BottomPanelActivate(ex.Message, 0, 0)
+                    Exit Sub
+
+                End Try
+
+
+            Else
+                ' Any other extension opens as plain text only, with validation and the schema
+                ' tree turned off. isLoading is not recomputed here and keeps its value from the
+                ' last XML file.
+                btnAssignTo.Visible = False
+                editMode = 2
+                If TabXML.Controls.Contains(Tab1) Then
+                    TabXML.Controls.Remove(Tab1)
+                End If
+                If Not TabXML.Controls.Contains(Tab2) Then
+                    TabXML.Controls.Add(Tab2)
+                End If
+                If TabXML.Controls.Contains(Tab3) Then
+                    TabXML.Controls.Remove(Tab3)
+                End If
+                If TabXML.Controls.Contains(Tab4) Then
+                    TabXML.Controls.Remove(Tab4)
+                End If
+
+                OpenProgress.Value = 50
+                Refresh()
+
+                btnValidate.Enabled = False
+                tvSchema.Visible = False
+
+                If Not isLoading Then
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
+                Else
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                    AppDefaults.ByteOrderMark = Mid(rchTextBox.Text, 1, 1)
+                    rchTextBox.Text = Mid(rchTextBox.Text, 2)
+                End If
+
+
+                OpenProgress.Value = 75
+                Refresh()
+
+                isDirty = False
+                ' Changing Width raises the control's resize handling with pnlLWidth = 1, and each
+                ' such open widens the control by one pixel. Exit Sub below skips the final
+                ' EndCircularProgress, hence the call here.
+                pnlLWidth = 1
+                Me.Width = Me.Width + 1
+                EndCircularProgress()
+                XMLTrVw.Visible = True
+
+                Exit Sub
+            End If
+
+
+            OpenProgress.Value = 95
+            Refresh()
+
+            XMLTrVw.Visible = True
+
+
+
+            lastNodePath = rchTextBox.Text
+            lastTagName = rchTextBox.Text
+            _bindingIndex = 1
+            lineCount = 1
+            LoadSchemaTree()
+
+            OpenProgress.Value = 97
+            If Not AppDefaults.AllowDragDrop Then
+                ' tvSchema.Nodes(0) must exist. An empty node collection throws, and the outer
+                ' handler then skips the toolbar reset below.
+                BuildSchemaTreeSafely(schema, tvSchema.Nodes(0))
+                tvSchema.ExpandAll()
+            End If
+            ' Closes the schema reader opened in either branch.
+            ValidateThis.Close()
+
+
+            OpenProgress.Value = 100
+
+            btnListMbrs.Image = EmbeddedImages.StringImage(EmbeddedImages.gif1)
+            btnListMbrs.Tag = "1"
+            btnComplTag.Image = EmbeddedImages.StringImage(EmbeddedImages.gif2)
+            btnComplTag.Tag = "1"
+            btnDecrIntd.Image = EmbeddedImages.StringImage(EmbeddedImages.gif3)
+            btnDecrIntd.Tag = "1"
+            btnIncrIntd.Image = EmbeddedImages.StringImage(EmbeddedImages.gif4)
+            btnIncrIntd.Tag = "1"
+
+            btnCut.Image = EmbeddedImages.StringImage(EmbeddedImages.gifCut0)
+            btnCut.Tag = String.Empty
+            btnCopy.Image = EmbeddedImages.StringImage(EmbeddedImages.gifCopy0)
+            btnCopy.Tag = String.Empty
+            btnPaste.Image = EmbeddedImages.StringImage(EmbeddedImages.gifPaste0)
+            btnPaste.Tag = String.Empty
+            btnSchmCut.Image = EmbeddedImages.StringImage(EmbeddedImages.gifCut0)
+            btnSchmCopy.Image = EmbeddedImages.StringImage(EmbeddedImages.gifCopy0)
+            btnSchmPaste.Image = EmbeddedImages.StringImage(EmbeddedImages.gifPaste0)
+
+            btnSchmPrprt.Image = EmbeddedImages.StringImage(EmbeddedImages.PrprtGif0)
+
+            btnUndo.Image = EmbeddedImages.StringImage(EmbeddedImages.gifUndo0)
+            btnUndo.Tag = String.Empty
+
+            btnFind.Image = EmbeddedImages.StringImage(EmbeddedImages.gifFind)
+            btnFind.Tag = "1"
+
+            btnReplace.Image = EmbeddedImages.StringImage(EmbeddedImages.gifReplace)
+            btnReplace.Tag = "1"
+
+            btnFont.Image = EmbeddedImages.StringImage(EmbeddedImages.gifFont)
+            btnFont.Tag = "1"
+
+            btnTreeCut.Image = EmbeddedImages.StringImage(EmbeddedImages.gifCut0)
+
+            btnTreeCopy.Image = EmbeddedImages.StringImage(EmbeddedImages.gifCopy0)
+
+            btnTreePaste.Image = EmbeddedImages.StringImage(EmbeddedImages.gifPaste0)
+
+            btnTreeEdit.Image = EmbeddedImages.StringImage(EmbeddedImages.TreeEdit)
+
+            btnTreeFind.Image = EmbeddedImages.StringImage(EmbeddedImages.gifFind)
+
+            btnNewTbl.Image = EmbeddedImages.StringImage(EmbeddedImages.gifNewTbl)
+
+            btnTblDesign.Image = EmbeddedImages.StringImage(EmbeddedImages.gifTblDesign0)
+
+            btnPrintGrid.Image = EmbeddedImages.StringImage(EmbeddedImages.gifPrint0)
+
+            btnFilter.Image = EmbeddedImages.StringImage(EmbeddedImages.gifFilter0)
+            bFiltered = False
+
+            btnFontGrid.Image = EmbeddedImages.StringImage(EmbeddedImages.gifFont0)
+
+            btnConvert.Image = EmbeddedImages.StringImage(EmbeddedImages.gifConvert0)
+
+            btnDropdn.Image = EmbeddedImages.StringImage(EmbeddedImages.gifDropdn0)
+
+            btnRship.Image = EmbeddedImages.StringImage(EmbeddedImages.gifRship)
+
+            btnBetterView.Image = EmbeddedImages.StringImage(EmbeddedImages.gifEye0)
+
+            btnTreeFind.Tag = "1"
+
+            btnTreeReplace.Image = EmbeddedImages.StringImage(EmbeddedImages.gifReplace)
+            btnTreeReplace.Tag = "1"
+
+            btnTreeFont.Image = EmbeddedImages.StringImage(EmbeddedImages.gifFont)
+            btnTreeFont.Tag = "1"
+
+            lblRowsCount.Text = StringConstants.strRowsCount3 & XMLTrVw.DataSetRecordsCount(ds)
+
+            XMLTrVw.lblRows.Text = lblRowsCount.Text
+
+
+        Catch ex As Exception
+            ' Any failure is shown in the bottom panel. EndCircularProgress after it runs on
+            ' success and on error, but not on the Exit Sub paths, which call it themselves.
+            BottomPanelActivate(ex.Message, 0, 0)
+        End Try
+        EndCircularProgress()
+    End Sub
+
+    ''' <summary>
+    ''' Returns True only when candidate resolves strictly below baseFolder; an empty baseFolder
+    ''' means the current directory. For example, base "C:\in\" and candidate "C:\in\..\out.xsl"
+    ''' resolve to "C:\out.xsl", which fails the prefix test. Any path error returns False.
+    ''' </summary>
+    Private Shared Function IsWithinFolder(ByVal baseFolder As String, ByVal candidate As String) As Boolean
+        Try
+            Dim basePath As String
+            If baseFolder = "" Then
+                basePath = Directory.GetCurrentDirectory()
+            Else
+                basePath = Path.GetFullPath(baseFolder)
+            End If
+            ' When the base is empty or given with a trailing separator, basePath is made to end
+            ' in one, so a sibling such as "C:\apple" cannot pass for "C:\app\".
+            If baseFolder = "" OrElse baseFolder.EndsWith(Path.DirectorySeparatorChar.ToString) _
+                    OrElse baseFolder.EndsWith(Path.AltDirectorySeparatorChar.ToString) Then
+                If Not basePath.EndsWith(Path.DirectorySeparatorChar.ToString) Then basePath &= Path.DirectorySeparatorChar
+            End If
+            Dim fullPath As String = Path.GetFullPath(candidate)
+            ' The length test rejects the folder itself. The comparison ignores case, as Windows
+            ' paths do.
+            Return fullPath.StartsWith(basePath, StringComparison.OrdinalIgnoreCase) _
+                    AndAlso fullPath.Length > basePath.Length
+        Catch
+            Return False
+        End Try
+    End Function
+
+End Class
+End Namespace

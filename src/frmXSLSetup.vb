@@ -1,0 +1,479 @@
+Imports System.Xml
+
+Namespace FenlaRen
+    ''' <summary>
+    ''' Settings dialog that turns AppDefaults styling into an XSLT stylesheet. The stylesheet
+    ''' renders DBDataSet's XML as one HTML table, with a header row and alternating odd and even
+    ''' row styles.
+    ''' </summary>
+    Public Class frmXSLSetup
+
+        Public DBDataSet As DataSet
+        Public XMLfileName As String
+        Public XSLfileName As String
+
+        Private Shared Fonts As New ArrayList
+        Private GlobFunct As GlobFunctions
+        Private ColumnNames(,) As String
+        Private ColumnCounts() As Integer
+        Private MnCdInName As Integer
+
+        Private Const XslNamespace As String = "http://www.w3.org/1999/XSL/Transform"
+
+        ''' <summary>
+        ''' Each color is parsed in its own Try, so one unparsable value leaves only that swatch
+        ''' unchanged. The text box still shows the raw string. Title uses Header/SelectedRow
+        ''' colors, odd rows use Cell*, even rows use Editor*, and the table uses Button/Menu
+        ''' colors. XSLtext reads the same entries.
+        ''' </summary>
+        Private Sub frmXSLSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+            Try
+                Me.pnlTitleFClr.BackColor = GlobFunct.StringToColor(AppDefaults.HeaderForeColor, True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlTitleBClr.BackColor = GlobFunct.StringToColor(AppDefaults.SelectedRowBackColor, True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlOddFClr.BackColor = GlobFunct.StringToColor(AppDefaults.CellForeColor, True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlOddBClr.BackColor = GlobFunct.StringToColor(AppDefaults.CellBackColor, True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlEvenFClr.BackColor = GlobFunct.StringToColor(CStr(AppDefaults.EditorForeColor), True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlEvenBClr.BackColor = GlobFunct.StringToColor(CStr(AppDefaults.EditorBackColor), True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlBorderClr.BackColor = GlobFunct.StringToColor(AppDefaults.ButtonForeColor, True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlBgClr.BackColor = GlobFunct.StringToColor(AppDefaults.ButtonBackColor, True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlBorderClrLgt.BackColor = GlobFunct.StringToColor(AppDefaults.MenuBackColor, True)
+            Catch ex As Exception
+
+            End Try
+            Try
+                Me.pnlBorderClrDrk.BackColor = GlobFunct.StringToColor(AppDefaults.MenuForeColor, True)
+            Catch ex As Exception
+
+            End Try
+
+            Me.txtbxTitleFont.Text = AppDefaults.HeaderFontFamily
+            Me.txtbxTitleFClr.Text = AppDefaults.HeaderForeColor
+            Me.txtbxTitleBClr.Text = AppDefaults.SelectedRowBackColor
+            Me.txtbxTitleStyle.Text = AppDefaults.HeaderFontStyle
+            Me.txtbxTitleSize.Text = AppDefaults.HeaderFontSize
+            Me.txtbxOddFont.Text = AppDefaults.CellFontFamily
+            Me.txtbxOddFClr.Text = AppDefaults.CellForeColor
+            Me.txtbxOddBClr.Text = AppDefaults.CellBackColor
+            Me.txtbxOddStyle.Text = AppDefaults.CellFontStyle
+            Me.txtbxOddSize.Text = AppDefaults.CellFontSize
+
+            Me.txtbxEvenFont.Text = AppDefaults.EditorFontFamily
+            Me.txtbxEvenFClr.Text = CStr(AppDefaults.EditorForeColor)
+            Me.txtbxEvenBClr.Text = CStr(AppDefaults.EditorBackColor)
+            Me.txtbxEvenStyle.Text = AppDefaults.EditorFontStyle
+            Me.txtbxEvenSize.Text = AppDefaults.EditorFontSize
+
+            Me.txtbxBgClr.Text = AppDefaults.ButtonBackColor
+            Me.txtbxBorderClr.Text = AppDefaults.ButtonForeColor
+            Me.txtbxBorderClrLgt.Text = AppDefaults.MenuBackColor
+            Me.txtbxBorderClrDrk.Text = AppDefaults.MenuForeColor
+            Me.txtbxBorder.Text = AppDefaults.Palette0
+            Me.txtbxCellP.Text = AppDefaults.Palette1
+            Me.txtbxCellS.Text = AppDefaults.Palette2
+            Me.chbx.Checked = AppDefaults.ShowRuler
+        End Sub
+
+        Private Sub SaveFile(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dlgSave.FileOk
+            Dim fileNum As Integer
+            Try
+                fileNum = FreeFile()
+                Try
+                    ' The old file is deleted first, because opening in Binary mode does not
+                    ' truncate. A longer earlier file would otherwise keep its trailing bytes. A
+                    ' failed delete, for example when no file exists, is ignored.
+                    Kill(dlgSave.FileName)
+                Catch ex As Exception
+
+                End Try
+                fileNum = FreeFile()
+                FileOpen(fileNum, dlgSave.FileName, OpenMode.Binary)
+                FilePut(fileNum, Me.XSLtext)
+                FileClose(fileNum)
+                ' Set only after the write finishes, so any failure leaves the previous name in
+                ' place.
+                Me.XSLfileName = dlgSave.FileName
+            Catch ex As System.Exception
+
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Builds the whole stylesheet as one string. Any exception makes it return an empty
+        ''' string, which SaveFile then writes as an empty file.
+        ''' </summary>
+        Private Function XSLtext() As String
+            Try
+                Dim row As System.Data.DataColumn
+
+                Dim x As Integer
+                Dim i, id, m As Integer
+                Dim Outp As String
+
+                Dim table As DataTable
+                Dim strColumn As String
+
+                Call PopulateNames()
+
+                Outp = "<xsl:stylesheet version=""1.0"" xmlns:xsl=""" & XslNamespace & """>" & Environment.NewLine
+                Outp = Outp & "<xsl:output method=""xml"" version=""1.0"" encoding=""UTF-8"" indent=""yes""/>" & Environment.NewLine
+                Outp = Outp & "<xsl:template match=""/"">" & Environment.NewLine
+                Outp = Outp & "<center>" & Environment.NewLine
+                ' These table attributes read the same AppDefaults entries that the Load handler
+                ' shows in the border and spacing boxes: Palette0 is border width, Palette1 is
+                ' padding and Palette2 is spacing. The two mappings must change together.
+                Outp = Outp & "<table " & " bgcolor=""" & AppDefaults.ButtonBackColor & """" & " border=""" & AppDefaults.Palette0 & """" & " bordercolor=""" & AppDefaults.ButtonForeColor & """" & " bordercolorlight=""" & AppDefaults.MenuBackColor & """" & " bordercolordark=""" & AppDefaults.MenuForeColor & """" & " cellpadding=""" & AppDefaults.Palette1 & """" & " cellspacing=""" & AppDefaults.Palette2 & """" & ">" & Environment.NewLine
+
+                id = 0
+                For Each table In Me.DBDataSet.Tables
+                    If table.ParentRelations.Count = 0 Then
+                        ' Only when id is 0 is the select path prefixed with StylesheetPath plus a
+                        ' slash. For example, "Root" and table "Item" give "Root/Item". id counts
+                        ' every table in the set, root or not.
+                        Outp = Outp & "<xsl:for-each select=""" & IIf(id = 0 And table.TableName <> AppDefaults.StylesheetPath, AppDefaults.StylesheetPath & "/", "") & table.TableName & """>" & Environment.NewLine
+                        Outp = Outp & "	<tr>" & Environment.NewLine
+                        ' position() mod 2 gives 1 on odd records and 0 on even ones. m = 1 writes
+                        ' the odd branch with the Cell* settings, and m = 2 writes the even branch
+                        ' with the Editor* settings.
+                        Outp = Outp & "	<xsl:variable name=""RowPos"" select=""position() mod 2""/>" & Environment.NewLine
+                        Outp = Outp & "	<xsl:choose>" & Environment.NewLine
+                        ' The header row is written only in the iteration whose position() equals
+                        ' id + 1. For the first table that is its first record.
+                        Outp = Outp & "		<xsl:when test=""position() = " & id + 1 & """>" & Environment.NewLine
+                        Outp = Outp & "	<tr>" & Environment.NewLine
+                        For x = 0 To ColumnCounts(id) - 1
+                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & AppDefaults.HeaderFontFamily & "; font-size: " & AppDefaults.HeaderFontSize & "pt; background-color: " & AppDefaults.SelectedRowBackColor & "; color: " & AppDefaults.HeaderForeColor & """>" & Environment.NewLine
+                            ' Bold opens before italic and closes after it, so the tags nest
+                            ' properly. The data cells use the reverse order, which is also
+                            ' properly nested.
+                            Outp = Outp & _
+                            IIf(InStr(UCase(AppDefaults.HeaderFontStyle), "BOLD") > 0, "<B>", "") & _
+                            IIf(InStr(UCase(AppDefaults.HeaderFontStyle), "ITALIC") > 0, "<I>", "") & _
+                                ColumnNames(id, x) & _
+                            IIf(InStr(UCase(AppDefaults.HeaderFontStyle), "ITALIC") > 0, "</I>", "") & _
+                            IIf(InStr(UCase(AppDefaults.HeaderFontStyle), "BOLD") > 0, "</B>", "")
+                            Outp = Outp & "		</td>" & Environment.NewLine
+                        Next
+                        Outp = Outp & "	</tr>" & Environment.NewLine
+                        Outp = Outp & "	</xsl:when>" & Environment.NewLine
+                        Outp = Outp & "	</xsl:choose>" & Environment.NewLine
+                        ' Reset for each root table, because the padding count must start from
+                        ' this table's own columns.
+                        Me.MnCdInName = 0
+                        Outp = Outp & "	<xsl:choose>" & Environment.NewLine
+                        For m = 1 To 2
+                            Outp = Outp & "	<xsl:when test=""$RowPos = " & IIf(m = 1, "1", "0") & """>" & Environment.NewLine
+
+                            For Each row In table.Columns
+                                If row.ColumnMapping <> MappingType.Hidden Then
+                                    ' Attribute-mapped columns are selected with "@". EncodeName
+                                    ' makes the name match how the DataSet writes element and
+                                    ' attribute names that are not valid XML names.
+                                    strColumn = IIf(row.ColumnMapping = MappingType.Attribute, "@", "") & XmlConvert.EncodeName(row.ColumnName)
+                                    Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
+                                    Outp = Outp & _
+                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
+                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "<B>", "")
+
+                                    ' When the checkbox flag is set, any value containing '_x0'
+                                    ' goes through ReplaceChrMnemCode. Other values are copied as
+                                    ' they are.
+                                    If AppDefaults.ShowRuler Then
+                                        Outp = Outp & _
+                                        "		<xsl:choose>" & Environment.NewLine & _
+                                        "		<xsl:when test=""contains(" & strColumn & ",'_x0')"">" & Environment.NewLine & _
+                                        "		<xsl:call-template name=""ReplaceChrMnemCode"">" & Environment.NewLine & _
+                                        "		<xsl:with-param name=""String"" select=""" & strColumn & """/>" & Environment.NewLine & _
+                                        "		<xsl:with-param name=""Str-1"" select=""''""/>" & Environment.NewLine & _
+                                        "		</xsl:call-template>" & Environment.NewLine & _
+                                        "		</xsl:when>" & Environment.NewLine & _
+                                        "		<xsl:otherwise>" & Environment.NewLine
+                                    End If
+
+                                    Outp = Outp & _
+                                    "		<xsl:value-of select=""" & strColumn & """/>" & Environment.NewLine
+
+                                    If AppDefaults.ShowRuler Then
+                                        Outp = Outp & _
+                                        "		</xsl:otherwise>" & Environment.NewLine & _
+                                        "		</xsl:choose>" & Environment.NewLine
+                                    End If
+
+                                    Outp = Outp & _
+                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
+                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
+                                    Outp = Outp & "		</td>" & Environment.NewLine
+                                    ' Only the second pass (m = 2) adds to MnCdInName, so after
+                                    ' both passes it equals the root table's visible column count.
+                                    ' For example, 3 visible columns add 0+0+0 on the first pass
+                                    ' and 1+1+1 on the second, giving 3. AppendChildTables writes
+                                    ' that many empty cells before each child row.
+                                    Me.MnCdInName = Me.MnCdInName + (m - 1)
+                                End If
+                            Next row
+                            Outp = Outp & "	</xsl:when>" & Environment.NewLine
+                        Next m
+                        Outp = Outp & "	</xsl:choose>" & Environment.NewLine
+                        ' Child rows are written before this row's closing tag, inside the same
+                        ' for-each.
+                        Outp = AppendChildTables(table, Outp, id)
+                        Outp = Outp & "</tr>" & Environment.NewLine
+                        Outp = Outp & "</xsl:for-each>" & Environment.NewLine
+                    End If
+                    id = id + 1
+                Next table
+                Outp = Outp & "</table>" & Environment.NewLine
+                Outp = Outp & "</center>" & Environment.NewLine
+                Outp = Outp & "</xsl:template>" & Environment.NewLine & Environment.NewLine
+                ' Written under the same flag as the call-template blocks, so the named template
+                ' exists exactly when it is called.
+                If AppDefaults.ShowRuler Then
+                    ' Walks the value one character at a time, and the recursion depth grows with
+                    ' the value's length. Str-1 holds the character taken in the previous step and
+                    ' writes it before going on. A 7-character code that starts with _x0 is
+                    ' replaced by a single character reference, and the rest is processed without
+                    ' the held character.
+                    Outp = Outp & _
+                    "<xsl:template name=""ReplaceChrMnemCode"">" & _
+                    "<xsl:param name=""String""/>" & _
+                    "<xsl:param name=""Str-1""/>" & _
+                    "<xsl:choose>" & _
+                    "<xsl:when test=""contains($String, '_x0')"">" & _
+                            "<xsl:choose>" & _
+                            "<xsl:when test=""starts-with($String, '_x0')"">" & _
+                                    "<xsl:variable name=""MnemCode"" select=""substring($String, 1, 7)""/>" & _
+                                    "<xsl:value-of select=""$Str-1""/>" & _
+                                    "<xsl:value-of select=""substring-before($String, $MnemCode)""/>" & _
+                                    "<xsl:choose>"
+                    ' Each branch tests for a 4-digit zero-padded number and writes the character
+                    ' reference i + 12. For example, i = 1 tests '0001' and writes &#13;. The
+                    ' first matching branch wins.
+                    For i = 1 To 243
+                        Outp = Outp & "<xsl:when test=""contains($MnemCode, '" & CStr(i).PadLeft(4, "0".Chars(0)) & "')"">" & _
+                        "&#" & Trim(CStr(i + 12)) & ";" & _
+                        "</xsl:when>"
+                    Next
+                    Outp = Outp & "</xsl:choose>" & _
+                    "<xsl:call-template name=""ReplaceChrMnemCode"">" & _
+                        "<xsl:with-param name=""String"" select=""substring-after($String, $MnemCode)""/>" & _
+                        "</xsl:call-template>" & _
+                    "</xsl:when>" & _
+                    "<xsl:otherwise>" & _
+                        "<xsl:value-of select=""$Str-1""/>" & _
+                        "<xsl:call-template name=""ReplaceChrMnemCode"">" & _
+                            "<xsl:with-param name=""String"" select=""substring($String, 2)""/>" & _
+                            "<xsl:with-param name=""Str-1"" select=""substring($String,1, 1)""/>" & _
+                        "</xsl:call-template>" & _
+                    "</xsl:otherwise>" & _
+                            "</xsl:choose>" & _
+                    "</xsl:when>" & _
+                    "<xsl:otherwise>" & _
+                        "<xsl:value-of select=""$String""/>" & _
+                    "</xsl:otherwise>" & _
+                "</xsl:choose>" & _
+            "</xsl:template>"
+                End If
+
+                Outp = Outp & "</xsl:stylesheet>"
+
+                Return Outp
+            Catch ex As Exception
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Writes one nested for-each per child relation, recursing into grandchildren. part is the
+        ''' root table's index in ColumnCounts. On an exception it returns an empty string, so the
+        ''' text built so far, including the caller's, is replaced.
+        ''' </summary>
+        Private Function AppendChildTables(ByVal parent As DataTable, ByVal Outp As String, ByVal part As Integer) As String
+            Try
+                Dim childRel As DataRelation
+                Dim row As DataColumn
+                Dim strColumn As String
+                Dim j, m, n As Integer
+                For Each childRel In parent.ChildRelations
+                    Outp = Outp & Environment.NewLine & _
+                    "	<xsl:for-each select=""" & childRel.ChildTable.TableName & """>" & Environment.NewLine
+                    Outp = Outp & _
+                    "	<tr>" & Environment.NewLine
+                    ' The variable name carries the relation name so it differs from the outer
+                    ' RowPos. XSLT 1.0 does not allow a local variable to shadow another one in
+                    ' the same template.
+                    Outp = Outp & _
+                    "	<xsl:variable name=""RowPos" & childRel.RelationName & """ select=""position() mod 2""/>" & Environment.NewLine
+                    Outp = Outp & _
+                    "	<xsl:choose>" & Environment.NewLine
+                    For m = 1 To 2
+                        Outp = Outp & _
+                        "	<xsl:when test=""$RowPos" & childRel.RelationName & " = " & IIf(m = 1, "1", "0") & """>" & Environment.NewLine
+
+                        For n = 1 To Me.MnCdInName
+                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
+                            Outp = Outp & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "<B>", "")
+                            Outp = Outp & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
+                            Outp = Outp & "		</td>" & Environment.NewLine
+                        Next n
+
+                        j = 0
+                        For Each row In childRel.ChildTable.Columns
+                            If row.ColumnMapping <> MappingType.Hidden Then
+                                strColumn = IIf(row.ColumnMapping = MappingType.Attribute, "@", "") & XmlConvert.EncodeName(row.ColumnName)
+                                Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
+                                Outp = Outp & _
+                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
+                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "<B>", "")
+
+                                If AppDefaults.ShowRuler Then
+                                    Outp = Outp & _
+                                    "		<xsl:choose>" & Environment.NewLine & _
+                                    "		<xsl:when test=""contains(" & strColumn & ",'_x0')"">" & Environment.NewLine & _
+                                    "		<xsl:call-template name=""ReplaceChrMnemCode"">" & Environment.NewLine & _
+                                    "		<xsl:with-param name=""String"" select=""" & strColumn & """/>" & Environment.NewLine & _
+                                    "		<xsl:with-param name=""Str-1"" select=""''""/>" & Environment.NewLine & _
+                                    "		</xsl:call-template>" & Environment.NewLine & _
+                                    "		</xsl:when>" & Environment.NewLine & _
+                                    "		<xsl:otherwise>" & Environment.NewLine
+                                End If
+
+                                Outp = Outp & _
+                                "		<xsl:value-of select=""" & strColumn & """/>" & Environment.NewLine
+
+                                If AppDefaults.ShowRuler Then
+                                    Outp = Outp & _
+                                    "		</xsl:otherwise>" & Environment.NewLine & _
+                                    "		</xsl:choose>" & Environment.NewLine
+                                End If
+
+                                Outp = Outp & _
+                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
+                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
+                                Outp = Outp & "		</td>" & Environment.NewLine
+                                j = j + 1
+                            End If
+                        Next row
+                        ' Trailing empty cells keep every child row as wide as the header. For
+                        ' example, with 7 header columns, 3 leading pads and 2 own columns, this
+                        ' writes 2 cells. A zero or negative count writes none.
+                        For n = 1 To ColumnCounts(part) - Me.MnCdInName - j
+                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
+                            Outp = Outp & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "<B>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
+                            Outp = Outp & "		</td>" & Environment.NewLine
+                        Next n
+                        Outp = Outp & "	</xsl:when>" & Environment.NewLine
+                    Next m
+                    ' Bumped after both passes so that deeper descendants, and the next sibling
+                    ' relation, are padded past this child's columns. This follows the depth-first
+                    ' order in which GetLvlNames laid out the header.
+                    Me.MnCdInName = Me.MnCdInName + j
+                    Outp = Outp & "</xsl:choose>" & Environment.NewLine
+                    Outp = AppendChildTables(childRel.ChildTable, Outp, part)
+                    Outp = Outp & "</tr>" & Environment.NewLine
+                    Outp = Outp & "</xsl:for-each>" & Environment.NewLine
+                Next childRel
+                Return Outp
+            Catch ex As Exception
+                Return ""
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Builds one header row per root table: its visible columns followed by all descendants'
+        ''' columns. Hidden columns are skipped here just as in XSLtext and AppendChildTables, so
+        ''' header and cell counts agree. ColumnNames and ColumnCounts must already be large enough;
+        ''' an index error silently stops the fill.
+        ''' </summary>
+        Private Sub PopulateNames()
+            Try
+                Dim row As System.Data.DataColumn
+                Dim x As Integer
+                Dim Connect As DataTable
+                Dim strColumn As String
+                x = 0
+                For Each Connect In Me.DBDataSet.Tables
+                    If Connect.ParentRelations.Count = 0 Then
+                        Dim c As Integer = 0
+                        For Each row In Connect.Columns
+                            If row.ColumnMapping <> MappingType.Hidden Then
+                                strColumn = row.ColumnName
+                                ColumnNames(x, c) = strColumn
+                                c = c + 1
+                            End If
+                        Next row
+                        ColumnCounts(x) = GetLvlNames(Connect, c, x)
+                        x = x + 1
+                    End If
+                Next Connect
+            Catch ex As Exception
+
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' Appends the visible column names of every descendant table, depth-first, starting at
+        ''' index l. It returns the next free index, which is the total header width. For example, a
+        ''' root with 3 columns, a child with 2 and a grandchild with 1 gives 6. An exception makes
+        ''' it return 0.
+        ''' </summary>
+        Private Function GetLvlNames(ByVal Parent As DataTable, ByVal l As Integer, ByVal ii As Integer) As Integer
+            Try
+                Dim row As System.Data.DataColumn
+                Dim strColumn As String
+                Dim childRel As DataRelation
+                For Each childRel In Parent.ChildRelations
+                    For Each row In childRel.ChildTable.Columns
+                        If row.ColumnMapping <> MappingType.Hidden Then
+                            strColumn = row.ColumnName
+                            ColumnNames(ii, l) = strColumn
+                            l = l + 1
+                        End If
+                    Next row
+                    l = GetLvlNames(childRel.ChildTable, l, ii)
+                Next childRel
+                Return l
+            Catch ex As Exception
+
+            End Try
+        End Function
+    End Class
+End Namespace
