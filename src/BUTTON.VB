@@ -7,7 +7,7 @@ Public Class Button
 
     Private _IsDefaultButton As Boolean
     Private _DialogResult As System.Windows.Forms.DialogResult
-    Private _TipShow As TipTextMark
+    Private _TipShow As New TipTextMark
 
 
     Public Enum States
@@ -313,6 +313,25 @@ Public Class Button
         Me.Invalidate(Me.Bounds)
         MyBase.OnResize(e)
     End Sub 'OnResize
+
+    ''' <summary>
+    ''' Builds the corner rectangles, the clip region with cut corners, and the brushes and pens for
+    ''' the current size; OnResize calls it on every size change.
+    ''' </summary>
+    Protected Overrides Sub OnParentChanged(ByVal e As EventArgs)
+        Dim w As Integer = Me.Width
+        Dim h As Integer = Me.Height
+        Me._Rectangles01 = New Rectangle() {New Rectangle(2, 4, 2, h - 8), New Rectangle(w - 4, 4, 2, h - 8)}
+        Me._Rectangles02 = New Rectangle() {New Rectangle(2, 1, 2, 2), New Rectangle(1, 2, 2, 2), New Rectangle(w - 4, 1, 2, 2), New Rectangle(w - 3, 2, 2, 2), _
+            New Rectangle(2, h - 3, 2, 2), New Rectangle(1, h - 4, 2, 2), New Rectangle(w - 4, h - 3, 2, 2), New Rectangle(w - 3, h - 4, 2, 2)}
+        Dim outline As New Drawing2D.GraphicsPath
+        outline.AddLines(New Point() {New Point(1, 0), New Point(w - 1, 0), New Point(w - 1, 1), New Point(w, 1), New Point(w, h - 1), New Point(w - 1, h - 1), _
+            New Point(w - 1, h), New Point(1, h), New Point(1, h - 1), New Point(0, h - 1), New Point(0, 1), New Point(1, 1)})
+        Me.Region = New Region(outline)
+        Me.BackColor = Color.FromKnownColor(KnownColor.Window)
+        SetRects()
+        MyBase.OnParentChanged(e)
+    End Sub 'OnParentChanged
 
     Protected Overrides Function ProcessMnemonic(ByVal charCode As Char) As Boolean
         If Control.IsMnemonic(charCode, MyBase.Text) Then

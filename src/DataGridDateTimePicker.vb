@@ -260,6 +260,10 @@ Namespace FenlaRen
       Return picker.Height + yMargin
     End Function
 
+    Protected Overrides Function GetPreferredHeight(ByVal g As System.Drawing.Graphics, ByVal Value As Object) As Integer
+      Return GetPreferredSize(g, Value).Height
+    End Function
+
     Protected Overrides Function GetPreferredSize(ByVal g As System.Drawing.Graphics, ByVal Value As Object) As System.Drawing.Size
       Dim hSize As Size = Size.Ceiling(g.MeasureString(FormatDate(Value), DataGridTableStyle.DataGrid.Font))
       ' For example, text 60 pixels wide with xMargin 2 and solid grid lines gives 60 + 4 + 1 =

@@ -20,7 +20,7 @@ Namespace FenlaRen
         Private WithEvents btnSave As Button
         Private WithEvents printDocument1 As Drawing.Printing.PrintDocument
         Private WithEvents dlgSave As SaveFileDialog
-        Private gifs As images
+        Private gifs As ImagingVariables
         Private tooltip1 As System.Windows.Forms.ToolTip
         Private pagenum As Integer
         ''' <summary>

@@ -195,6 +195,13 @@ End Class
 Public Class Header
     Inherits Cell
     Private m_HeaderColumnNumber As Integer
+    Public Sub New(ByVal column As Integer, ByVal headerFont As Font, ByVal align As HorizontalAlignment, ByVal bounds As RectangleF, ByVal caption As String)
+        m_HeaderColumnNumber = column
+        Font = headerFont
+        Alignment = align
+        RectLocation = bounds
+        Text = caption
+    End Sub
     ''' <summary>
     ''' A header reports its own column number field instead of the base cell's.
     ''' </summary>

@@ -4,6 +4,10 @@ Imports System.Xml.Serialization
 
 Namespace FenlaRen
 Public Class HelpSystem
+	' The Windows help viewer and the help file beside the program.
+	Private HSystem As String = "hh.exe"
+	Private sHelpFile As String = "FenlaRen.chm"
+
 	Public Sub Activate(Optional ByVal htm As String = "")
 		Try
 			' Close open help windows first so only one viewer shows the topic.

@@ -129,5 +129,14 @@ Partial Public Class ImagingVariables
     Public gifEye0 As Byte()
     Public gifEye1 As Byte()
     Public gifPreferences As Byte()
+    Public gif0 As Byte()
+    Public gif1 As Byte()
+    Public gif2 As Byte()
+    Public gif3 As Byte()
+    Public gif4 As Byte()
+    Public gif10 As Byte()
+    Public gif20 As Byte()
+    Public gif30 As Byte()
+    Public gif40 As Byte()
 End Class
 End Namespace

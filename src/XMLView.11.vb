@@ -214,7 +214,7 @@ Partial Public Class XMLView
 
     Public Sub AssignXSD2XML(ByVal selectedTab As String)
         Try
-            Dim tmpX As Object = selectedTab
+            Dim tmpX As Object = TabXML.TabPages(selectedTab)
             Do
                 ' Each pass reads the member named by StringConstants.avo from the current object
                 ' and tries the method named by avq with argument 1. The first success ends the

@@ -230,19 +230,19 @@ Partial Public Class XMLView
         '
         Me.SchmImgList.ColorDepth = System.Windows.Forms.ColorDepth.Depth8Bit
         Me.SchmImgList.ImageSize = New System.Drawing.Size(12, 12)
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif0))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif1))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif2))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif3))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif4))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif5))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif6))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif7))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif8))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif9))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif10))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif11))
-        Me.SchmImgList.Images.Add(EmbeddedImages.StringImage(EmbeddedImages.SchGif12))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif0), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif1), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif2), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif3), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif4), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif5), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif6), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif7), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif8), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif9), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif10), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif11), New Bitmap(12, 12)))
+        Me.SchmImgList.Images.Add(If(EmbeddedImages.StringImage(EmbeddedImages.SchGif12), New Bitmap(12, 12)))
         Me.SchmImgList.TransparentColor = System.Drawing.Color.Transparent
         '
         'TabXML
@@ -1220,6 +1220,9 @@ Partial Public Class XMLView
         Me.Tab4.ResumeLayout(False)
         Me.pnlTabXML.ResumeLayout(False)
         Me.pnlSchemaStat.ResumeLayout(False)
+        Me.TopPanel.ResumeLayout(False)
+        Me.pnlToolBar.ResumeLayout(False)
+        Me.BottomPanel.ResumeLayout(False)
         CType(Me.DGXML, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.DGXM_, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Dock = System.Windows.Forms.DockStyle.Fill

@@ -358,17 +358,17 @@ Partial Public Class XMLView
                         ' HeaderBackColor, AlternateRowColor drives HeaderForeColor, and
                         ' HeaderBackColor drives AlternatingBackColor. DGXM_ and DGXML must be
                         ' kept in step by hand.
-                        .BackColor = Global.ColorConverter.StringToColor(AppDefaults.SelectionBackColor, False)
-                        .ForeColor = Global.ColorConverter.StringToColor(AppDefaults.ErrorColor, False)
+                        .BackColor = globalFunctions.StringToColor(AppDefaults.SelectionBackColor, False)
+                        .ForeColor = globalFunctions.StringToColor(AppDefaults.ErrorColor, False)
                         .GridLineColor = Color.MediumSlateBlue
 
-                        .HeaderBackColor = Global.ColorConverter.StringToColor(AppDefaults.GridLineColor, False)
-                        .HeaderForeColor = Global.ColorConverter.StringToColor(AppDefaults.AlternateRowColor, False)
+                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridLineColor, False)
+                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.AlternateRowColor, False)
 
                         ' With ShowGridLines off, alternating rows take the normal back colour, so
                         ' no banding shows.
                         If AppDefaults.ShowGridLines Then
-                            .AlternatingBackColor = Global.ColorConverter.StringToColor(AppDefaults.HeaderBackColor, False)
+                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
                         Else
                             .AlternatingBackColor = .BackColor
                         End If
@@ -391,15 +391,15 @@ Partial Public Class XMLView
                         .ParentRowsBackColor = Color.Lavender
                         .ParentRowsForeColor = Color.SlateBlue
 
-                        .BackColor = Global.ColorConverter.StringToColor(AppDefaults.SelectionBackColor, False)
-                        .ForeColor = Global.ColorConverter.StringToColor(AppDefaults.ErrorColor, False)
+                        .BackColor = globalFunctions.StringToColor(AppDefaults.SelectionBackColor, False)
+                        .ForeColor = globalFunctions.StringToColor(AppDefaults.ErrorColor, False)
                         .GridLineColor = Color.MediumSlateBlue
 
-                        .HeaderBackColor = Global.ColorConverter.StringToColor(AppDefaults.GridLineColor, False)
-                        .HeaderForeColor = Global.ColorConverter.StringToColor(AppDefaults.AlternateRowColor, False)
+                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridLineColor, False)
+                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.AlternateRowColor, False)
 
                         If AppDefaults.ShowGridLines Then
-                            .AlternatingBackColor = Global.ColorConverter.StringToColor(AppDefaults.HeaderBackColor, False)
+                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
                         Else
                             .AlternatingBackColor = .BackColor
                         End If

@@ -17,6 +17,77 @@ Public Class XmlSchemaObjectAsString
     Dim rtbMain As RichTextBox
 
 
+    ''' <summary>
+    ''' Finds the schema object's element in the box from its LineNumber and LinePosition; line 0
+    ''' stands for the schema element itself. Start is the position of the line break before the
+    ''' element when only indentation precedes it, else of the character before its "&lt;", so that
+    ''' Delete and Copy take the element with its own line. FirstStringLength runs from Start
+    ''' through the opening tag, Length through the end of the element. TagType is 1 for an element
+    ''' with content and 2 for an empty element.
+    ''' </summary>
+    Sub New(ByVal obj As System.Xml.Schema.XmlSchemaObject, ByVal rtb As RichTextBox)
+        rtbMain = rtb
+        Dim text As String = rtb.Text
+        Dim tagStart As Integer
+        If obj.LineNumber < 1 Then
+            tagStart = System.Text.RegularExpressions.Regex.Match(text, "<[^?!]").Index + 1
+        Else
+            Dim lineStart As Integer = 1
+            For i As Integer = 2 To obj.LineNumber
+                lineStart = InStr(lineStart, text, vbLf) + 1
+                If lineStart = 1 Then Exit Sub
+            Next
+            tagStart = InStrRev(text, "<", lineStart + obj.LinePosition - 1)
+        End If
+        If tagStart < 1 Then Exit Sub
+        Dim lineBreak As Integer = InStrRev(text, vbLf, tagStart)
+        Start = CInt(IIf(Trim(Replace(Mid(text, lineBreak + 1, tagStart - lineBreak - 1), vbTab, "")) = "", lineBreak, tagStart - 1))
+        TagName = System.Text.RegularExpressions.Regex.Match(Mid(text, tagStart + 1), "^[^\s/>]+").Value
+        Dim openEnd As Integer = TagEnd(text, tagStart)
+        If openEnd = 0 Then Exit Sub
+        FirstStringLength = openEnd - Start + 1
+        If Mid(text, openEnd - 1, 1) = "/" Then
+            TagType = 2
+            Length = FirstStringLength
+            Exit Sub
+        End If
+        TagType = 1
+        ' Walks the tags after the opening one, counting nested elements of the same name.
+        Dim depth As Integer = 1
+        Dim pos As Integer = openEnd
+        Do
+            Dim nested As Integer = InStr(pos + 1, text, "<" & TagName)
+            Dim closing As Integer = InStr(pos + 1, text, "</" & TagName & ">")
+            If closing = 0 Then Exit Sub
+            If nested > 0 And nested < closing Then
+                pos = TagEnd(text, nested)
+                If Mid(text, pos - 1, 1) <> "/" Then depth += 1
+            Else
+                depth -= 1
+                pos = closing + Len(TagName) + 2
+            End If
+        Loop Until depth = 0
+        Length = pos - Start + 1
+    End Sub
+
+    ''' <summary>
+    ''' The position of the "&gt;" that ends the tag opening at tagStart, skipping quoted values.
+    ''' </summary>
+    Private Function TagEnd(ByVal text As String, ByVal tagStart As Integer) As Integer
+        Dim quote As String = ""
+        For i As Integer = tagStart To Len(text)
+            Dim c As String = Mid(text, i, 1)
+            If quote <> "" Then
+                If c = quote Then quote = ""
+            ElseIf c = """" Or c = "'" Then
+                quote = c
+            ElseIf c = ">" Then
+                Return i
+            End If
+        Next
+        Return 0
+    End Function
+
     Sub ValidationCO(ByVal sender As Object, ByVal args As System.Xml.Schema.ValidationEventArgs)
 
     End Sub

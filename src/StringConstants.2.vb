@@ -1,0 +1,119 @@
+''' <summary>
+''' The named texts that the views read by name. Each value is the one its readers need: labels,
+''' file extensions, XML declaration property names, delimiters shared with DBTreeView, and the
+''' RTF control words of RSRichTextBox.
+''' </summary>
+Partial Public Class StringConstants
+
+    ''' <summary>
+    ''' The type of Store. Nothing reads Store, so it has no members.
+    ''' </summary>
+    Public Class StringStore
+    End Class
+
+    ' Status bar labels of the script tab, as the designer first sets them.
+    Public Shared strLineNumber As String = "Ln"
+    Public Shared strColNumber As String = "Col"
+    Public Shared strAscii As String = "ASCII"
+    Public Shared strRowsCount As String = "Rows"
+    Public Shared strRowsCount3 As String = "Rows: "
+
+    ' Compared with the upper-cased last four characters of a file name.
+    Public Shared strFileExtn2 As String = ".XML"
+    Public Shared strSchemaExtn As String = ".XSD"
+
+    ' Temporary files in the user data folder.
+    Public Shared strConvFile As String = "TempConv"
+    Public Shared strTempXMLSchema As String = "TempXMLSchema.xsd"
+    Public Shared strTempSchemaPrefix As String = "Temp"
+    Public Shared strTempSchemaExtn As String = ".xsd"
+
+    ' Tooltips of btnOpenTo in XML mode and in schema mode.
+    Public Shared strT6 As String = "Open XSD in separate window"
+    Public Shared strT4 As String = "Create XML from XSD"
+
+    ' Tab pages enabled and shown before the browser preview; Tab1 is the View tab.
+    Public Shared strTab1Key As String = "Tab1"
+    Public Shared strTab5Key As String = "Tab1"
+    Public Shared strTab3Key As String = "Tab1"
+    Public Shared strTab6Key As String = "Tab1"
+
+    ' XmlDeclaration properties read by name, and the defaults when they are empty.
+    Public Shared strDeclVersion As String = "Encoding"
+    Public Shared strDeclEncoding As String = "Version"
+    Public Shared strT2 As String = "UTF-8"
+    Public Shared strT8 As String = "1.0"
+    Public Shared strT9 As String = "UTF-16"
+
+    ' A prolog entry of DBTreeView.TopStrings is NodeType & strT10 & Name & strT11 & Value & strT12,
+    ' followed for a DOCTYPE by its external identifier.
+    Public Shared strT10 As String = "|N|"
+    Public Shared strT11 As String = "|V|"
+    Public Shared strT12 As String = "|E|"
+    Public Shared strT13 As String = "PUBLIC "
+    Public Shared strT14 As String = "PUBLIC"
+    Public Shared strT15 As String = """ """
+    Public Shared strT16 As String = "SYSTEM"
+    Public Shared strT17 As String = " """""
+    Public Shared strT18 As String = "PUBLIC "
+    Public Shared strT19 As String = "PUBLIC"
+    Public Shared strT20 As String = """"""
+    Public Shared strT21 As String = "SYSTEM "
+    Public Shared strT22 As String = "SYSTEM"
+    Public Shared strT23 As String = """"""
+
+    ' An xml-stylesheet instruction's reference, found in its upper-cased value.
+    Public Shared strT24 As String = "HREF"
+    Public Shared strT25 As String = ".XSL"
+
+    ' A schema file holds the XSD namespace; the prefix is the text between "<" and the schema tag.
+    Public Shared strSchemaMarker As String = "http://www.w3.org/2001/XMLSchema"
+    Public Shared strSchemaTag As String = ":schema"
+    ' Comments, which a schema rewrite would lose, become annotation documentation.
+    Public Shared strNamespaceMarker As String = "<!--"
+    Public Shared strOpenTag1 As String = "<!--"
+    Public Shared strOpenTagMid1 As String = ":annotation><"
+    Public Shared strOpenTagEnd1 As String = ":documentation>"
+    Public Shared strCloseTag1 As String = "-->"
+    Public Shared strCloseTagMid1 As String = ":documentation></"
+    Public Shared strCloseTagEnd1 As String = ":annotation>"
+    ' No second rewrite is called for: an empty search text leaves the schema text as it is.
+    Public Shared strOpenTag2 As String = ""
+    Public Shared strOpenTagMid2 As String = ""
+    Public Shared strOpenTagEnd2 As String = ""
+    Public Shared strCloseTag2 As String = ""
+    Public Shared strCloseTagMid2 As String = ""
+    Public Shared strCloseTagEnd2 As String = ""
+
+    ' A DBTreeView field node's Tag: table & FC_l1 & FC_l2 & row & FC_l3 & column & FC_l4 & field.
+    Public Shared FC_l1 As String = "|t|"
+    Public Shared FC_l2 As String = "|r|"
+    Public Shared FC_l3 As String = "|c|"
+    Public Shared FC_l4 As String = "|f|"
+
+    ' The late-bound walk to the host: the parent property, then the method that makes a new file.
+    Public Shared avo As String = "Parent"
+    Public Shared avq As String = "createNewFile"
+
+    ' RTF control words for the highlight colour table.
+    Public Shared sp As String = "\colortbl"
+    Public Shared ᝠᜂ As String = "{\colortbl ;"
+    Public Shared ᝢᜂ As String = "\red"
+    Public Shared ᝤᜂ As String = "\green"
+    Public Shared ᝦᜂ As String = "\blue"
+    Public Shared ᝨᜂ As String = "\highlight"
+    Public Shared ᝪᜂ As String = "\highlight"
+    Public Shared ᝬᜂ As String = "0123456789"
+
+    ' Image file suffixes, in the order the save dialog lists them.
+    Public Shared ᥤ As String = ".emf"
+    Public Shared ᥦ As String = ".exif"
+    Public Shared ᥨ As String = ".gif"
+    Public Shared ᥪ As String = ".jpg"
+    Public Shared ᥬ As String = ".jpeg"
+    Public Shared rp As String = ".png"
+    Public Shared ᥰ As String = ".tiff"
+    Public Shared ᥲ As String = ".tif"
+    Public Shared ᜂᜂ As String = ".wmf"
+
+End Class
