@@ -1,0 +1,69 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the real controls from the tests: private handlers and protected event raisers by
+''' reflection, the message loop, and answers to modal dialogs.
+''' </summary>
+Public Module TestUi
+
+    ''' <summary>
+    ''' Calls a method of any access level on obj, looking up its class chain.
+    ''' </summary>
+    Public Function Invoke(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Dim t As Type = obj.GetType
+        While t IsNot Nothing
+            For Each m As MethodInfo In t.GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+                If m.Name = name AndAlso m.GetParameters.Length = args.Length Then Return m.Invoke(obj, args)
+            Next
+            t = t.BaseType
+        End While
+        Throw New MissingMethodException(obj.GetType.Name, name)
+    End Function
+
+    ''' <summary>
+    ''' Reads a field of any access level.
+    ''' </summary>
+    Public Function Field(ByVal obj As Object, ByVal name As String) As Object
+        Dim t As Type = obj.GetType
+        While t IsNot Nothing
+            Dim f As FieldInfo = t.GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+            If f IsNot Nothing Then Return f.GetValue(obj)
+            t = t.BaseType
+        End While
+        Throw New MissingFieldException(obj.GetType.Name, name)
+    End Function
+
+    ''' <summary>
+    ''' Raises a control's event the way the control itself does, e.g. Raise(box, "DoubleClick").
+    ''' </summary>
+    Public Sub Raise(ByVal control As Control, ByVal eventName As String, Optional ByVal e As EventArgs = Nothing)
+        Invoke(control, "On" & eventName, If(e, EventArgs.Empty))
+    End Sub
+
+    Public Sub Pump()
+        For i As Integer = 1 To 5
+            Application.DoEvents()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs action on the next open form whose type name is typeName (for example "frmFind" or
+    ''' "MessageBoxForm") once it shows, so a modal dialog opened by the code under test can be
+    ''' answered.
+    ''' </summary>
+    Public Sub AnswerDialog(ByVal typeName As String, ByVal action As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If f.GetType.Name = typeName AndAlso f.Visible Then
+                                           timer.Stop()
+                                           timer.Dispose()
+                                           action(f)
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+End Module
