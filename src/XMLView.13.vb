@@ -62,9 +62,10 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
-    ''' A validation message with the place it points to.
+    ''' A validation error with the place it points to; warnings are not listed.
     ''' </summary>
     Private Sub ReportValidationAt(ByVal sender As Object, ByVal e As ValidationEventArgs)
+        If e.Severity = XmlSeverityType.Warning Then Exit Sub
         If e.Exception Is Nothing Then
             BottomPanelActivate(e.Message, 0, 0)
         Else
@@ -75,8 +76,8 @@ Partial Public Class XMLView
     ''' <summary>
     ''' Schema mode: reads and compiles the schema from the script text and rebuilds the schema
     ''' tree; while the schema is being updated the text is rewritten from the schema. XML mode:
-    ''' validates the text against the schema inside it or named by it. Every error goes to the
-    ''' bottom panel; showResult also tells the user the outcome.
+    ''' validates the text against the schema inside it, where Assign XSD puts it. Every error goes
+    ''' to the bottom panel; showResult also tells the user the outcome.
     ''' </summary>
     Public Sub ValidateXML(ByVal showResult As Boolean)
         If editMode > 1 Then Exit Sub
@@ -101,15 +102,13 @@ Partial Public Class XMLView
                     tvSchema.ExpandAll()
                 End If
             Else
-                Dim settings As New XmlReaderSettings
-                settings.ValidationType = ValidationType.Schema
-                settings.ValidationFlags = XmlSchemaValidationFlags.ProcessInlineSchema Or XmlSchemaValidationFlags.ProcessSchemaLocation
-                settings.XmlResolver = New XmlUrlResolver
-                AddHandler settings.ValidationEventHandler, AddressOf ReportValidationAt
-                Using reader As XmlReader = XmlReader.Create(New StringReader(rchTextBox.Text), settings, currentFilePath)
-                    While reader.Read()
-                    End While
-                End Using
+                ' This reader takes a schema inside the document, after the element that holds it.
+                Dim reader As New XmlValidatingReader(New XmlTextReader(New StringReader(rchTextBox.Text)))
+                reader.ValidationType = ValidationType.Schema
+                AddHandler reader.ValidationEventHandler, AddressOf ReportValidationAt
+                While reader.Read()
+                End While
+                reader.Close()
             End If
         Catch ex As XmlException
             BottomPanelActivate(ex.Message, ex.LineNumber, ex.LinePosition)

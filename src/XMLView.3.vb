@@ -291,7 +291,7 @@ Partial Public Class XMLView
                 End Try
 
 
-                xmlReadr.Close()
+                If xmlReadr IsNot Nothing Then xmlReadr.Close()
 
 
                 OpenProgress.Value = 50

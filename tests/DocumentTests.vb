@@ -1,0 +1,88 @@
+Imports System.Xml.Schema
+
+Public Class DocumentTests
+
+    Private Const Schema As String = "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf &
+        "<xs:schema xmlns:xs=""http://www.w3.org/2001/XMLSchema"">" & vbLf &
+        "  <xs:annotation><xs:documentation>Shelf</xs:documentation></xs:annotation>" & vbLf &
+        "  <xs:simpleType name=""yearType""><xs:restriction base=""xs:integer""><xs:minInclusive value=""1900""/></xs:restriction></xs:simpleType>" & vbLf &
+        "  <xs:group name=""titled""><xs:sequence><xs:element name=""title"" type=""xs:string""/></xs:sequence></xs:group>" & vbLf &
+        "  <xs:complexType name=""bookType""><xs:sequence><xs:group ref=""titled""/><xs:element name=""year"" type=""yearType""/>" &
+        "<xs:choice><xs:element name=""isbn"" type=""xs:string""/><xs:element name=""issn"" type=""xs:string""/></xs:choice></xs:sequence>" &
+        "<xs:attribute name=""id"" type=""xs:string""/></xs:complexType>" & vbLf &
+        "  <xs:element name=""shelf""><xs:complexType><xs:sequence><xs:element name=""book"" type=""bookType"" maxOccurs=""unbounded""/></xs:sequence></xs:complexType></xs:element>" & vbLf &
+        "</xs:schema>" & vbLf
+
+    Private Shared Function Open(ByVal name As String, ByVal content As String) As MainForm
+        AppDefaults.SearchText = TestFiles.Write(name, content)
+        Dim form As New MainForm
+        form.Show()
+        TestUi.Pump()
+        AppDefaults.SearchText = ""
+        Return form
+    End Function
+
+    Private Shared Function NodeTexts(ByVal nodes As TreeNodeCollection) As List(Of String)
+        Dim texts As New List(Of String)
+        For Each n As TreeNode In nodes
+            texts.Add(n.Text)
+            texts.AddRange(NodeTexts(n.Nodes))
+        Next
+        Return texts
+    End Function
+
+    <Fact>
+    Public Sub SchemaOpensAsTreeOfEveryKind()
+        Using form As MainForm = Open("kinds.xsd", Schema)
+            Dim texts As List(Of String) = NodeTexts(form.View.tvSchema.Nodes)
+            For Each expected As String In {"Schema:", "Annotation", "Documentation", "yearType", "Restriction", "MinInclusiveFacet", "titled", "Sequence", "GroupRef titled", "Choice", "isbn", "id", "shelf", "book"}
+                Assert.Contains(expected, texts)
+            Next
+            Assert.Contains("<xs:complexType name=""bookType"">", form.View.rchTextBox.Text)
+            Assert.Equal(0, form.View.ErrorListBox.Items.Count)
+        End Using
+    End Sub
+
+    Private Shared Function ShelfWithSchema(ByVal firstYear As String, ByVal secondYear As String) As String
+        Return "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<doc>" & vbLf & Schema.Substring(Schema.IndexOf("<xs:schema")) &
+            "<shelf>" & vbLf & "<book><title>A</title><year>" & firstYear & "</year><isbn>1</isbn></book>" & vbLf &
+            "<book><title>B</title><year>" & secondYear & "</year><isbn>2</isbn></book>" & vbLf & "</shelf>" & vbLf & "</doc>" & vbLf
+    End Function
+
+    <Fact>
+    Public Sub ValidDocumentValidatesClean()
+        Using form As MainForm = Open("valid.xml", ShelfWithSchema("2001", "2002"))
+            form.View.ValidateXML(False)
+            Assert.Equal(0, form.View.ErrorListBox.Items.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EveryErrorIsListedAndLeadsToItsPlace()
+        Using form As MainForm = Open("invalid.xml", ShelfWithSchema("abc", "1800"))
+            TestUi.AnswerDialog("MessageBoxForm", Sub(f) f.Close())
+            TestUi.Raise(form.View.btnValidate, "Click")
+            Dim box As ListBox = form.View.ErrorListBox
+            Assert.Equal(2, box.Items.Count)
+            Assert.True(form.View.BottomPanel.Height > 0)
+            box.SelectedIndex = 1
+            TestUi.Raise(box, "DoubleClick")
+            Dim text As String = form.View.rchTextBox.Text
+            Dim caret As Integer = form.View.rchTextBox.SelectionStart
+            Dim lineStart As Integer = text.LastIndexOf(vbLf, caret - 1) + 1
+            Assert.Contains("<year>1800</year>", text.Substring(lineStart, text.IndexOf(vbLf, caret) - lineStart))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MalformedDocumentIsReportedAndTheViewStays()
+        Using form As MainForm = Open("broken.xml", "<?xml version=""1.0""?>" & vbLf & "<shelf><book></shelf>")
+            Assert.True(form.View.ErrorListBox.Items.Count > 0)
+            Assert.Contains("<book></shelf>", form.View.rchTextBox.Text)
+            form.View.ValidateXML(False)
+            Assert.Equal(1, form.View.ErrorListBox.Items.Count)
+            Assert.True(form.Visible)
+        End Using
+    End Sub
+
+End Class
