@@ -85,4 +85,44 @@ Public Class DocumentTests
         End Using
     End Sub
 
+    Private Const Shelf As String = "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<shelf>" & vbLf &
+        "  <book><title>A</title><year>2001</year><isbn>1</isbn></book>" & vbLf & "</shelf>" & vbLf
+
+    <Fact>
+    Public Sub AssignXsdFromFilePutsTheSchemaIntoTheDocument()
+        Dim xsd As String = TestFiles.Write("assign.xsd", Schema)
+        Using form As MainForm = Open("assign.xml", Shelf)
+            TestUi.ChooseFile(xsd)
+            TestUi.Raise(form.View.btnAssignFrom, "Click")
+            Dim text As String = form.View.rchTextBox.Text
+            Assert.Contains("<assign.xml>", text)
+            Assert.Contains("<xs:complexType name=""bookType"">", text)
+            Assert.Contains("<title>A</title>", text)
+            Assert.Same(form.View.Tab2, form.View.TabXML.SelectedTab)
+            form.View.ValidateXML(False)
+            Assert.Equal(0, form.View.ErrorListBox.Items.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AssignXsdToXmlAsksTheHostForANewDocument()
+        Using form As MainForm = Open("assignto.xml", Shelf)
+            TestUi.Raise(form.View.btnAssignTo, "Click")
+            Assert.Equal("New1.xml - FenlaRen", form.Text)
+            Assert.Contains("<root", form.View.rchTextBox.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub XmlIsCreatedFromTheSchema()
+        Using form As MainForm = Open("fromxsd.xsd", Schema)
+            TestUi.Raise(form.View.btnOpenTo, "Click")
+            Assert.Matches("^New[0-9]+\.xml - FenlaRen$", form.Text)
+            Dim text As String = form.View.rchTextBox.Text
+            Assert.Contains("<shelf", text)
+            Assert.Contains("<year />", text)
+            Assert.Same(form.View.Tab2, form.View.TabXML.SelectedTab)
+        End Using
+    End Sub
+
 End Class

@@ -66,4 +66,17 @@ Public Module TestUi
         timer.Start()
     End Sub
 
+    ''' <summary>
+    ''' Answers the next open or save file dialog with a path: types it into the dialog's file
+    ''' name box and presses its Open/Save button.
+    ''' </summary>
+    Public Sub ChooseFile(ByVal file As String)
+        AnswerDialog("DialogForm", Sub(f)
+                                       For Each c As Control In f.Controls
+                                           If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = file
+                                       Next
+                                       f.AcceptButton.PerformClick()
+                                   End Sub)
+    End Sub
+
 End Module
