@@ -70,11 +70,13 @@ Public Class MainForm
                 fileName = dlg.FileName
             End Using
         End If
-        If UCase(AppDefaults.ErrorLogPath) = "UTF-16" Then
-            View.rchTextBox.SaveFile(fileName, RichTextBoxStreamType.UnicodePlainText)
-        Else
-            View.rchTextBox.SaveFile(fileName, RichTextBoxStreamType.PlainText)
-        End If
+        Try
+            ' In the encoding the document declares; UTF-8 when it declares none.
+            File.WriteAllText(fileName, View.rchTextBox.Text, System.Text.Encoding.GetEncoding(IIf(AppDefaults.ErrorLogPath = "", "UTF-8", AppDefaults.ErrorLogPath).ToString))
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "File is not saved", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
         View.rchTextBox.Modified = False
         AppDefaults.WordWrap = False
         View.XMLfileName = Dir(fileName)
