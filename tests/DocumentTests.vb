@@ -14,12 +14,7 @@ Public Class DocumentTests
         "</xs:schema>" & vbLf
 
     Private Shared Function Open(ByVal name As String, ByVal content As String) As MainForm
-        AppDefaults.SearchText = TestFiles.Write(name, content)
-        Dim form As New MainForm
-        form.Show()
-        TestUi.Pump()
-        AppDefaults.SearchText = ""
-        Return form
+        Return StartTests.Start(TestFiles.Write(name, content))
     End Function
 
     Private Shared Function NodeTexts(ByVal nodes As TreeNodeCollection) As List(Of String)

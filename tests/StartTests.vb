@@ -2,7 +2,7 @@
 
 Public Class StartTests
 
-    Private Shared Function Start(ByVal commandLine As String) As MainForm
+    Friend Shared Function Start(ByVal commandLine As String) As MainForm
         AppDefaults.SearchText = commandLine
         Dim form As New MainForm
         form.Show()
