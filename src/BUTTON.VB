@@ -325,7 +325,7 @@ Public Class Button
         Me._Rectangles02 = New Rectangle() {New Rectangle(2, 1, 2, 2), New Rectangle(1, 2, 2, 2), New Rectangle(w - 4, 1, 2, 2), New Rectangle(w - 3, 2, 2, 2), _
             New Rectangle(2, h - 3, 2, 2), New Rectangle(1, h - 4, 2, 2), New Rectangle(w - 4, h - 3, 2, 2), New Rectangle(w - 3, h - 4, 2, 2)}
         Dim outline As New Drawing2D.GraphicsPath
-        outline.AddLines(New Point() {New Point(1, 0), New Point(w - 1, 0), New Point(w - 1, 1), New Point(w, 1), New Point(w, h - 1), New Point(w - 1, h - 1), _
+        outline.AddPolygon(New Point() {New Point(1, 0), New Point(w - 1, 0), New Point(w - 1, 1), New Point(w, 1), New Point(w, h - 1), New Point(w - 1, h - 1), _
             New Point(w - 1, h), New Point(1, h), New Point(1, h - 1), New Point(0, h - 1), New Point(0, 1), New Point(1, 1)})
         Me.Region = New Region(outline)
         Me.BackColor = Color.FromKnownColor(KnownColor.Window)

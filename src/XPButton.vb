@@ -340,7 +340,7 @@ Public Class XPButton
         curveButton(10) = New Point(0, 1)
         curveButton(11) = New Point(1, 1)
         Dim somepath As New Drawing2D.GraphicsPath
-        somepath.AddLines(curveButton)
+        somepath.AddPolygon(curveButton)
         ' The twelve points trace the outline with one pixel cut from each corner, so the clip
         ' region makes the corners look rounded. It depends on Width and Height and is rebuilt on
         ' every resize.
