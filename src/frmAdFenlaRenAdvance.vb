@@ -7,10 +7,15 @@ Namespace FenlaRen
     ''' </summary>
     Public Class frmAdFenlaRenAdvance
 
+        Public Sub New()
+            MyBase.New()
+            InitializeComponent()
+        End Sub
+
         ''' <summary>
         ''' Fills the read-only feature list with the whole text at once.
         ''' </summary>
-        Private Sub frmAdFenlaRenAdvance_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Private Sub frmAdFenlaRenAdvance_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
             ' Each ChrW(13) & ChrW(10) pair is a carriage return and line feed, so every feature
             ' starts on its own line. Lines indented by two spaces read as entries under the
             ' toolbar and export topics above them.

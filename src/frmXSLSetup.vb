@@ -20,13 +20,18 @@ Namespace FenlaRen
 
         Private Const XslNamespace As String = "http://www.w3.org/1999/XSL/Transform"
 
+        Public Sub New()
+            MyBase.New()
+            InitializeComponent()
+        End Sub
+
         ''' <summary>
         ''' Each color is parsed in its own Try, so one unparsable value leaves only that swatch
         ''' unchanged. The text box still shows the raw string. Title uses Header/SelectedRow
         ''' colors, odd rows use Cell*, even rows use Editor*, and the table uses Button/Menu
         ''' colors. XSLtext reads the same entries.
         ''' </summary>
-        Private Sub frmXSLSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Private Sub frmXSLSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
             Try
                 Me.pnlTitleFClr.BackColor = GlobFunct.StringToColor(AppDefaults.HeaderForeColor, True)
             Catch ex As Exception
