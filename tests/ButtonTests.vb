@@ -1,0 +1,78 @@
+Public Class ButtonTests
+
+    ''' <summary>
+    ''' Paints the button into a bitmap and reads a pixel on its left edge, where each state draws
+    ''' its own colour.
+    ''' </summary>
+    Private Function EdgeColor(ByVal b As Control) As Integer
+        Using bmp As New Bitmap(b.Width, b.Height), g As Graphics = Graphics.FromImage(bmp)
+            TestUi.Invoke(b, "OnPaint", New PaintEventArgs(g, b.ClientRectangle))
+            Return bmp.GetPixel(2, 12).ToArgb
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Reads the same pixel from the screen: Mono clips the paint to the control's Region.
+    ''' </summary>
+    Private Function ScreenColor(ByVal b As Control) As Integer
+        TestUi.Pump()
+        Using bmp As New Bitmap(1, 1), g As Graphics = Graphics.FromImage(bmp)
+            g.CopyFromScreen(b.PointToScreen(New Point(2, 12)), Point.Empty, New Size(1, 1))
+            Return bmp.GetPixel(0, 0).ToArgb
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Sees the button on screen, shows its tip on hover and hides it on leave, and checks that
+    ''' normal, hovered, pressed and disabled paint differently. tipField names the button's tip window.
+    ''' </summary>
+    Private Sub CheckStatesAndTip(ByVal b As Object, ByVal tipField As String)
+        Dim tip As TipTextMark = TestUi.Field(b, tipField)
+        Dim colours As New HashSet(Of Integer) From {EdgeColor(b)}
+        Assert.Equal(EdgeColor(b), ScreenColor(b))
+        b.ButtonTipText = "Tip"
+        TestUi.Raise(b, "MouseEnter")
+        Assert.True(tip.Visible)
+        Assert.Equal(" Tip  ", tip.Label1.Text)
+        colours.Add(EdgeColor(b))
+        TestUi.Raise(b, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        Assert.False(tip.Visible)
+        colours.Add(EdgeColor(b))
+        TestUi.Raise(b, "MouseLeave")
+        Assert.False(tip.Visible)
+        b.Enabled = False
+        colours.Add(EdgeColor(b))
+        b.Enabled = True
+        Assert.Equal(4, colours.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ButtonPaintsItsStatesShowsItsTipClicksAndDisposes()
+        Dim f As New Form
+        Dim b As New FenlaRen.Button
+        f.Controls.Add(b)
+        b.Size = New Size(90, 24)
+        f.Show()
+        TestUi.Pump()
+        CheckStatesAndTip(b, "_TipShow")
+        Dim clicks As Integer
+        AddHandler b.Click, Sub() clicks += 1
+        b.DialogResult = DialogResult.OK
+        b.PerformClick()
+        Assert.Equal(1, clicks)
+        Assert.Equal(DialogResult.OK, f.DialogResult)
+        f.Dispose()
+        Assert.True(b.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub RegisterFormsXPButtonPaintsItsStatesAndClosesTheForm()
+        Dim f As New frmRegister
+        f.Show()
+        TestUi.Pump()
+        CheckStatesAndTip(f.Button1, "tip")
+        f.Button1.PerformClick()
+        Assert.True(f.IsDisposed)
+    End Sub
+
+End Class
