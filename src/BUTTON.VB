@@ -88,8 +88,8 @@ Public Class Button
         MyBase.OnMouseEnter(e)
         If Me.m_ButtonTipText <> String.Empty Then
             With Me._TipShow
-                .Left = System.Windows.Forms.Cursor.Position.X + Me.Cursor.Size.Width / 3
-                .Top = System.Windows.Forms.Cursor.Position.Y + Me.Cursor.Size.Height / 2
+                .Left = System.Windows.Forms.Cursor.Position.X + SystemInformation.CursorSize.Width / 3
+                .Top = System.Windows.Forms.Cursor.Position.Y + SystemInformation.CursorSize.Height / 2
                 .Label1.Text = " " & Me.m_ButtonTipText & "  "
                 .Show()
                 .Height = .Label1.Font.Height + 3

@@ -82,8 +82,8 @@ Public Class XPButton
             With tip
                 ' The tip is offset from the cursor so it does not sit under it. Example: a 32 by
                 ' 32 cursor adds 11 pixels across and 16 down.
-                .Left = Cursor.Position.X + Cursor.Size.Width / 3
-                .Top = Cursor.Position.Y + Cursor.Size.Height / 2
+                .Left = Cursor.Position.X + SystemInformation.CursorSize.Width / 3
+                .Top = Cursor.Position.Y + SystemInformation.CursorSize.Height / 2
                 .Label1.Text = " " & mButtonTipText & "  "
                 .Show()
                 ' The height follows the label's font plus 3 pixels, and the width copies the

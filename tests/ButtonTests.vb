@@ -34,6 +34,8 @@ Public Class ButtonTests
         TestUi.Raise(b, "MouseEnter")
         Assert.True(tip.Visible)
         Assert.Equal(" Tip  ", tip.Label1.Text)
+        ' Under the pointer the tip would take the hover from the button.
+        Assert.False(tip.Bounds.Contains(Cursor.Position))
         colours.Add(EdgeColor(b))
         TestUi.Raise(b, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
         Assert.False(tip.Visible)
