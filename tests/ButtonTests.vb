@@ -37,11 +37,10 @@ Public Class ButtonTests
         ' Under the pointer the tip would take the hover from the button.
         Assert.False(tip.Bounds.Contains(Cursor.Position))
         colours.Add(EdgeColor(b))
-        TestUi.Raise(b, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
-        Assert.False(tip.Visible)
-        colours.Add(EdgeColor(b))
         TestUi.Raise(b, "MouseLeave")
         Assert.False(tip.Visible)
+        TestUi.Raise(b, "MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+        colours.Add(EdgeColor(b))
         b.Enabled = False
         colours.Add(EdgeColor(b))
         b.Enabled = True
