@@ -5,6 +5,15 @@ Partial Public Class Legend
     Dim SchGifOBJ As ImagingVariables
 
     ''' <summary>
+    ''' The designer code takes the entries' images from SchGifOBJ, so it is made first.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+        SchGifOBJ = New ImagingVariables
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
     ''' Button1's DialogResult is None, so this handler is what closes the form.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

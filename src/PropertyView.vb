@@ -13,10 +13,18 @@ Public Class PropertyView
 	Dim node As Object
 #End Region
 
+	''' <summary>
+	''' helpText is the control beside the grid that shows the messages below.
+	''' </summary>
+	Public Sub New(ByVal helpText As Control)
+		MyBase.New()
+		C = helpText
+	End Sub
+
 	'Handle PropertyGrid selected grid item changed event to display help text
 #Region "Event Handlers"
 
-	Private Sub PropertyView_SelectedGridItemChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.SelectedGridItemChangedEventArgs)
+	Private Sub PropertyView_SelectedGridItemChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.SelectedGridItemChangedEventArgs) Handles Me.SelectedGridItemChanged
 		Try
 			Dim s As String = e.NewSelection.Label
 			If s = "Includes" Or s = "Items" Or s = "UnhandledAttributes" _

@@ -135,7 +135,7 @@ Public Class XmlSchemaObjectAsString
 
     Function Paste(ByVal PasteStr As String, ByVal strtype As String) As Boolean
         Try
-            ' An empty element or empty PasteStr returns False without touching the text.
+            ' A missing object (Length 0) or empty PasteStr returns False without touching the text.
             If Length > 0 And Len(PasteStr) > 0 Then
                 'Ïðîâåðÿåì, ìîæíî ëè ïåðåäàòü äàííûé óçåë ñþäà!
                 '0 - ñîõðàíèòü
@@ -180,12 +180,12 @@ Public Class XmlSchemaObjectAsString
 
 
                 Else
-                    Dim i% = InStrRev(Mid(rtbMain.Text, Start, FirstStringLength), "<")
+                    Dim i% = InStrRev(Mid(rtbMain.Text, Start, FirstStringLength), "/")
                     If i = 0 Then
                         Paste = False
                         Exit Function
                     End If
-                    rtbMain.Text = Mid(rtbMain.Text, 1, Start + i - 1) & ">" & PasteStr & "</" & TagName & ">" & Mid(rtbMain.Text, Start + FirstStringLength)
+                    rtbMain.Text = Mid(rtbMain.Text, 1, Start + i - 2) & ">" & PasteStr & "</" & TagName & ">" & Mid(rtbMain.Text, Start + FirstStringLength)
                 End If
                 Paste = True
             Else
