@@ -33,16 +33,17 @@ Public Class PropertyView
 				' Collection properties cannot be selected; selection returns to the last allowed
 				' item, or to the previous one if none is stored.
 				C.Text = "You do not have an access to the """ & s & """ Property"
+				' Reset so the reselection this triggers keeps the warning instead of clearing it.
+				updating = False
 				Try
 					node.Select()
 				Catch ex As Exception
 					e.OldSelection.Select()
 				End Try
-				' Reset so the reselection this triggers keeps the warning instead of clearing it.
-				updating = False
 			ElseIf s = "Value" And InStr(SelectedObject.GetType.ToString, "XmlSchemaWhiteSpaceFacet") > 0 Then
 				' The 'Value' property of the Whitespace facet is an enumerator so simulate a combo here.
 				SelectedObject.value = IIf(SelectedObject.value = "preserve", "collapse", IIf(SelectedObject.value = "collapse", "replace", "preserve"))
+				OnPropertyValueChanged(New PropertyValueChangedEventArgs(e.NewSelection, Nothing))
 				' Moving selection away lets each click on Value cycle again: preserve, collapse,
 				' replace, preserve.
 				e.OldSelection.Select()

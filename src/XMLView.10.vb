@@ -248,10 +248,8 @@ Partial Public Class XMLView
         If editMode = 1 Then
             Try
                 Dim SchmObj As XmlSchemaObject = tvSchema.SelectedNode.Tag
-                ' SendKeys delivers ENTER to whichever control has focus. It reaches tvSchema only
-                ' because the MouseEnter handler focused it, which does not happen while
-                ' _focusSuppressed is set.
-                SendKeys.Send("{ENTER}")
+                ' Mono's SendKeys sends to the form's ActiveControl, the view itself, not tvSchema.
+                ShowSchemaProperties()
             Catch ex As Exception
             End Try
         End If

@@ -26,11 +26,12 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
-    ''' Shows the script line of the selected node's element below the tree.
+    ''' Shows the script line of the clicked node's element below the tree. The node is taken from
+    ''' the mouse, as the selection changes only after Click.
     ''' </summary>
     Private Sub OnSchemaTreeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.Click
         Try
-            Dim schmItem As XmlSchemaObject = tvSchema.SelectedNode.Tag
+            Dim schmItem As XmlSchemaObject = tvSchema.GetNodeAt(tvSchema.PointToClient(MousePosition)).Tag
             lblSchmLine.Text = "Ln " & schmItem.LineNumber
         Catch ex As Exception
         End Try
@@ -41,7 +42,7 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
-    ''' Enter opens Properties; SchemaPropertiesClick sends it.
+    ''' Enter opens Properties.
     ''' </summary>
     Private Sub OnSchemaTreeKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tvSchema.KeyDown
         If e.KeyCode = Keys.Enter Then ShowSchemaProperties()
