@@ -77,12 +77,15 @@ Partial Public Class XMLView
         Catch ex As Exception
             Exit Sub
         End Try
-        Dim xsos As New XmlSchemaObjectAsString(schmItem, rchTextBox)
-        xsos.Delete()
-        SetSchemaUpdating(True)
-        ValidateXML(False)
-        ValidateXML(False)
-        SetSchemaUpdating(False)
+        Try
+            Dim xsos As New XmlSchemaObjectAsString(schmItem, rchTextBox)
+            xsos.Delete()
+            SetSchemaUpdating(True)
+            ValidateXML(False)
+            ValidateXML(False)
+            SetSchemaUpdating(False)
+        Catch ex As Exception
+        End Try
     End Sub
 
     Private Sub OnSchemaMoveUpClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmMoveUp.Click
