@@ -43,6 +43,7 @@ Public Class PropertyView
 			ElseIf s = "Value" And InStr(SelectedObject.GetType.ToString, "XmlSchemaWhiteSpaceFacet") > 0 Then
 				' The 'Value' property of the Whitespace facet is an enumerator so simulate a combo here.
 				SelectedObject.value = IIf(SelectedObject.value = "preserve", "collapse", IIf(SelectedObject.value = "collapse", "replace", "preserve"))
+				' Reported as a value change, so the form marks the schema changed.
 				OnPropertyValueChanged(New PropertyValueChangedEventArgs(e.NewSelection, Nothing))
 				' Moving selection away lets each click on Value cycle again: preserve, collapse,
 				' replace, preserve.
