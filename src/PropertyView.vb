@@ -13,10 +13,18 @@ Public Class PropertyView
 	Dim node As Object
 #End Region
 
+	''' <summary>
+	''' helpText is the control beside the grid that shows the messages below.
+	''' </summary>
+	Public Sub New(ByVal helpText As Control)
+		MyBase.New()
+		C = helpText
+	End Sub
+
 	'Handle PropertyGrid selected grid item changed event to display help text
 #Region "Event Handlers"
 
-	Private Sub PropertyView_SelectedGridItemChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.SelectedGridItemChangedEventArgs)
+	Private Sub PropertyView_SelectedGridItemChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.SelectedGridItemChangedEventArgs) Handles Me.SelectedGridItemChanged
 		Try
 			Dim s As String = e.NewSelection.Label
 			If s = "Includes" Or s = "Items" Or s = "UnhandledAttributes" _
@@ -25,16 +33,18 @@ Public Class PropertyView
 				' Collection properties cannot be selected; selection returns to the last allowed
 				' item, or to the previous one if none is stored.
 				C.Text = "You do not have an access to the """ & s & """ Property"
+				' Reset so the reselection this triggers keeps the warning instead of clearing it.
+				updating = False
 				Try
 					node.Select()
 				Catch ex As Exception
 					e.OldSelection.Select()
 				End Try
-				' Reset so the reselection this triggers keeps the warning instead of clearing it.
-				updating = False
 			ElseIf s = "Value" And InStr(SelectedObject.GetType.ToString, "XmlSchemaWhiteSpaceFacet") > 0 Then
 				' The 'Value' property of the Whitespace facet is an enumerator so simulate a combo here.
 				SelectedObject.value = IIf(SelectedObject.value = "preserve", "collapse", IIf(SelectedObject.value = "collapse", "replace", "preserve"))
+				' Reported as a value change, so the form marks the schema changed.
+				OnPropertyValueChanged(New PropertyValueChangedEventArgs(e.NewSelection, Nothing))
 				' Moving selection away lets each click on Value cycle again: preserve, collapse,
 				' replace, preserve.
 				e.OldSelection.Select()
