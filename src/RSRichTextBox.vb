@@ -147,6 +147,9 @@ Public Class RSRichTextBox
             Dim nextrecord As Integer
             Dim tempTxt As String
             Dim Section1 As Integer
+            ' Mono's RichTextBox reads no \highlight and does not keep the text through an RTF round
+            ' trip, so there the control's own member takes the colour.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then MyBase.SelectionBackColor = val : Exit Property
             If SelectedText Is Nothing Then
                 Exit Property
             Else
@@ -285,7 +288,7 @@ Public Class RSRichTextBox
                     ' Goes through the shadowed setter above, not the base RichTextBox property.
                     Me.SelectionBackColor = HighlightColor
                 End If
-                searchpos = searchpos + SearchLenght
+                searchpos = onesent + SearchLenght
             Loop Until onesent = -1
 
             Me.ResumeLayout()
