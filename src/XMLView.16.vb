@@ -31,6 +31,14 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
+    ''' Mono's RichTextBox cannot undo a change made through its members (it takes out one
+    ''' character more than was put in), so there such a change ends the undo history.
+    ''' </summary>
+    Private Sub EndMonoUndo()
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then rchTextBox.ClearUndo()
+    End Sub
+
+    ''' <summary>
     ''' A script button's normal and hover images.
     ''' </summary>
     Private Function ScriptButtonImages(ByVal btn As Object) As Byte()()
@@ -69,6 +77,7 @@ Partial Public Class XMLView
     Private Sub CutClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCut.Click, MenuEditCut.Click
         If ScriptButtonOff(sender) Then Exit Sub
         rchTextBox.Cut()
+        EndMonoUndo()
         SetEditButtons()
     End Sub
 
@@ -84,6 +93,7 @@ Partial Public Class XMLView
     Private Sub PasteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPaste.Click, MenuEditPaste.Click
         If ScriptButtonOff(sender) Then Exit Sub
         rchTextBox.Paste(DataFormats.GetFormat(DataFormats.Text))
+        EndMonoUndo()
         SetEditButtons()
     End Sub
 
@@ -180,6 +190,7 @@ Partial Public Class XMLView
             If Not FindInScript() Then Exit Sub
         End If
         rchTextBox.SelectedText = AppDefaults.BackupFolder
+        EndMonoUndo()
     End Sub
 
     Private Sub ReplaceAllInScript()
@@ -234,6 +245,7 @@ Partial Public Class XMLView
         rchTextBox.Select(first, last - first - 1)
         rchTextBox.SelectedText = Join(lines, vbLf)
         rchTextBox.Select(first, Len(Join(lines, vbLf)))
+        EndMonoUndo()
     End Sub
 
     ''' <summary>
@@ -252,7 +264,9 @@ Partial Public Class XMLView
                 Do While openTags.Pop() <> m.Groups(2).Value : Loop
             End If
         Next
-        If openTags.Count > 0 Then rchTextBox.SelectedText = "</" & openTags.Peek & ">"
+        If openTags.Count = 0 Then Exit Sub
+        rchTextBox.SelectedText = "</" & openTags.Peek & ">"
+        EndMonoUndo()
     End Sub
 
     ''' <summary>
