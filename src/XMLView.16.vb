@@ -71,6 +71,8 @@ Partial Public Class XMLView
     Private Sub UndoClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnUndo.Click, MenuEditUndo.Click
         If ScriptButtonOff(sender) Then Exit Sub
         rchTextBox.Undo()
+        ' Mono's box does not repaint what its Undo changed.
+        rchTextBox.Refresh()
         SetEditButtons()
     End Sub
 
@@ -135,6 +137,7 @@ Partial Public Class XMLView
         Dim dlg As New frmFind
         dlg.Text = mode
         dlg.ShowDialog()
+        rchTextBox.Focus()
         If dlg.Result Then
             Select Case AppDefaults.RecentFileCount
                 Case 0 : FindInScript()
@@ -178,7 +181,6 @@ Partial Public Class XMLView
         End If
         rchTextBox.Select(pos, term.Length)
         rchTextBox.ScrollToCaret()
-        rchTextBox.Focus()
         Return True
     End Function
 
