@@ -276,8 +276,9 @@ Partial Public Class XMLView
     ''' character after it.
     ''' </summary>
     Private Sub ScriptKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles rchTextBox.KeyUp
-        Dim before As String = Mid(rchTextBox.Text, 1, rchTextBox.SelectionStart)
-        Dim ch As String = Mid(rchTextBox.Text, rchTextBox.SelectionStart + 1, 1)
+        Dim text As String = rchTextBox.Text
+        Dim before As String = Mid(text, 1, rchTextBox.SelectionStart)
+        Dim ch As String = Mid(text, rchTextBox.SelectionStart + 1, 1)
         lblLineNumber.Text = StringConstants.strLineNumber & " " & (Len(before) - Len(Replace(before, vbLf, "")) + 1)
         lblColNumber.Text = StringConstants.strColNumber & " " & (Len(before) - InStrRev(before, vbLf) + 1)
         lblAscii.Text = StringConstants.strAscii & If(ch = "", "", " " & AscW(ch))
