@@ -4,10 +4,7 @@
 Public Class ScriptTabTests
 
     Private Shared Function Open(ByVal content As String) As MainForm
-        AppDefaults.SearchText = TestFiles.Write("script.xml", content)
-        Dim form As New MainForm
-        form.Show()
-        AppDefaults.SearchText = ""
+        Dim form As MainForm = StartTests.Start(TestFiles.Write("script.xml", content))
         form.View.TabXML.SelectedTab = form.View.Tab2
         form.View.rchTextBox.Select(0, 0)
         AppDefaults.WordWrap = False
