@@ -62,6 +62,7 @@ Public Class MainForm
     ''' Writes the script text to the open file, asking where for a new document.
     ''' </summary>
     Public Sub SaveFile()
+        View.ScriptFromData()
         If fileName = "" Then
             Using dlg As New SaveFileDialog
                 dlg.FileName = View.XMLfileName

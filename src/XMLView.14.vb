@@ -1,0 +1,309 @@
+Namespace FenlaRen
+Partial Public Class XMLView
+    Inherits System.Windows.Forms.UserControl
+
+    ''' <summary>
+    ''' True while the schema tree and its splitter are hidden and the tabs take their room.
+    ''' </summary>
+    Private structureTreeHidden As Boolean
+    ''' <summary>
+    ''' Where in the splitter the mouse took hold of it.
+    ''' </summary>
+    Private splitterGrab As Integer
+    ''' <summary>
+    ''' The values of the row last cut or copied in the Tree tab, and its table's name.
+    ''' </summary>
+    Private treeClipboard() As Object
+    Private treeClipboardTable As String
+
+#Region "Tabs"
+
+    ''' <summary>
+    ''' Remembers the tab for the next file and keeps script, tree and grid in step: entering the
+    ''' Script tab writes the data's edits into it, leaving it after the text changed reads the text
+    ''' into the tree and grid, and entering the Tree tab after grid edits builds the tree anew.
+    ''' </summary>
+    Private Sub TabXMLSelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabXML.SelectedIndexChanged
+        lstbxHints.Visible = False
+        If TabXML.SelectedTab Is Nothing Then Exit Sub
+        AppDefaults.DefaultTabName = TabXML.SelectedTab.Name
+        If TabXML.SelectedTab Is Tab2 Then
+            ScriptFromData()
+        ElseIf editMode = 0 And rchTextBox.Modified Then
+            EventHangerOFF(True)
+            PopulateTabs(rchTextBox.Text, 0, StringConstants.strFileExtn2)
+            EventHangerOFF(False)
+        ElseIf TabXML.SelectedTab Is Tab3 AndAlso ds IsNot Nothing AndAlso XMLTrVw.DataSet Is ds AndAlso ds.HasChanges Then
+            XMLTrVw.DataSet = ds
+            XMLTrVw.Modified = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the data back into the script when the tree or the grid changed it since the script
+    ''' was last read or written: the prolog kept in TopStringsEdit, then the DataSet's XML, through
+    ''' a temporary file that ReWriteXMLScript shows.
+    ''' </summary>
+    Friend Sub ScriptFromData()
+        If editMode <> 0 OrElse ds Is Nothing OrElse XMLTrVw.DataSet IsNot ds Then Exit Sub
+        If Not XMLTrVw.Modified And Not ds.HasChanges Then Exit Sub
+        Dim text As New System.IO.StringWriter
+        Dim prolog(,) As String = XMLTrVw.TopStringsEdit
+        For i As Integer = 0 To UBound(prolog, 1)
+            Select Case prolog(i, 0)
+                Case "XmlDeclaration", "ProcessingInstruction"
+                    text.WriteLine("<?" & prolog(i, 1) & " " & prolog(i, 2) & "?>")
+                Case "Comment"
+                    text.WriteLine("<!--" & prolog(i, 2) & "-->")
+                Case "DocumentType"
+                    text.WriteLine("<!DOCTYPE " & Trim(prolog(i, 1) & " " & prolog(i, 3)) & IIf(prolog(i, 2) <> "", " [" & prolog(i, 2) & "]", "") & ">")
+            End Select
+        Next
+        ds.WriteXml(text, XmlWriteMode.IgnoreSchema)
+        Dim tempFile As String = AppDefaults.UserDataFolder & "TempTree.xml"
+        ' Written the way ReWriteXMLScript reads it: Unicode for a UTF-16 document.
+        System.IO.File.WriteAllText(tempFile, text.ToString, IIf(isLoading, System.Text.Encoding.Unicode, System.Text.Encoding.Default))
+        EventHangerOFF(True)
+        ReWriteXMLScript(tempFile)
+        EventHangerOFF(False)
+        ds.AcceptChanges()
+        XMLTrVw.Modified = False
+        AppDefaults.WordWrap = True
+    End Sub
+
+    ''' <summary>
+    ''' Fits the script below the Script tab's button row and above its status bar, and the data
+    ''' tree below the Tree tab's buttons.
+    ''' </summary>
+    Private Sub LayoutTabContents(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tab2.Resize, Panel1.Resize
+        rchTextBox.SetBounds(0, btnCut.Height, Tab2.ClientSize.Width, Math.Max(Tab2.ClientSize.Height - btnCut.Height - pnlTabXML.Height, 0))
+        If XMLTrVw IsNot Nothing Then XMLTrVw.cSize = Panel1.Size
+    End Sub
+
+#End Region
+
+#Region "Splitter and schema tree"
+
+    Private Sub SplitterGrabbed(ByVal sender As Object, ByVal e As MouseEventArgs) Handles spltrCenter.MouseDown
+        splitterGrab = e.X
+    End Sub
+
+    ''' <summary>
+    ''' While the left button is held the splitter follows the mouse; the tree keeps at least the
+    ''' hide button's width and the splitter stays inside the view.
+    ''' </summary>
+    Private Sub SplitterDragged(ByVal sender As Object, ByVal e As MouseEventArgs) Handles spltrCenter.MouseMove
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        pnlLWidth = Math.Min(Math.Max(spltrCenter.Left + e.X - splitterGrab, btnHideStructureTree.Width), TopPanel.ClientSize.Width - spltrCenter.Width)
+        LayoutPanes(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub SplitterReleased(ByVal sender As Object, ByVal e As MouseEventArgs) Handles spltrCenter.MouseUp
+        SaveWidthSetting(sender, e)
+    End Sub
+
+    Private Sub HideStructureTreeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.Click
+        structureTreeHidden = Not structureTreeHidden
+        tvSchema.Visible = Not structureTreeHidden
+        spltrCenter.Visible = Not structureTreeHidden
+        BtnTips.SetToolTip(btnHideStructureTree, IIf(structureTreeHidden, "Show", "Hide") & " XML Schema Structure Tree")
+        btnHideStructureTree.Image = _imageResources.StringImage(IIf(structureTreeHidden, _imageResources.gifArwRight, _imageResources.gifCloseTree))
+        LayoutPanes(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub HideStructureTreeHoverEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.MouseEnter
+        btnHideStructureTree.Image = _imageResources.StringImage(IIf(structureTreeHidden, _imageResources.gifArwRight, _imageResources.gifCloseTree1))
+    End Sub
+
+    Private Sub HideStructureTreeHoverLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHideStructureTree.MouseLeave
+        btnHideStructureTree.Image = _imageResources.StringImage(IIf(structureTreeHidden, _imageResources.gifArwRight, _imageResources.gifCloseTree))
+    End Sub
+
+#End Region
+
+#Region "Tree tab buttons"
+
+    ''' <summary>
+    ''' The data row of the selected row node, or Nothing.
+    ''' </summary>
+    Private Function SelectedTreeRow() As DataRow
+        Dim n As TreeNode = XMLTrVw.DBtrVw.SelectedNode
+        If n Is Nothing OrElse n.Level <> 1 Then Return Nothing
+        Return XMLTrVw.NodeRow(n)
+    End Function
+
+    ''' <summary>
+    ''' The table node a copied row can be pasted under: that of the selected table or row node
+    ''' when it is the copied row's table.
+    ''' </summary>
+    Private Function TreePasteTable() As TreeNode
+        Dim n As TreeNode = XMLTrVw.DBtrVw.SelectedNode
+        If treeClipboard Is Nothing OrElse n Is Nothing OrElse n.Level > 1 Then Return Nothing
+        If n.Level = 1 Then n = n.Parent
+        If n.Text <> treeClipboardTable Then Return Nothing
+        Return n
+    End Function
+
+    ''' <summary>
+    ''' A tree button's image: disabled (gifX0) while it has nothing to act on, else normal (gifX),
+    ''' or hover (gifX1) under the mouse.
+    ''' </summary>
+    Private Sub TreeButtonImage(ByVal button As PictureBox, ByVal hover As Boolean)
+        Dim i As ImagingVariables = _imageResources
+        Dim images() As Object
+        Dim enabled As Boolean = CStr(button.Tag) = "1"
+        If button Is btnTreeCut Then
+            images = New Object() {i.gifCut0, i.gifCut, i.gifCut1}
+            enabled = SelectedTreeRow() IsNot Nothing
+        ElseIf button Is btnTreeCopy Then
+            images = New Object() {i.gifCopy0, i.gifCopy, i.gifCopy1}
+            enabled = SelectedTreeRow() IsNot Nothing
+        ElseIf button Is btnTreePaste Then
+            images = New Object() {i.gifPaste0, i.gifPaste, i.gifPaste1}
+            enabled = TreePasteTable() IsNot Nothing
+        ElseIf button Is btnTreeEdit Then
+            images = New Object() {i.TreeEdit, i.TreeEdit, i.TreeEdit1}
+            enabled = True
+        ElseIf button Is btnTreeFind Then
+            images = New Object() {i.gifFind0, i.gifFind, i.gifFind1}
+        ElseIf button Is btnTreeReplace Then
+            images = New Object() {i.gifReplace0, i.gifReplace, i.gifReplace1}
+        Else
+            images = New Object() {i.gifFont0, i.gifFont, i.gifFont1}
+        End If
+        button.Image = i.StringImage(images(IIf(enabled, IIf(hover, 2, 1), 0)))
+    End Sub
+
+    Private Sub TreeButtonHoverEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeCut.MouseEnter, _
+            btnTreeCopy.MouseEnter, btnTreePaste.MouseEnter, btnTreeEdit.MouseEnter, btnTreeFind.MouseEnter, btnTreeReplace.MouseEnter, btnTreeFont.MouseEnter
+        TreeButtonImage(sender, True)
+    End Sub
+
+    Private Sub TreeButtonHoverLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeCut.MouseLeave, _
+            btnTreeCopy.MouseLeave, btnTreePaste.MouseLeave, btnTreeEdit.MouseLeave, btnTreeFind.MouseLeave, btnTreeReplace.MouseLeave, btnTreeFont.MouseLeave
+        TreeButtonImage(sender, False)
+    End Sub
+
+    ''' <summary>
+    ''' Copy keeps the selected row's values for Paste (columns that number themselves get new
+    ''' values there); Cut also takes the row out of the data.
+    ''' </summary>
+    Private Sub TreeCopyClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeCopy.Click, btnTreeCut.Click
+        Dim row As DataRow = SelectedTreeRow()
+        If row Is Nothing Then Exit Sub
+        treeClipboard = row.ItemArray
+        For Each c As DataColumn In row.Table.Columns
+            If c.AutoIncrement Then treeClipboard(c.Ordinal) = Nothing
+        Next
+        treeClipboardTable = row.Table.TableName
+        If sender Is btnTreeCut Then
+            Dim n As TreeNode = XMLTrVw.DBtrVw.SelectedNode
+            row.Table.Rows.Remove(row)
+            TreeRowsChanged(n.Parent.Index, n.Index)
+        End If
+        TreeButtonImage(btnTreePaste, False)
+    End Sub
+
+    ''' <summary>
+    ''' Puts a copy of the kept row after the selected row, or last when its table node is
+    ''' selected.
+    ''' </summary>
+    Private Sub TreePasteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreePaste.Click
+        Dim tableNode As TreeNode = TreePasteTable()
+        If tableNode Is Nothing Then Exit Sub
+        Dim t As DataTable = XMLTrVw.DataSet.Tables(treeClipboardTable)
+        Dim position As Integer = t.Rows.Count
+        If XMLTrVw.DBtrVw.SelectedNode IsNot tableNode Then position = XMLTrVw.DBtrVw.SelectedNode.Index + 1
+        Try
+            Dim row As DataRow = t.NewRow
+            row.ItemArray = treeClipboard
+            t.Rows.InsertAt(row, position)
+        Catch ex As Exception
+            BottomPanelActivate(ex.Message, 0, 0)
+            Exit Sub
+        End Try
+        TreeRowsChanged(tableNode.Index, position)
+    End Sub
+
+    ''' <summary>
+    ''' Builds the tree anew after rows came or went, counts the rows again and selects the row
+    ''' node at the given place, or the table node when the table has no row there.
+    ''' </summary>
+    Private Sub TreeRowsChanged(ByVal table As Integer, ByVal row As Integer)
+        XMLTrVw.DataSet = XMLTrVw.DataSet
+        XMLTrVw.Modified = True
+        lblRowsCount.Text = StringConstants.strRowsCount3 & XMLTrVw.DataSetRecordsCount(XMLTrVw.DataSet)
+        XMLTrVw.lblRows.Text = lblRowsCount.Text
+        Dim tableNode As TreeNode = XMLTrVw.DBtrVw.Nodes(table)
+        XMLTrVw.DBtrVw.SelectedNode = If(row < tableNode.Nodes.Count, tableNode.Nodes(row), tableNode)
+    End Sub
+
+    Private Sub TreeEditClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeEdit.Click
+        If XMLTrVw.DBtrVw.SelectedNode Is Nothing Then Exit Sub
+        XMLTrVw.DBtrVw.Focus()
+        XMLTrVw.DBtrVw.SelectedNode.BeginEdit()
+    End Sub
+
+    Private Sub TreeFindClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeFind.Click, btnTreeReplace.Click
+        If CStr(sender.Tag) <> "1" Then Exit Sub
+        TreeFind(IIf(sender Is btnTreeFind, "Find", "Replace"))
+    End Sub
+
+    ''' <summary>
+    ''' Asks frmFind for the text, then as its RecentFileCount says: 0 selects the next node whose
+    ''' text holds it (upwards when AutoSave), 1 first replaces it in the selected field, 2 replaces
+    ''' it in every field. ShowStatusBar is match case.
+    ''' </summary>
+    Private Sub TreeFind(ByVal mode As String)
+        Dim dialog As New frmFind
+        dialog.Text = mode
+        dialog.ShowDialog()
+        If Not dialog.Result Then Exit Sub
+        Dim findText As String = AppDefaults.ExportFolder
+        Dim compare As CompareMethod = IIf(AppDefaults.ShowStatusBar, CompareMethod.Binary, CompareMethod.Text)
+        Dim nodes As New ArrayList
+        ListTreeNodes(XMLTrVw.DBtrVw.Nodes, nodes)
+        Dim selected As TreeNode = XMLTrVw.DBtrVw.SelectedNode
+        For Each n As TreeNode In nodes
+            If (AppDefaults.RecentFileCount = 2 Or (AppDefaults.RecentFileCount = 1 And n Is selected)) _
+                    AndAlso InStr(n.Text, findText, compare) > 0 Then
+                XMLTrVw.SetField(n, Replace(n.Text, findText, AppDefaults.BackupFolder, 1, -1, compare))
+            End If
+        Next
+        If AppDefaults.RecentFileCount = 2 Then Exit Sub
+        Dim stepBy As Integer = IIf(AppDefaults.AutoSave, -1, 1)
+        Dim i As Integer = nodes.IndexOf(selected)
+        If i < 0 And AppDefaults.AutoSave Then i = nodes.Count
+        For i = i + stepBy To IIf(AppDefaults.AutoSave, 0, nodes.Count - 1) Step stepBy
+            If InStr(nodes(i).Text, findText, compare) > 0 Then
+                XMLTrVw.DBtrVw.SelectedNode = nodes(i)
+                Exit Sub
+            End If
+        Next
+        MessageBox.Show("Cannot find """ & findText & """.", mode, MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    Private Sub ListTreeNodes(ByVal nodes As TreeNodeCollection, ByVal list As ArrayList)
+        For Each n As TreeNode In nodes
+            list.Add(n)
+            ListTreeNodes(n.Nodes, list)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The tree's font, kept in the GridFont settings that PopulateTabs gives the tree.
+    ''' </summary>
+    Private Sub TreeFontClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeFont.Click
+        If CStr(btnTreeFont.Tag) <> "1" Then Exit Sub
+        dialogFont1.Font = XMLTrVw.DBtrVw.Font
+        If dialogFont1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        XMLTrVw.DBtrVw.Font = dialogFont1.Font
+        AppDefaults.GridFontFamily = dialogFont1.Font.Name
+        AppDefaults.GridFontStyle = dialogFont1.Font.Style.ToString
+        AppDefaults.GridFontSize = CStr(CInt(dialogFont1.Font.Size))
+    End Sub
+
+#End Region
+
+End Class
+End Namespace
