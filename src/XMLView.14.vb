@@ -46,6 +46,8 @@ Partial Public Class XMLView
     ''' </summary>
     Friend Sub ScriptFromData()
         If editMode <> 0 OrElse ds Is Nothing OrElse XMLTrVw.DataSet IsNot ds Then Exit Sub
+        ' A grid row still in edit holds its new values apart until the edit ends.
+        If DGXML.DataSource IsNot Nothing Then DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember).EndCurrentEdit()
         If Not XMLTrVw.Modified And Not ds.HasChanges Then Exit Sub
         Dim text As New System.IO.StringWriter
         Dim prolog(,) As String = XMLTrVw.TopStringsEdit
