@@ -32,24 +32,30 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Lays the panes out from pnlLWidth: the toolbar row and the schema tree on the left, the
-    ''' splitter, and the tabs taking the rest, or all of the width while the tree is hidden.
+    ''' splitter, and the tabs taking the rest; while the tree is hidden the tabs take all below
+    ''' the toolbar row.
     ''' </summary>
     Private Sub LayoutPanes(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         If TopPanel Is Nothing Then Exit Sub
         ' A plain-text file leaves the tree pane 1 pixel wide; an XML or XSD file gets the saved
         ' width back.
         If pnlLWidth = 1 And editMode <> 2 Then pnlLWidth = CInt(GetSetting("XMLView", "Positions", "pnlLWidth", "300"))
-        Dim treeWidth As Integer = IIf(structureTreeHidden, 0, pnlLWidth)
         TopPanel.Height = ClientSize.Height - BottomPanel.Height
         Dim w As Integer = TopPanel.ClientSize.Width
         Dim h As Integer = TopPanel.ClientSize.Height
         Dim treeTop As Integer = NewXmlButton.Height + 1
-        pnlSchemaStat.SetBounds(0, h - pnlSchemaStat.Height, treeWidth, pnlSchemaStat.Height)
-        tvSchema.SetBounds(0, treeTop, treeWidth, h - treeTop - pnlSchemaStat.Height)
+        pnlSchemaStat.SetBounds(0, h - pnlSchemaStat.Height, pnlLWidth, pnlSchemaStat.Height)
+        tvSchema.SetBounds(0, treeTop, pnlLWidth, h - treeTop - pnlSchemaStat.Height)
         HidetvSchema.Bounds = tvSchema.Bounds
-        spltrCenter.SetBounds(treeWidth, 0, spltrCenter.Width, h)
-        btnHideStructureTree.Location = New Point(Math.Max(treeWidth - btnHideStructureTree.Width \ 2, 0), 0)
-        TabXML.Width = Math.Max(w - treeWidth - IIf(structureTreeHidden, 0, spltrCenter.Width), 0)
+        spltrCenter.SetBounds(pnlLWidth, 0, spltrCenter.Width, h)
+        btnHideStructureTree.Location = New Point(pnlLWidth - btnHideStructureTree.Width \ 2, 0)
+        If structureTreeHidden Then
+            TabXML.Dock = DockStyle.None
+            TabXML.SetBounds(0, treeTop, w, Math.Max(h - treeTop, 0))
+        Else
+            TabXML.Dock = DockStyle.Right
+            TabXML.Width = Math.Max(w - pnlLWidth - spltrCenter.Width, 0)
+        End If
         btnHideStructureTree.BringToFront()
     End Sub
 

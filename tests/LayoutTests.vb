@@ -72,6 +72,7 @@ Public Class LayoutTests
             Assert.False(view.tvSchema.Visible)
             Assert.False(view.spltrCenter.Visible)
             Assert.Equal(view.TopPanel.ClientSize.Width, view.TabXML.Width)
+            Assert.Equal(view.NewXmlButton.Bottom + 1, view.TabXML.Top)
             Assert.Equal("Show XML Schema Structure Tree", view.BtnTips.GetToolTip(view.btnHideStructureTree))
             TestUi.Raise(view.btnHideStructureTree, "Click")
             Assert.True(view.tvSchema.Visible)
