@@ -56,6 +56,11 @@ Partial Public Class XMLView
             TabXML.Dock = DockStyle.Right
             TabXML.Width = Math.Max(w - pnlLWidth - spltrCenter.Width, 0)
         End If
+        ' Only the selected page shows: PopulateTabs makes the View page visible whichever tab it
+        ' selected.
+        For Each page As Control In TabXML.TabPages
+            page.Visible = page Is TabXML.SelectedTab
+        Next
         btnHideStructureTree.BringToFront()
     End Sub
 

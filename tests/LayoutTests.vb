@@ -36,6 +36,8 @@ Public Class LayoutTests
             view.TabXML.SelectedTab = view.Tab4
             Assert.Equal("Bea", CType(view.DGXML.DataSource, DataSet).Tables("author").Rows(0)("name"))
             Assert.Equal("Bea", view.XMLTrVw.DBtrVw.Nodes(1).Nodes(0).Nodes(0).Text)
+            ' The re-read leaves only the selected page showing.
+            Assert.False(CType(view.Tab1, Control).Visible)
         End Using
         AppDefaults.DefaultTabName = "Tab1"
     End Sub
