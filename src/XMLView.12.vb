@@ -32,10 +32,14 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Lays the panes out from pnlLWidth: the toolbar row and the schema tree on the left, the
-    ''' splitter, and the tabs taking the rest.
+    ''' splitter, and the tabs taking the rest; while the tree is hidden the tabs take all below
+    ''' the toolbar row.
     ''' </summary>
     Private Sub LayoutPanes(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         If TopPanel Is Nothing Then Exit Sub
+        ' A plain-text file leaves the tree pane 1 pixel wide; an XML or XSD file gets the saved
+        ' width back.
+        If pnlLWidth = 1 And editMode <> 2 Then pnlLWidth = CInt(GetSetting("XMLView", "Positions", "pnlLWidth", "300"))
         TopPanel.Height = ClientSize.Height - BottomPanel.Height
         Dim w As Integer = TopPanel.ClientSize.Width
         Dim h As Integer = TopPanel.ClientSize.Height
@@ -45,7 +49,18 @@ Partial Public Class XMLView
         HidetvSchema.Bounds = tvSchema.Bounds
         spltrCenter.SetBounds(pnlLWidth, 0, spltrCenter.Width, h)
         btnHideStructureTree.Location = New Point(pnlLWidth - btnHideStructureTree.Width \ 2, 0)
-        TabXML.Width = Math.Max(w - pnlLWidth - spltrCenter.Width, 0)
+        If structureTreeHidden Then
+            TabXML.Dock = DockStyle.None
+            TabXML.SetBounds(0, treeTop, w, Math.Max(h - treeTop, 0))
+        Else
+            TabXML.Dock = DockStyle.Right
+            TabXML.Width = Math.Max(w - pnlLWidth - spltrCenter.Width, 0)
+        End If
+        ' Only the selected page shows: PopulateTabs makes the View page visible whichever tab it
+        ' selected.
+        For Each page As Control In TabXML.TabPages
+            page.Visible = page Is TabXML.SelectedTab
+        Next
         btnHideStructureTree.BringToFront()
     End Sub
 
