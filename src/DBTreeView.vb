@@ -117,8 +117,12 @@ Partial Public Class DBTreeView
         If e.Label IsNot Nothing Then e.CancelEdit = Not SetField(e.Node, e.Label)
     End Sub
 
+    ''' <summary>
+    ''' The rows of all tables; 0 with no data, as for a schema.
+    ''' </summary>
     Public Function DataSetRecordsCount(ByVal ds As DataSet) As Integer
         Dim count As Integer = 0
+        If ds Is Nothing Then Return 0
         For Each t As DataTable In ds.Tables
             count += t.Rows.Count
         Next
