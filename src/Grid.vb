@@ -71,6 +71,32 @@ Public Class Grid
         End Set
     End Property
 
+    ''' <summary>
+    ''' Lays out the table as the grid shows it: row 0 of Cells holds the header places, rows 1 to
+    ''' Rows the records, each column as wide as the grid shows it.
+    ''' </summary>
+    Public Sub New(ByVal grd As DataGrid, ByVal tab As DataTable, ByVal blackWhite As Boolean)
+        Me.BlackWhite = blackWhite
+        Font = grd.Font
+        HeaderFont = grd.HeaderFont
+        GetGridStyle(grd, tab)
+        Dim style As DataGridTableStyle = grd.TableStyles(tab.TableName)
+        m_Rows = tab.Rows.Count
+        m_Columns = style.GridColumnStyles.Count
+        ReDim Cells(m_Rows, m_Columns)
+        ReDim Headers(m_Columns)
+        Dim x As Single = 0
+        For c As Integer = 0 To m_Columns - 1
+            Dim col As DataGridTextBoxColumn = style.GridColumnStyles(c)
+            For r As Integer = 0 To m_Rows
+                Cells(r, c) = New Cell(r, c, Font, col.Alignment, New RectangleF(x, r * col.TextBox.Height, col.TextBox.Width, col.TextBox.Height), IIf(r = 0, "", tab.Rows(r - 1)(col.MappingName).ToString))
+            Next
+            x += col.TextBox.Width
+        Next
+        GetGridHeaders(grd, tab)
+        GetDefaults(grd)
+    End Sub
+
     Private Sub GetGridStyle(ByVal grd As DataGrid, ByVal tab As DataTable)
         'Formats grid
         Dim tbl As New DataGridTableStyle
@@ -196,11 +222,8 @@ Public Class Header
     Inherits Cell
     Private m_HeaderColumnNumber As Integer
     Public Sub New(ByVal column As Integer, ByVal headerFont As Font, ByVal align As HorizontalAlignment, ByVal bounds As RectangleF, ByVal caption As String)
+        MyBase.New(0, column, headerFont, align, bounds, caption)
         m_HeaderColumnNumber = column
-        Font = headerFont
-        Alignment = align
-        RectLocation = bounds
-        Text = caption
     End Sub
     ''' <summary>
     ''' A header reports its own column number field instead of the base cell's.
@@ -214,6 +237,15 @@ End Class
 Public Class Cell
     Private m_Location As RectangleF, m_Height, m_Width, m_X, m_Y As Single, m_Font As Font, m_Alignment As HorizontalAlignment
     Private m_ColumnNumber, m_RowNumber As Integer
+
+    Public Sub New(ByVal row As Integer, ByVal column As Integer, ByVal cellFont As Font, ByVal align As HorizontalAlignment, ByVal bounds As RectangleF, ByVal cellText As String)
+        m_RowNumber = row
+        m_ColumnNumber = column
+        Font = cellFont
+        Alignment = align
+        RectLocation = bounds
+        Text = cellText
+    End Sub
 
     Public Property Text As String
     Public Property Font() As Font

@@ -120,12 +120,25 @@ Public Class RSRichTextBox
         Marshal.StructureToPtr(fmtRange, lParam, False)
         ' fire the message, store the index of the next char to print in 
         ' result
-        result = SendMessage(Me.Handle, EM_FORMATRANGE, wParam, lParam)
+        Try
+            result = SendMessage(Me.Handle, EM_FORMATRANGE, wParam, lParam)
+        Catch ex As Exception
+            ' There is no USER32 (Mono): the page is laid out below with the managed members.
+            result = New IntPtr(-1)
+        End Try
         ' free the memory allocated for the structure
         Marshal.FreeCoTaskMem(lParam)
         ' free the device context
         e.Graphics.ReleaseHdc(hdc)
-        Return result.ToInt32
+        If result.ToInt32 >= 0 Then Return result.ToInt32
+        ' Draws the whole lines from charFrom that fit inside the margins and returns the index of
+        ' the first character left over.
+        Dim fitted, lines As Integer
+        Dim format As New StringFormat(StringFormatFlags.LineLimit)
+        Dim pageText As String = Mid(Text, charFrom + 1, charTo - charFrom)
+        e.Graphics.MeasureString(pageText, Font, e.MarginBounds.Size, format, fitted, lines)
+        e.Graphics.DrawString(Mid(pageText, 1, fitted), Font, New SolidBrush(ForeColor), e.MarginBounds, format)
+        Return charFrom + fitted
     End Function
 
 #End Region

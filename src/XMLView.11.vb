@@ -274,16 +274,16 @@ Partial Public Class XMLView
                 ' changed.
                 newText = Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), AppDefaults.ErrorLogPath, XMLfileName2.newEncoding) + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
                 rchTextBox.Text = newText
-                ' The byte order mark is added only for the UTF-8 save and is cut from the box
+                ' The byte order mark is added only for the UTF-16 save and is cut from the box
                 ' text again afterwards.
-                If Not isLoading And XMLfileName2.newEncoding = "UTF-8" Then
+                If Not isLoading And XMLfileName2.newEncoding = "UTF-16" Then
                     rchTextBox.Text = AppDefaults.ByteOrderMark & rchTextBox.Text
                     rchTextBox.SaveFile(tempText, RichTextBoxStreamType.UnicodePlainText)
-                    rchTextBox.Text = Mid(rchTextBox.Text, 20)
+                    rchTextBox.Text = Mid(rchTextBox.Text, 2)
                 Else
                     rchTextBox.SaveFile(tempText, RichTextBoxStreamType.PlainText)
                 End If
-                PopulateTabs(tempText & "0123", 0, "")
+                PopulateTabs(tempText, 0, "")
                 AppDefaults.WordWrap = False
             End If
         Catch ex As Exception

@@ -286,7 +286,7 @@ Partial Public Class XMLView
         '
         'Tab4
         '
-        Me.Tab4.Controls.AddRange(New System.Windows.Forms.Control() {Me.DGXML, Me.DGXM_})
+        Me.Tab4.Controls.AddRange(New System.Windows.Forms.Control() {Me.pcbToolBar, Me.pnlToolBar, Me.DGXML, Me.DGXM_})
         Me.Tab4.Location = New System.Drawing.Point(4, 22)
         Me.Tab4.Name = "Tab4"
         Me.Tab4.Size = New System.Drawing.Size(304, 314)
@@ -301,6 +301,7 @@ Partial Public Class XMLView
         Me.pnlToolBar.Size = New System.Drawing.Size(236, 36)
         Me.pnlToolBar.Name = "pnlToolBar"
         Me.pnlToolBar.Visible = False
+        Me.pnlToolBar.Controls.AddRange(New System.Windows.Forms.Control() {Me.pcbClose, Me.btnNewTbl, Me.btnTblDesign, Me.btnPrintGrid, Me.btnFilter, Me.btnFontGrid, Me.btnConvert, Me.btnDropdn, Me.btnRship, Me.btnBetterView})
         '
         'pcbToolBar
         '
@@ -314,7 +315,7 @@ Partial Public Class XMLView
         'pcbClose
         '
         Me.pcbClose.Location = New System.Drawing.Point(43, 0)
-        Me.pcbToolBar.BackColor = System.Drawing.Color.SlateBlue
+        Me.pcbClose.BackColor = System.Drawing.Color.SlateBlue
         Me.pcbClose.Name = "pcbClose"
         Me.pcbClose.Size = New System.Drawing.Size(74, 8)
         Me.pcbClose.TabIndex = 5
@@ -995,6 +996,8 @@ Partial Public Class XMLView
         Me.MenuGridRelations.Image = EmbeddedImages.StringImage(EmbeddedImages.gifRship)
         Me.MenuBetterView.Text = "Better Grid View"
         Me.MenuBetterView.Image = EmbeddedImages.StringImage(EmbeddedImages.gifEye)
+        Me.DGXML.ContextMenuStrip = New System.Windows.Forms.ContextMenuStrip
+        Me.DGXML.ContextMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuGridAdd, Me.MenuGridDesign, Me.MenuGridDelete, Me.MenuGridSeparatorOne, Me.MenuGridPrint, Me.MenuGridFilter, Me.MenuGridFont, Me.MenuGridSeparatorTwo, Me.MenuGridConvert, Me.MenuGridSeparatorThree, Me.MenuGridRelations, Me.MenuBetterView})
         ' 
         ' menuTool
         '

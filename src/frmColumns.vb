@@ -7,6 +7,15 @@ Namespace FenlaRen
         Public Result As Boolean
 
         ''' <summary>
+        ''' The mapping type list holds the names of System.Data.MappingType.
+        ''' </summary>
+        Public Sub New()
+            MyBase.New()
+            InitializeComponent()
+            ComboBox1.Items.AddRange([Enum].GetNames(GetType(MappingType)))
+        End Sub
+
+        ''' <summary>
         ''' Enter confirms and Escape cancels, the same way in all three input fields.
         ''' </summary>
         Private Sub TextBox1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown

@@ -54,6 +54,15 @@ Namespace FenlaRen
 			ComboBox1.Text = CStr(ComboBox1.Items.Item(0))
 		End Sub
 
+		''' <summary>
+		''' Takes the chosen or typed encoding and closes with Result True.
+		''' </summary>
+		Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+			newEncoding = ComboBox1.Text
+			Result = True
+			Me.Close()
+		End Sub
+
 		Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 			Me.Close()
 		End Sub
