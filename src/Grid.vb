@@ -89,7 +89,7 @@ Public Class Grid
         For c As Integer = 0 To m_Columns - 1
             Dim col As DataGridTextBoxColumn = style.GridColumnStyles(c)
             For r As Integer = 0 To m_Rows
-                Cells(r, c) = New Cell(r, c, Font, col.Alignment, New RectangleF(x, r * col.TextBox.Height, col.TextBox.Width, col.TextBox.Height), IIf(r = 0, "", tab.Rows(r - 1)(col.MappingName).ToString))
+                Cells(r, c) = New Cell(r, c, Font, col.Alignment, New RectangleF(x, r * col.TextBox.Height, col.TextBox.Width, col.TextBox.Height), If(r = 0, "", tab.Rows(r - 1)(col.MappingName).ToString))
             Next
             x += col.TextBox.Width
         Next

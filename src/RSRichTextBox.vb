@@ -123,14 +123,13 @@ Public Class RSRichTextBox
         Try
             result = SendMessage(Me.Handle, EM_FORMATRANGE, wParam, lParam)
         Catch ex As Exception
-            ' There is no USER32 (Mono): the page is laid out below with the managed members.
-            result = New IntPtr(-1)
         End Try
         ' free the memory allocated for the structure
         Marshal.FreeCoTaskMem(lParam)
         ' free the device context
         e.Graphics.ReleaseHdc(hdc)
-        If result.ToInt32 >= 0 Then Return result.ToInt32
+        If result.ToInt32 > charFrom Then Return result.ToInt32
+        ' Without USER32 (Mono answers 0 or throws) the page is laid out with the managed members.
         ' Draws the whole lines from charFrom that fit inside the margins and returns the index of
         ' the first character left over.
         Dim fitted, lines As Integer
