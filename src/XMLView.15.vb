@@ -158,12 +158,14 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
-    ''' Removes the grid's current table, with its relations, after the user agrees.
+    ''' Removes the grid's current table, with its relations, after the user agrees; the grid goes
+    ''' back to where the table was opened from.
     ''' </summary>
     Private Sub DeleteTableClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuGridDelete.Click
         Dim tbl As DataTable = CurrentTable()
         If tbl Is Nothing Then Exit Sub
         If MessageBox.Show("Delete table '" & tbl.TableName & "'?", "Delete Table", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Exit Sub
+        DGXML.NavigateBack()
         For i As Integer = ds.Relations.Count - 1 To 0 Step -1
             Dim rel As DataRelation = ds.Relations(i)
             If rel.ParentTable Is tbl Or rel.ChildTable Is tbl Then
@@ -173,7 +175,7 @@ Partial Public Class XMLView
             End If
         Next
         ds.Tables.Remove(tbl)
-        GridDataChanged("")
+        GridDataChanged(DGXML.DataMember)
     End Sub
 
     ''' <summary>
