@@ -179,9 +179,12 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
-    ''' Shows the changed data in the grid (at member), the tree and the script.
+    ''' Shows the changed data in the grid (at member), the tree and the script. The grid drops
+    ''' the table style a grid print left, which still names the old columns.
     ''' </summary>
     Private Sub GridDataChanged(ByVal member As String)
+        DGXML.TableStyles.Clear()
+        DGXML.DataSource = Nothing
         DGXML.SetDataBinding(ds, member)
         If member = "" Then DGXML.Expand(0)
         XMLTrVw.DataSet = ds

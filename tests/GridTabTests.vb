@@ -63,6 +63,8 @@ Public Class GridTabTests
             Dim v As XMLView = Open(form, "design.xml", TwoTables)
             v.DGXML.NavigateTo(0, "cd")
             TestUi.Pump()
+            TestUi.AnswerDialog("PrintPreviewDialog", Sub(f) f.Close())
+            TestUi.Raise(v.btnPrintGrid, "Click")
             TestUi.AnswerDialog("frmColumns", Sub(f) TestUi.Invoke(f, "TextBox1_KeyDown", Nothing, New KeyEventArgs(Keys.Escape)))
             TestUi.Raise(v.btnTblDesign, "Click")
             Assert.Equal("name", v.ds.Tables("cd").Columns(0).ColumnName)
@@ -79,6 +81,7 @@ Public Class GridTabTests
             Assert.Contains("<label>X</label>", v.rchTextBox.Text)
             Assert.Same(v.ds, v.XMLTrVw.DataSet)
             Assert.Equal(".cd", v.DGXML.DataMember)
+            Assert.Equal("label", CType(TestUi.Invoke(v.DGXML, "get_CurrentTableStyle"), DataGridTableStyle).GridColumnStyles(0).HeaderText)
         End Using
     End Sub
 
