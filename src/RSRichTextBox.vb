@@ -129,9 +129,8 @@ Public Class RSRichTextBox
         ' free the device context
         e.Graphics.ReleaseHdc(hdc)
         If result.ToInt32 > charFrom Then Return result.ToInt32
-        ' Without USER32 (Mono answers 0 or throws) the page is laid out with the managed members.
-        ' Draws the whole lines from charFrom that fit inside the margins and returns the index of
-        ' the first character left over.
+        ' Without USER32 (Mono answers 0 or throws) the managed members draw the whole lines from
+        ' charFrom that fit inside the margins, and the first character left over is returned.
         Dim fitted, lines As Integer
         Dim format As New StringFormat(StringFormatFlags.LineLimit)
         Dim pageText As String = Mid(Text, charFrom + 1, charTo - charFrom)
