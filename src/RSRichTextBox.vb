@@ -120,12 +120,23 @@ Public Class RSRichTextBox
         Marshal.StructureToPtr(fmtRange, lParam, False)
         ' fire the message, store the index of the next char to print in 
         ' result
-        result = SendMessage(Me.Handle, EM_FORMATRANGE, wParam, lParam)
+        Try
+            result = SendMessage(Me.Handle, EM_FORMATRANGE, wParam, lParam)
+        Catch ex As Exception
+        End Try
         ' free the memory allocated for the structure
         Marshal.FreeCoTaskMem(lParam)
         ' free the device context
         e.Graphics.ReleaseHdc(hdc)
-        Return result.ToInt32
+        If result.ToInt32 > charFrom Then Return result.ToInt32
+        ' Without USER32 (Mono answers 0 or throws) the managed members draw the whole lines from
+        ' charFrom that fit inside the margins, and the first character left over is returned.
+        Dim fitted, lines As Integer
+        Dim format As New StringFormat(StringFormatFlags.LineLimit)
+        Dim pageText As String = Mid(Text, charFrom + 1, charTo - charFrom)
+        e.Graphics.MeasureString(pageText, Font, e.MarginBounds.Size, format, fitted, lines)
+        e.Graphics.DrawString(Mid(pageText, 1, fitted), Font, New SolidBrush(ForeColor), e.MarginBounds, format)
+        Return charFrom + fitted
     End Function
 
 #End Region
