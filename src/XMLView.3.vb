@@ -298,12 +298,14 @@ Partial Public Class XMLView
                 Refresh()
 
 
-                ' A UTF-16 file is read as Unicode text without its byte-order mark (Mono's
-                ' UnicodePlainText load drops the mark and every line break).
+                ' UnicodePlainText reads the file as Unicode text, and its first character is then
+                ' saved as the byte-order mark and removed.
                 If Not isLoading Then
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
-                    rchTextBox.Text = File.ReadAllText(filename, System.Text.Encoding.Unicode)
+                    rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
+                    AppDefaults.ByteOrderMark = Mid(rchTextBox.Text, 1, 1)
+                    rchTextBox.Text = Mid(rchTextBox.Text, 2)
                 End If
 
                 ' Marks the freshly loaded text unmodified so the load does not count as an edit.
