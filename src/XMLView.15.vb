@@ -188,10 +188,8 @@ Partial Public Class XMLView
         DGXML.SetDataBinding(ds, member)
         If member = "" Then DGXML.Expand(0)
         XMLTrVw.DataSet = ds
-        Dim file As String = AppDefaults.UserDataFolder & "TempGrid.xml"
-        ds.WriteXml(file, XmlWriteMode.IgnoreSchema)
-        ReWriteXMLScript(file)
-        rchTextBox.Modified = True
+        XMLTrVw.Modified = True
+        ScriptFromData()
     End Sub
 
     Private Sub FontGridClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFontGrid.Click, MenuGridFont.Click
