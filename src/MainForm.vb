@@ -92,6 +92,7 @@ Public Class MainForm
     ''' Offers to save a changed document before it is replaced.
     ''' </summary>
     Public Sub CheckFileModified()
+        View.ScriptFromData()
         If AppDefaults.WordWrap AndAlso MessageBox.Show("Save the changes to " & Text & "?", "FenlaRen", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then SaveFile()
         AppDefaults.WordWrap = False
     End Sub

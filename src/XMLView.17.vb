@@ -70,22 +70,9 @@ Partial Public Class XMLView
     ''' Removes the selected item from the script like Cut, but leaves the clipboard alone.
     ''' </summary>
     Private Sub OnSchemaDeleteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmDelete.Click
-        If Not _focusSuppressed Or editMode > 1 Or tvSchema.SelectedNode Is tvSchema.TopNode Then Exit Sub
-        Dim schmItem As XmlSchemaObject
-        Try
-            schmItem = tvSchema.SelectedNode.Tag
-        Catch ex As Exception
-            Exit Sub
-        End Try
-        Try
-            Dim xsos As New XmlSchemaObjectAsString(schmItem, rchTextBox)
-            xsos.Delete()
-            SetSchemaUpdating(True)
-            ValidateXML(False)
-            ValidateXML(False)
-            SetSchemaUpdating(False)
-        Catch ex As Exception
-        End Try
+        Dim kept As String = clipboard
+        OnDeleteClick(sender, e)
+        clipboard = kept
     End Sub
 
     Private Sub OnSchemaMoveUpClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmMoveUp.Click
