@@ -43,6 +43,8 @@ Public Class FileKindTests
         Assert.StartsWith("<?xml", view.rchTextBox.Text)
         Assert.Contains("<a>é</a>", view.rchTextBox.Text)
         view.FindForm.Close()
+        ' A later document without a declaration would keep this encoding.
+        AppDefaults.ErrorLogPath = "UTF-8"
     End Sub
 
 End Class
