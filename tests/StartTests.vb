@@ -4,6 +4,8 @@ Public Class StartTests
 
     Friend Shared Function Start(ByVal commandLine As String) As MainForm
         AppDefaults.SearchText = commandLine
+        ' A program starts with no changed document to ask about.
+        AppDefaults.WordWrap = False
         Dim form As New MainForm
         form.Show()
         TestUi.Pump()
