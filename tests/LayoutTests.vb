@@ -3,12 +3,7 @@ Public Class LayoutTests
     Private Const Shelf As String = "<shelf><book><title>Alpha</title></book><book><title>Beta</title></book><author><name>Ann</name></author></shelf>"
 
     Private Shared Function Open(ByVal path As String) As MainForm
-        AppDefaults.SearchText = path & " "
-        Dim form As New MainForm
-        form.Show()
-        Application.DoEvents()
-        AppDefaults.SearchText = ""
-        Return form
+        Return StartTests.Start(path)
     End Function
 
     <Fact>
