@@ -73,7 +73,7 @@ Public Class MainForm
         End If
         Try
             ' In the encoding the document declares; UTF-8 when it declares none.
-            File.WriteAllText(fileName, View.rchTextBox.Text, System.Text.Encoding.GetEncoding(IIf(AppDefaults.ErrorLogPath = "", "UTF-8", AppDefaults.ErrorLogPath).ToString))
+            File.WriteAllText(fileName, View.rchTextBox.Text, RSRichTextBox.DeclaredEncoding)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "File is not saved", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -85,6 +85,7 @@ Public Class MainForm
     End Sub
 
     Public Sub PrintDocument()
+        View.ScriptFromData()
         View.PrintPreviewDialog1.ShowDialog(Me)
     End Sub
 

@@ -263,6 +263,7 @@ Partial Public Class XMLView
             Dim XMLfileName2 As New frmUTFConvert
             XMLfileName2.ShowDialog()
             If XMLfileName2.Result Then
+                ScriptFromData()
                 tempText = AppDefaults.UserDataFolder & "TempTemp2.xml"
                 XMLTrVw.Modified = False
                 Try
@@ -272,7 +273,7 @@ Partial Public Class XMLView
                 End Try
                 ' Same 200-character window as the schema export, so only the declaration area is
                 ' changed.
-                newText = Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), AppDefaults.ErrorLogPath, XMLfileName2.newEncoding) + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
+                newText = Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), AppDefaults.ErrorLogPath, XMLfileName2.newEncoding, 1, -1, CompareMethod.Text) + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
                 rchTextBox.Text = newText
                 ' The byte order mark is added only for the UTF-16 save and is cut from the box
                 ' text again afterwards.
@@ -281,7 +282,7 @@ Partial Public Class XMLView
                     rchTextBox.SaveFile(tempText, RichTextBoxStreamType.UnicodePlainText)
                     rchTextBox.Text = Mid(rchTextBox.Text, 2)
                 Else
-                    rchTextBox.SaveFile(tempText, RichTextBoxStreamType.PlainText)
+                    File.WriteAllText(tempText, rchTextBox.Text, System.Text.Encoding.GetEncoding(XMLfileName2.newEncoding))
                 End If
                 PopulateTabs(tempText, 0, "")
                 AppDefaults.WordWrap = False

@@ -92,7 +92,7 @@ Partial Public Class XMLView
                     schema.Write(sw)
                     Dim wasOff As Boolean = eventsOff
                     eventsOff = True
-                    rchTextBox.Text = sw.ToString
+                    rchTextBox.Text = InDeclaredEncoding(sw.ToString)
                     eventsOff = wasOff
                     AppDefaults.WordWrap = True
                 End If
@@ -126,6 +126,14 @@ Partial Public Class XMLView
             End If
         End If
     End Sub
+
+    ''' <summary>
+    ''' Schema text that XmlSchema.Write gave a StringWriter, which always declares UTF-16,
+    ''' declaring the encoding the document is kept in instead.
+    ''' </summary>
+    Private Function InDeclaredEncoding(ByVal schemaText As String) As String
+        Return Replace(schemaText, " encoding=""utf-16""", " encoding=""" & RSRichTextBox.DeclaredEncoding.WebName & """", 1, 1)
+    End Function
 
     ''' <summary>
     ''' On while a schema file is loaded: the load builds the schema tree itself.

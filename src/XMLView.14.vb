@@ -63,8 +63,8 @@ Partial Public Class XMLView
         Next
         ds.WriteXml(text, XmlWriteMode.IgnoreSchema)
         Dim tempFile As String = AppDefaults.UserDataFolder & "TempTree.xml"
-        ' Written the way ReWriteXMLScript reads it: Unicode for a UTF-16 document.
-        System.IO.File.WriteAllText(tempFile, text.ToString, IIf(isLoading, System.Text.Encoding.Unicode, System.Text.Encoding.Default))
+        ' Written the way ReWriteXMLScript reads it: in the document's encoding, Unicode for UTF-16.
+        System.IO.File.WriteAllText(tempFile, text.ToString, IIf(isLoading, System.Text.Encoding.Unicode, RSRichTextBox.DeclaredEncoding))
         EventHangerOFF(True)
         ReWriteXMLScript(tempFile)
         EventHangerOFF(False)

@@ -528,6 +528,11 @@ Partial Public Class XMLView
                     btnValidate.Enabled = True
                     isDirty = True
 
+                    ' A schema is kept in the encoding its declaration names, as a document is.
+                    Dim declReader As New XmlTextReader(filename)
+                    If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.ErrorLogPath = declReader.GetAttribute("encoding")
+                    declReader.Close()
+
                     If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
 
                     Dim OutSchema_ As String

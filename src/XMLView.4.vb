@@ -23,7 +23,7 @@ Partial Public Class XMLView
         ' Without new_rewrite the schema is only compiled and checked, and the text box is left as
         ' it is.
         If new_rewrite Then
-            rchTextBox.Text = sw.ToString
+            rchTextBox.Text = InDeclaredEncoding(sw.ToString)
             rchTextBox.Modified = False
         End If
     End Sub

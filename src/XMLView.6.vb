@@ -19,7 +19,7 @@ Partial Public Class XMLView
 
                 ' The text is rebuilt from the schema object, so it shows the writer's layout
                 ' rather than the typed text.
-                rchTextBox.Text = str.ToString
+                rchTextBox.Text = InDeclaredEncoding(str.ToString)
                 rchTextBox.Refresh()
             Catch ex As Exception
             End Try
@@ -43,7 +43,7 @@ Partial Public Class XMLView
                 str = New System.IO.StringWriter
                 schema.Write(str)
 
-                rchTextBox.Text = str.ToString
+                rchTextBox.Text = InDeclaredEncoding(str.ToString)
                 rchTextBox.Refresh()
             Catch ex As Exception
             End Try

@@ -140,7 +140,7 @@ Public Class GridTabTests
                     Assert.Equal(New Byte() {&HFF, &HFE, &H3C, 0}, bytes.Take(4).ToArray)
                     Assert.StartsWith(expected, System.Text.Encoding.Unicode.GetString(bytes, 2, bytes.Length - 2))
                 Else
-                    Assert.StartsWith(expected, System.Text.Encoding.ASCII.GetString(bytes))
+                    Assert.StartsWith(expected, File.ReadAllText(converted))
                 End If
                 Assert.StartsWith(expected, v.rchTextBox.Text)
                 Assert.Equal(enc, AppDefaults.ErrorLogPath)
