@@ -39,7 +39,7 @@ Public Class MainForm
     ''' Opens a new document: 1 an XML document, 2 an XSD schema.
     ''' </summary>
     Public Sub createNewFile(ByVal kind As Integer)
-        CheckFileModified()
+        If Not CheckFileModified() Then Exit Sub
         Directory.CreateDirectory(AppDefaults.UserDataFolder)
         Dim path As String = AppDefaults.UserDataFolder & IIf(kind = 2, "New1.xsd", "New1.xml").ToString
         If kind = 2 Then
@@ -50,24 +50,47 @@ Public Class MainForm
         OpenPath(path, "")
     End Sub
 
+    ''' <summary>
+    ''' Assign XSD to XML: a new document holding the view's data with its schema, the one the
+    ''' schema tree shows, inside it. kind is 1, an XML document, as for createNewFile.
+    ''' </summary>
+    Public Sub createNewFileWithSchema(ByVal kind As Integer)
+        If Not CheckFileModified() Then Exit Sub
+        Dim path As String = AppDefaults.UserDataFolder & "New1.xml"
+        ' As Assign XSD from file does, the schema goes beside the data's root, both in an element
+        ' named after the document, so the root is validated.
+        Using writer As New XmlTextWriter(path, System.Text.Encoding.UTF8)
+            writer.Formatting = Formatting.Indented
+            writer.WriteStartDocument()
+            writer.WriteStartElement(View.XMLfileName)
+            View.XMLTrVw.DataSet.WriteXmlSchema(writer)
+            View.XMLTrVw.DataSet.WriteXml(writer, XmlWriteMode.IgnoreSchema)
+            writer.WriteEndElement()
+        End Using
+        OpenPath(path, "")
+    End Sub
+
+    ''' <summary>
+    ''' Opens the file chosen; a cancelled dialog leaves the document as it was.
+    ''' </summary>
     Public Sub OpenFile()
-        CheckFileModified()
         Using dlg As New OpenFileDialog
             dlg.Filter = "XML Files (*.xml)|*.xml|XSD Schema Files (*.xsd)|*.xsd|All Files (*.*)|*.*"
-            If dlg.ShowDialog(Me) = DialogResult.OK Then OpenPath(dlg.FileName, dlg.FileName)
+            If dlg.ShowDialog(Me) = DialogResult.OK AndAlso CheckFileModified() Then OpenPath(dlg.FileName, dlg.FileName)
         End Using
     End Sub
 
     ''' <summary>
-    ''' Writes the script text to the open file, asking where for a new document.
+    ''' Writes the script text to the open file, asking where for a new document; False when it is
+    ''' not saved.
     ''' </summary>
-    Public Sub SaveFile()
+    Public Function SaveFile() As Boolean
         View.ScriptFromData()
         If fileName = "" Then
             Using dlg As New SaveFileDialog
                 dlg.FileName = View.XMLfileName
                 dlg.Filter = "XML Files (*.xml)|*.xml|XSD Schema Files (*.xsd)|*.xsd|All Files (*.*)|*.*"
-                If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                If dlg.ShowDialog(Me) <> DialogResult.OK Then Return False
                 fileName = dlg.FileName
             End Using
         End If
@@ -76,13 +99,14 @@ Public Class MainForm
             File.WriteAllText(fileName, View.rchTextBox.Text, RSRichTextBox.DeclaredEncoding)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "File is not saved", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Exit Sub
+            Return False
         End Try
         View.rchTextBox.Modified = False
         AppDefaults.WordWrap = False
         View.XMLfileName = Dir(fileName)
         Text = Dir(fileName) & " - FenlaRen"
-    End Sub
+        Return True
+    End Function
 
     Public Sub PrintDocument()
         View.ScriptFromData()
@@ -90,13 +114,16 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Offers to save a changed document before it is replaced.
+    ''' Offers to save a changed document before it is replaced. False when the save offered did not
+    ''' happen: the document stays. Else what replaces it is a new document, with no file yet.
     ''' </summary>
-    Public Sub CheckFileModified()
+    Public Function CheckFileModified() As Boolean
         View.ScriptFromData()
-        If AppDefaults.WordWrap AndAlso MessageBox.Show("Save the changes to " & Text & "?", "FenlaRen", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then SaveFile()
+        If AppDefaults.WordWrap AndAlso MessageBox.Show("Save the changes to " & Text & "?", "FenlaRen", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes AndAlso Not SaveFile() Then Return False
         AppDefaults.WordWrap = False
-    End Sub
+        fileName = ""
+        Return True
+    End Function
 
 End Class
 End Namespace

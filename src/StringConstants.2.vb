@@ -91,9 +91,10 @@ Partial Public Class StringConstants
     Public Shared FC_l3 As String = "|c|"
     Public Shared FC_l4 As String = "|f|"
 
-    ' The late-bound walk to the host: the parent property, then the method that makes a new file.
+    ' The late-bound walk to the host: the parent property, then the method that makes a new file
+    ' holding the document's data with its schema inside it.
     Public Shared avo As String = "Parent"
-    Public Shared avq As String = "createNewFile"
+    Public Shared avq As String = "createNewFileWithSchema"
 
     ' RTF control words for the highlight colour table.
     Public Shared sp As String = "\colortbl"

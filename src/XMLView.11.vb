@@ -175,7 +175,7 @@ Partial Public Class XMLView
                 Do
                     tmpX = tmpX.parent
                     If tmpX.Name = "Form1" Then
-                        tmpX.CheckFileModified()
+                        If Not tmpX.CheckFileModified() Then Exit Sub
                         currentFilePath = FileName1
                         XMLfileName = Dir(currentFilePath, FileAttribute.Normal)
                         tmpX.Text = IIf(currentFilePath.Length > 0, Dir(currentFilePath, FileAttribute.Normal) & " - ", "") + "FenlaRen"

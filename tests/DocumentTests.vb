@@ -100,11 +100,15 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub AssignXsdToXmlAsksTheHostForANewDocument()
+    Public Sub AssignXsdToXmlPutsTheDocumentsSchemaIntoANewDocument()
         Using form As MainForm = Open("assignto.xml", Shelf)
             TestUi.Raise(form.View.btnAssignTo, "Click")
             Assert.Equal("New1.xml - FenlaRen", form.Text)
-            Assert.Contains("<root", form.View.rchTextBox.Text)
+            Dim text As String = form.View.rchTextBox.Text
+            Assert.Matches("<assignto.xml>\s*<xs:schema id=""shelf""", text)
+            Assert.Contains("<title>A</title>", text)
+            form.View.ValidateXML(False)
+            Assert.Equal(0, form.View.ErrorListBox.Items.Count)
         End Using
     End Sub
 
@@ -117,6 +121,17 @@ Public Class DocumentTests
             Assert.Contains("<shelf", text)
             Assert.Contains("<year />", text)
             Assert.Same(form.View.Tab2, form.View.TabXML.SelectedTab)
+
+            ' The sample is a new document: Save asks where, and the schema stays as it was.
+            Dim askedWhere As Boolean = False
+            Dim answer As Timer = TestUi.AnswerDialog("DialogForm", Sub(f)
+                                                                       askedWhere = True
+                                                                       f.CancelButton.PerformClick()
+                                                                   End Sub)
+            TestUi.Raise(form.View.btnSave, "Click")
+            answer.Dispose()
+            Assert.True(askedWhere)
+            Assert.Equal(Schema, System.IO.File.ReadAllText(Path.Combine(Path.GetTempPath(), "FenlaRenTests", "fromxsd.xsd")))
         End Using
     End Sub
 

@@ -60,4 +60,58 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A new document with a typed edit, which counts as changed.
+    ''' </summary>
+    Private Shared Function StartWithChangedNewDocument() As MainForm
+        Dim form As MainForm = Start("")
+        TestUi.Raise(form.View.NewXmlButton, "Click")
+        form.View.rchTextBox.Text = form.View.rchTextBox.Text.Replace("<root>", "<root><item>pen</item>")
+        form.View.rchTextBox.Modified = True
+        Return form
+    End Function
+
+    <Fact>
+    Public Sub CancelledSaveKeepsTheChangedDocument()
+        Using form As MainForm = StartWithChangedNewDocument()
+            TestUi.AnswerDialog("MessageBoxForm", Sub(f) f.DialogResult = DialogResult.Yes)
+            TestUi.AnswerDialog("DialogForm", Sub(f) f.CancelButton.PerformClick())
+            TestUi.Raise(form.View.NewXsdButton, "Click")
+            Assert.Equal("New1.xml - FenlaRen", form.Text)
+            Assert.Contains("<item>pen</item>", form.View.rchTextBox.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CancelledOpenKeepsTheDocumentChanged()
+        Using form As MainForm = StartWithChangedNewDocument()
+            ' The question to save, answered No, has to come after the cancelled Open.
+            Dim opened As Boolean = False, askedAfterOpen As Boolean = False
+            TestUi.AnswerDialog("DialogForm", Sub(f) f.CancelButton.PerformClick())
+            TestUi.AnswerDialog("MessageBoxForm", Sub(f)
+                                                      askedAfterOpen = opened
+                                                      f.DialogResult = DialogResult.No
+                                                  End Sub)
+            TestUi.Raise(form.View.btnOpen, "Click")
+            opened = True
+            TestUi.Raise(form.View.NewXmlButton, "Click")
+            Assert.True(askedAfterOpen)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartRecordsTheProgramPathWhereNoneIsRecorded()
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\DrareRen\FenlaRen")
+        Dim recorded As Object = key.GetValue("rootDir")
+        key.DeleteValue("rootDir", False)
+        key.Close()
+        Dim app As Object = Activator.CreateInstance(GetType(MainForm).Assembly.GetType("My.MyApplication"), True)
+        TestUi.Invoke(app, "MyApplication_Startup", Nothing, New ApplicationServices.StartupEventArgs(New ObjectModel.ReadOnlyCollection(Of String)(New String() {})))
+        key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\DrareRen\FenlaRen")
+        Assert.Equal(Application.ExecutablePath, key.GetValue("rootDir"))
+        ' The machine keeps what it had recorded.
+        If recorded Is Nothing Then key.DeleteValue("rootDir") Else key.SetValue("rootDir", recorded)
+        key.Close()
+    End Sub
+
 End Class

@@ -49,9 +49,9 @@ Public Module TestUi
     ''' <summary>
     ''' Runs action on the next open form whose type name is typeName (for example "frmFind" or
     ''' "MessageBoxForm") once it shows, so a modal dialog opened by the code under test can be
-    ''' answered.
+    ''' answered. Disposing the timer returned stops waiting for it.
     ''' </summary>
-    Public Sub AnswerDialog(ByVal typeName As String, ByVal action As Action(Of Form))
+    Public Function AnswerDialog(ByVal typeName As String, ByVal action As Action(Of Form)) As Timer
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms
@@ -64,7 +64,8 @@ Public Module TestUi
                                    Next
                                End Sub
         timer.Start()
-    End Sub
+        Return timer
+    End Function
 
     ''' <summary>
     ''' Answers the next open or save file dialog with a path: types it into the dialog's file

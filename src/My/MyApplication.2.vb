@@ -27,6 +27,15 @@ Partial Friend Class MyApplication
             End
         End Try
 
+        ' As its installer would, the program records its own path where none is recorded yet, so
+        ' that Open XSD in separate window can start it.
+        Try
+            Dim installKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\DrareRen\FenlaRen")
+            If installKey.GetValue("rootDir") Is Nothing Then installKey.SetValue("rootDir", System.Windows.Forms.Application.ExecutablePath)
+            installKey.Close()
+        Catch ex As Exception
+        End Try
+
         ' Dir reduces the path to its file name, so a path to notes.xml gives "notes.xml -
         ' FenlaRen"; with no path the title is just "FenlaRen".
         My.Forms.MainForm.Text = CType(IIf(AppDefaults.SearchText.Length > 0, Dir(AppDefaults.SearchText) & " - ", "") + "FenlaRen", String)
