@@ -22,6 +22,7 @@ Partial Public Class XMLView
     ''' Remembers the tab for the next file and keeps script, tree and grid in step: entering the
     ''' Script tab writes the data's edits into it, leaving it after the text changed reads the text
     ''' into the tree and grid, and entering the Tree tab after grid edits builds the tree anew.
+    ''' The Tree tab's Rows label counts the tree's own rows on each entry.
     ''' </summary>
     Private Sub TabXMLSelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabXML.SelectedIndexChanged
         lstbxHints.Visible = False
@@ -37,6 +38,7 @@ Partial Public Class XMLView
             XMLTrVw.DataSet = ds
             XMLTrVw.Modified = True
         End If
+        If TabXML.SelectedTab Is Tab3 Then XMLTrVw.lblRows.Text = StringConstants.strRowsCount3 & XMLTrVw.DataSetRecordsCount(XMLTrVw.DataSet)
     End Sub
 
     ''' <summary>
@@ -47,6 +49,8 @@ Partial Public Class XMLView
     Friend Sub ScriptFromData()
         If editMode <> 0 OrElse ds Is Nothing OrElse XMLTrVw.DataSet IsNot ds Then Exit Sub
         ' A grid row still in edit holds its new values apart until the edit ends.
+        ' Leaving the grid, as a tab click does, takes its cell's edit box and drops an untouched new row.
+        If DGXML.ContainsFocus Then TabXML.Focus()
         If DGXML.DataSource IsNot Nothing Then DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember).EndCurrentEdit()
         If Not XMLTrVw.Modified And Not ds.HasChanges Then Exit Sub
         Dim text As New System.IO.StringWriter

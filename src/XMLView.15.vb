@@ -22,7 +22,7 @@ Partial Public Class XMLView
     End Function
 
     ''' <summary>
-    ''' The Rows labels follow the list the grid shows, and the table tools are on while it shows a
+    ''' The Rows label follows the list the grid shows, and the table tools are on while it shows a
     ''' table. Mono's DataGrid raises no Navigate; it raises DataSourceChanged on each move.
     ''' </summary>
     Private Sub GridNavigate(ByVal sender As Object, ByVal e As System.EventArgs) Handles DGXML.Navigate, DGXML.DataSourceChanged
@@ -33,7 +33,6 @@ Partial Public Class XMLView
             Else
                 lblRowsCount.Text = StringConstants.strRowsCount3 & DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember).Count
             End If
-            XMLTrVw.lblRows.Text = lblRowsCount.Text
             Dim onOff As String = IIf(tbl Is Nothing, "", "1")
             btnTblDesign.Tag = onOff : btnPrintGrid.Tag = onOff : btnFilter.Tag = onOff
             btnFontGrid.Tag = onOff : btnConvert.Tag = onOff : btnDropdn.Tag = onOff
@@ -180,13 +179,14 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Shows the changed data in the grid (at member), the tree and the script. The grid drops
-    ''' the table style a grid print left, which still names the old columns.
+    ''' the table style a grid print left, which still names the old columns, and opens the list
+    ''' of tables anew: Mono keeps its row as tall as the old tables' names needed.
     ''' </summary>
     Private Sub GridDataChanged(ByVal member As String)
         DGXML.TableStyles.Clear()
         DGXML.DataSource = Nothing
         DGXML.SetDataBinding(ds, member)
-        If member = "" Then DGXML.Expand(0)
+        If member = "" Then DGXML.Collapse(0) : DGXML.Expand(0)
         XMLTrVw.DataSet = ds
         XMLTrVw.Modified = True
         ScriptFromData()

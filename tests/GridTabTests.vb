@@ -1,6 +1,7 @@
 Public Class GridTabTests
 
     Private Const TwoTables As String = "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf & "<shelf><book><title>Alpha</title></book><book><title>Beta</title></book><cd><name>X</name></cd></shelf>"
+    Friend Const Orders As String = "<orders><order><customer>Ann</customer><item><n>Pen</n></item><item><n>Ink</n></item></order><order><customer>Bob</customer><item><n>Pad</n></item></order><order><customer>Cy</customer><item><n>Cup</n></item></order></orders>"
 
     ''' <summary>
     ''' Opens xml in a shown MainForm and brings the Grid tab up.
@@ -32,7 +33,6 @@ Public Class GridTabTests
             Assert.Equal("", v.btnTblDesign.Tag)
             ClickTableLink(v, 0)
             Assert.Equal("Rows: 1", v.lblRowsCount.Text)
-            Assert.Equal("Rows: 1", v.XMLTrVw.lblRows.Text)
             Assert.Equal("1", v.btnTblDesign.Tag)
             v.DGXML.NavigateBack()
             TestUi.Pump()
@@ -104,6 +104,21 @@ Public Class GridTabTests
     End Sub
 
     <Fact>
+    Public Sub AfterDeleteTableTheNameLeftOpensItsTable()
+        Using form As New MainForm
+            Dim v As XMLView = Open(form, "named.xml", TwoTables)
+            ClickTableLink(v, 1)
+            TestUi.AnswerDialog("MessageBoxForm", Sub(f) f.DialogResult = DialogResult.Yes)
+            v.MenuGridDelete.PerformClick()
+            ' The one name left is the line below the row's own line.
+            Dim y As Integer = 0
+            While v.DGXML.HitTest(1, y).Row <> 0 : y += 1 : End While
+            TestUi.Raise(v.DGXML, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, y + v.DGXML.PreferredRowHeight + v.DGXML.Font.Height \ 2, 0))
+            Assert.Equal("1", v.btnTblDesign.Tag)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GridFontIsSetAndRemembered()
         Dim saved() As String = {AppDefaults.TooltipFontFamily, AppDefaults.TooltipFontSize, AppDefaults.TooltipFontStyle}
         Using form As New MainForm
@@ -145,6 +160,25 @@ Public Class GridTabTests
                 Assert.StartsWith(expected, v.rchTextBox.Text)
                 Assert.Equal(enc, AppDefaults.ErrorLogPath)
             Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveTakesTheCellStillInEditButNotAnUntouchedNewRow()
+        Dim path As String = TestFiles.Write("typed.xml", Orders)
+        Using form As MainForm = StartTests.Start(path & " ")
+            Dim grid As DataGrid = form.View.DGXML
+            form.View.TabXML.SelectedTab = form.View.Tab4
+            grid.NavigateTo(0, "order")
+            grid.Focus()
+            grid.CurrentCell = New DataGridCell(1, 0)
+            grid.Controls(0).Text = "Bobby"
+            TestUi.Raise(form.View.btnSave, "Click")
+            Assert.Contains("<customer>Bobby</customer>", File.ReadAllText(path))
+            ' Return on the last row moves onto the new-row line.
+            grid.CurrentCell = New DataGridCell(3, 0)
+            TestUi.Raise(form.View.btnSave, "Click")
+            Assert.DoesNotContain("<order />", File.ReadAllText(path))
         End Using
     End Sub
 

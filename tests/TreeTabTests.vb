@@ -92,6 +92,16 @@ Public Class TreeTabTests
     End Sub
 
     <Fact>
+    Public Sub TreeTabCountsItsOwnRowsAfterTheGridShowedATable()
+        Using form As New MainForm
+            Dim view As XMLView = GridTabTests.Open(form, "count.xml", GridTabTests.Orders)
+            view.DGXML.NavigateTo(0, "order")
+            view.TabXML.SelectedTab = view.Tab3
+            Assert.Equal("Rows: 7", view.XMLTrVw.lblRows.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CopyPasteDuplicatesAndCutPasteMovesARow()
         Using form As New Form
             Dim view As XMLView = ShelfView(form)
