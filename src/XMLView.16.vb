@@ -232,7 +232,7 @@ Partial Public Class XMLView
     Private Sub IndentLines(ByVal add As Boolean)
         Dim text As String = rchTextBox.Text
         Dim first As Integer = InStrRev(Mid(text, 1, rchTextBox.SelectionStart), vbLf)
-        Dim last As Integer = InStr(rchTextBox.SelectionStart + Math.Max(rchTextBox.SelectionLength, 1), text, vbLf)
+        Dim last As Integer = InStr(rchTextBox.SelectionStart + Math.Max(Len(rchTextBox.SelectedText), 1), text, vbLf)
         If last = 0 Then last = text.Length + 1
         Dim lines() As String = Split(Mid(text, first + 1, last - first - 1), vbLf)
         For i As Integer = 0 To lines.Length - 1

@@ -90,7 +90,8 @@ Public Class ScriptTabTests
     Public Sub IndentAddsAndRemovesOneLevelOnTheSelectedLines()
         Using form As MainForm = Open("<r>" & vbLf & "<a/>" & vbLf & vbTab & "<b/>" & vbLf & "  <c/>" & vbLf & "</r>")
             Dim box As RSRichTextBox = form.View.rchTextBox
-            box.Select(6, 10)
+            ' To the end of the <c/> line: Mono counts each line break in a selection twice.
+            box.Select(6, 15)
             Press(form.View.btnIncrIntd)
             Assert.Equal("<r>" & vbLf & "  <a/>" & vbLf & "  " & vbTab & "<b/>" & vbLf & "    <c/>" & vbLf & "</r>", box.Text)
             Press(form.View.btnDecrIntd)
