@@ -286,6 +286,8 @@ Partial Public Class XMLView
                     ReDim XMLTrVw.TopStrings(myData.Length - 1)
                     myData.CopyTo(XMLTrVw.TopStrings, 0)
 
+                Catch ex As XmlException
+                    BottomPanelActivate(ex.Message, ex.LineNumber, ex.LinePosition)
                 Catch ex As Exception
                     BottomPanelActivate(ex.Message, 0, 0)
                 End Try
@@ -331,6 +333,8 @@ Partial Public Class XMLView
                     If Not Except = 2 Then
                         XMLTrVw.DataSet = ds
                     End If
+                Catch exRead As XmlException
+                    ' A malformed document, listed already by the XmlDocument read.
                 Catch exRead As Exception
 
                     BottomPanelActivate(exRead.Message, 0, 0)
@@ -446,6 +450,8 @@ Partial Public Class XMLView
                     Catch ExGenSchma As Exception
                         dsForSchema.ReadXmlSchema(filename)
                     End Try
+                Catch ExSchma As XmlException
+                    ' Listed already, as above.
                 Catch ExSchma As Exception
                     BottomPanelActivate(ExSchma.Message, 0, 0)
                 End Try

@@ -72,8 +72,15 @@ Public Class DocumentTests
     <Fact>
     Public Sub MalformedDocumentIsReportedAndTheViewStays()
         Using form As MainForm = Open("broken.xml", "<?xml version=""1.0""?>" & vbLf & "<shelf><book></shelf>")
-            Assert.True(form.View.ErrorListBox.Items.Count > 0)
-            Assert.Contains("<book></shelf>", form.View.rchTextBox.Text)
+            Dim box As ListBox = form.View.ErrorListBox
+            Assert.Equal(1, box.Items.Count)
+            box.SelectedIndex = 0
+            TestUi.Raise(box, "DoubleClick")
+            Assert.Equal("</shelf>", form.View.rchTextBox.Text.Substring(form.View.rchTextBox.SelectionStart - 2, 8))
+            ' The Tree tab reads the changed script again.
+            form.View.rchTextBox.Modified = True
+            form.View.TabXML.SelectedTab = form.View.Tab3
+            Assert.Equal(1, box.Items.Count)
             form.View.ValidateXML(False)
             Assert.Equal(1, form.View.ErrorListBox.Items.Count)
             Assert.True(form.Visible)
