@@ -49,7 +49,7 @@ Partial Public Class XMLView
         HidetvSchema.Bounds = tvSchema.Bounds
         spltrCenter.SetBounds(pnlLWidth, 0, spltrCenter.Width, h)
         btnHideStructureTree.Location = New Point(pnlLWidth - btnHideStructureTree.Width \ 2, 0)
-        If structureTreeHidden Then
+        If structureTreeHidden Or pnlLWidth = 1 Then
             TabXML.Dock = DockStyle.None
             TabXML.SetBounds(0, treeTop, w, Math.Max(h - treeTop, 0))
         Else

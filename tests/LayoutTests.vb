@@ -78,6 +78,7 @@ Public Class LayoutTests
             ' A plain-text file folds the tree pane away; the next XML file gets it back.
             view.PopulateTabs(TestFiles.Write("notes.txt", "plain"))
             Assert.Equal(1, view.tvSchema.Width)
+            Assert.Same(view.btnOpen, view.TopPanel.GetChildAtPoint(view.btnOpen.Location + New Size(5, 5)))
             view.PopulateTabs(path)
             Assert.Equal(width, view.tvSchema.Width)
         End Using
