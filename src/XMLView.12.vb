@@ -32,8 +32,8 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Lays the panes out from pnlLWidth: the toolbar row and the schema tree on the left, the
-    ''' splitter, and the tabs taking the rest; while the tree is hidden the tabs take all below
-    ''' the toolbar row.
+    ''' splitter, and the tabs taking the rest; while the tree is hidden, or folded away after a
+    ''' plain-text file, the tabs take all below the toolbar row.
     ''' </summary>
     Private Sub LayoutPanes(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         If TopPanel Is Nothing Then Exit Sub
