@@ -85,6 +85,8 @@ Public Class SchemaEditTests
         Assert.Contains("<xs:restriction base=""xs:string"">" & vbLf & "      <xs:whiteSpace value=""collapse"" />", view.rchTextBox.Text)
         Assert.Contains("cd,New_Element,", Tree)
         Assert.Contains("Restriction,WhiteSpaceFacet,", Tree)
+        ' Rewritten from the schema, the script still declares the encoding it is kept in.
+        Assert.StartsWith("<?xml version=""1.0"" encoding=""utf-8""?>", view.rchTextBox.Text)
     End Sub
 
     <Fact>
