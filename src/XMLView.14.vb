@@ -48,9 +48,10 @@ Partial Public Class XMLView
     ''' </summary>
     Friend Sub ScriptFromData()
         If editMode <> 0 OrElse ds Is Nothing OrElse XMLTrVw.DataSet IsNot ds Then Exit Sub
-        ' A grid row still in edit holds its new values apart until the edit ends.
-        ' Leaving the grid, as a tab click does, takes its cell's edit box and drops an untouched new row.
+        ' Leaving the grid, as a tab click does, takes its cell's edit box and drops an untouched
+        ' new row.
         If DGXML.ContainsFocus Then TabXML.Focus()
+        ' A grid row still in edit holds its new values apart until the edit ends.
         If DGXML.DataSource IsNot Nothing Then DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember).EndCurrentEdit()
         If Not XMLTrVw.Modified And Not ds.HasChanges Then Exit Sub
         Dim text As New System.IO.StringWriter
