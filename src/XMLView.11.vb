@@ -92,14 +92,12 @@ Partial Public Class XMLView
                 End Try
 
                 Dim tmpFileNum As Integer = FreeFile()
-                FileOpen(tmpFileNum, MyTempFile, OpenMode.Binary)
                 ' Only the first 200 characters are searched, which is where the XML declaration
                 ' sits, so the declaration stops claiming UTF-16. Later text passes through
                 ' unchanged. For a 500-character text, characters 1–200 are rewritten and 201–500
-                ' are appended as they are.
+                ' are appended as they are. The file is in the encoding the text then declares.
                 Dim str As String = Replace(Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), " encoding=""utf-16""", " encoding=""utf-8"""), "UTF-16", "UTF-8") + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
-                FilePut(tmpFileNum, str)
-                FileClose(tmpFileNum)
+                File.WriteAllText(MyTempFile, str, IIf(RSRichTextBox.DeclaredEncoding.CodePage = 1200, System.Text.Encoding.UTF8, RSRichTextBox.DeclaredEncoding))
 
                 Dim dSet As DataSet = New DataSet()
                 Dim fs As New FileStream(MyTempFile, FileMode.Open, FileAccess.Read)

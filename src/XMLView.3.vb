@@ -29,22 +29,12 @@ Partial Public Class XMLView
 
             Dim OldFile As String
             ' With FileExtn given, filename carries the text itself. It is written to a conversion
-            ' file in the user data folder, and that path replaces it for the rest of the load. If
-            ' the write fails, filename is left unchanged.
+            ' file in the user data folder, in the encoding the document declares, and that path
+            ' replaces it for the rest of the load. If the write fails, filename is left unchanged.
             If FileExtn <> "" Then
                 OldFile = AppDefaults.UserDataFolder & StringConstants.strConvFile & FileExtn
                 Try
-                    ' FilePut in binary mode writes from the start without truncating, so an
-                    ' older, longer file would keep its tail. The delete comes first, and its
-                    ' failure when no file exists yet is ignored.
-                    Kill(OldFile)
-                Catch exFile As Exception
-                End Try
-                Try
-                    Dim intLoadFile As Integer = FreeFile()
-                    FileOpen(intLoadFile, OldFile, OpenMode.Binary)
-                    FilePut(intLoadFile, filename)
-                    FileClose(intLoadFile)
+                    System.IO.File.WriteAllText(OldFile, filename, RSRichTextBox.DeclaredEncoding)
                     filename = OldFile
                 Catch exFile As Exception
                     BottomPanelActivate(exFile.Message, 0, 0)
@@ -198,11 +188,13 @@ Partial Public Class XMLView
 
                         AppDefaults.TemplateName = CallByName(decl, StringConstants.strDeclEncoding, CallType.Get).ToString
                         If AppDefaults.TemplateName = String.Empty Then AppDefaults.TemplateName = StringConstants.strT8
+                    Else
+                        AppDefaults.ErrorLogPath = StringConstants.strT2
                     End If
 
                     ' isLoading selects Unicode loading and byte-order-mark stripping below. With
-                    ' no XML declaration, ErrorLogPath and TemplateName are not touched and keep
-                    ' the values from the previous file.
+                    ' no XML declaration the document is UTF-8, and TemplateName keeps the value
+                    ' from the previous file.
                     isLoading = UCase(AppDefaults.ErrorLogPath) = StringConstants.strT9
 
 
@@ -535,6 +527,7 @@ Partial Public Class XMLView
                     isDirty = True
 
                     ' A schema is kept in the encoding its declaration names, as a document is.
+                    AppDefaults.ErrorLogPath = StringConstants.strT2
                     Dim declReader As New XmlTextReader(filename)
                     If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.ErrorLogPath = declReader.GetAttribute("encoding")
                     declReader.Close()
@@ -589,7 +582,7 @@ Partial Public Class XMLView
                     Catch exSchemaFile As Exception
                         OutSchema_ = filename
                     End Try
-                    ValidateThis = New StreamReader(OutSchema_, System.Text.Encoding.UTF8)
+                    ValidateThis = New StreamReader(OutSchema_, RSRichTextBox.DeclaredEncoding)
 
                     OpenProgress.Value = 75
                     Refresh()
@@ -628,9 +621,10 @@ Partial Public Class XMLView
 
 
             Else
-                ' Any other extension opens as plain text only, with validation and the schema
-                ' tree turned off. isLoading is not recomputed here and keeps its value from the
-                ' last XML file.
+                ' Any other extension opens as plain UTF-8 text only, with validation and the
+                ' schema tree turned off.
+                AppDefaults.ErrorLogPath = StringConstants.strT2
+                isLoading = False
                 btnAssignTo.Visible = False
                 editMode = 2
                 If TabXML.Controls.Contains(Tab1) Then

@@ -51,6 +51,71 @@ Public Class FileKindTests
         view.FindForm.Close()
     End Sub
 
+    Private Const Cities As String = "<cities><city><name>Zürich</name><pop>400</pop></city><city><name>Genève</name><pop>200</pop></city></cities>"
+
+    Private Shared Function Declared(ByVal encoding As String, ByVal text As String) As Byte()
+        Return System.Text.Encoding.GetEncoding(encoding).GetBytes(If(encoding = "UTF-16", ChrW(&HFEFF), "") & "<?xml version=""1.0"" encoding=""" & encoding & """?>" & vbLf & text & vbLf)
+    End Function
+
+    <Fact>
+    Public Sub EditedScriptKeepsItsTextInTheTreeTab()
+        For Each encoding As String In {"UTF-8", "UTF-16", "ISO-8859-1"}
+            Dim file As String = TestFiles.Write("edited.xml", "")
+            System.IO.File.WriteAllBytes(file, Declared(encoding, Cities))
+            Using form As MainForm = StartTests.Start(file)
+                form.View.TabXML.SelectedTab = form.View.Tab2
+                form.View.rchTextBox.AppendText(" ")
+                form.View.rchTextBox.Modified = True
+                form.View.TabXML.SelectedTab = form.View.Tab3
+                Assert.Equal("Genève", form.View.ds.Tables("city").Rows(1)("name"))
+                Assert.Contains("<name>Zürich</name>", form.View.rchTextBox.Text)
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub UndeclaredDocumentAfterAWideOneIsUtf8()
+        Dim wide As String = TestFiles.Write("wide16.xml", "")
+        System.IO.File.WriteAllBytes(wide, Declared("UTF-16", Cities))
+        For Each name As String In {"plain.xml", "plain.txt"}
+            Dim file As String = TestFiles.Write(name, Cities)
+            Using form As MainForm = StartTests.Start(wide)
+                TestUi.ChooseFile(file)
+                TestUi.Raise(form.View.btnOpen, "Click")
+                Assert.StartsWith("<cities>", form.View.rchTextBox.Text)
+                Assert.Contains("Zürich", form.View.rchTextBox.Text)
+                TestUi.Raise(form.View.btnSave, "Click")
+            End Using
+            Assert.Equal(Cities, System.IO.File.ReadAllText(file, System.Text.Encoding.UTF8))
+        Next
+    End Sub
+
+    Private Const NameSchema As String = "<xs:schema xmlns:xs=""http://www.w3.org/2001/XMLSchema""><xs:element name=""name""><xs:annotation><xs:documentation>Zürich Genève</xs:documentation></xs:annotation>" _
+        & "<xs:simpleType><xs:restriction base=""xs:string""><xs:enumeration value=""Zürich""/><xs:enumeration value=""Genève""/></xs:restriction></xs:simpleType></xs:element></xs:schema>"
+
+    <Fact>
+    Public Sub SingleByteSchemaShowsItsTextAndSavesTheSameBytes()
+        Dim file As String = TestFiles.Write("latin.xsd", "")
+        System.IO.File.WriteAllBytes(file, Declared("ISO-8859-1", NameSchema))
+        Using form As MainForm = StartTests.Start(file)
+            Assert.Contains("Zürich Genève", form.View.rchTextBox.Text)
+            TestUi.Raise(form.View.btnSave, "Click")
+        End Using
+        Assert.Contains("Zürich Genève", System.IO.File.ReadAllText(file, System.Text.Encoding.GetEncoding("ISO-8859-1")))
+    End Sub
+
+    <Fact>
+    Public Sub SampleIsCreatedFromANonAsciiSchema()
+        Dim file As String = TestFiles.Write("names.xsd", "")
+        System.IO.File.WriteAllBytes(file, Declared("UTF-8", NameSchema))
+        Using form As MainForm = StartTests.Start(file)
+            Dim refused As Timer = TestUi.AnswerDialog("MessageBoxForm", Sub(f) f.Close())
+            TestUi.Raise(form.View.btnOpenTo, "Click")
+            refused.Dispose()
+            Assert.Matches("^New[0-9]+\.xml - FenlaRen$", form.Text)
+        End Using
+    End Sub
+
     Private Shared Sub Convert(ByVal view As XMLView, ByVal encoding As String)
         TestUi.AnswerDialog("frmUTFConvert", Sub(f)
                                                  CType(f, frmUTFConvert).ComboBox1.Text = encoding
