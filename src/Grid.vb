@@ -81,7 +81,8 @@ Public Class Grid
         HeaderFont = grd.HeaderFont
         GetGridStyle(grd, tab)
         Dim style As DataGridTableStyle = grd.TableStyles(tab.TableName)
-        m_Rows = tab.Rows.Count
+        Dim rows() As DataRow = tab.Select()
+        m_Rows = rows.Length
         m_Columns = style.GridColumnStyles.Count
         ReDim Cells(m_Rows, m_Columns)
         ReDim Headers(m_Columns)
@@ -89,7 +90,7 @@ Public Class Grid
         For c As Integer = 0 To m_Columns - 1
             Dim col As DataGridTextBoxColumn = style.GridColumnStyles(c)
             For r As Integer = 0 To m_Rows
-                Cells(r, c) = New Cell(r, c, Font, col.Alignment, New RectangleF(x, r * col.TextBox.Height, col.TextBox.Width, col.TextBox.Height), If(r = 0, "", tab.Rows(r - 1)(col.MappingName).ToString))
+                Cells(r, c) = New Cell(r, c, Font, col.Alignment, New RectangleF(x, r * col.TextBox.Height, col.TextBox.Width, col.TextBox.Height), If(r = 0, "", rows(r - 1)(col.MappingName).ToString))
             Next
             x += col.TextBox.Width
         Next
@@ -129,15 +130,15 @@ Public Class Grid
             For i As Integer = 0 To (tab.Columns.Count - 1)
                 Dim dgs As DataColumn = tab.Columns(i)
 
-                ' Hidden columns get no style, so style indices can fall behind table column
-                ' indices while i still indexes the table.
+                ' Hidden columns get no style nor place in the grid: the shown column's place is
+                ' the number of styles added so far.
                 If (dgs.ColumnMapping <> MappingType.Hidden) Then
                     'Get new column
                     Dim colAddEdit As New DataGridTextBoxColumn
                     With colAddEdit
                         .HeaderText = dgs.ColumnName
                         .MappingName = dgs.ColumnName
-                        .TextBox.Width = grd.GetCellBounds(0, i).Width
+                        .TextBox.Width = grd.GetCellBounds(0, tbl.GridColumnStyles.Count).Width
                         ' Height is the header text height plus 10 pixels; for example, a measured
                         ' 13.6 rounds to 14 and gives 24.
                         .TextBox.Height = CInt(g.MeasureString(.HeaderText, grd.HeaderFont).Height) + 10

@@ -409,8 +409,8 @@ Partial Public Class XMLView
                         End If
 
                         .Font = New Font(AppDefaults.TooltipFontFamily, CInt(AppDefaults.TooltipFontSize), XMLTrVw.FontValue(AppDefaults.TooltipFontStyle))
-                        ' Expands row 0 only.
-                        .Expand(0)
+                        ' Expands row 0 only, collapsed first: Mono keeps it as tall as the last names needed.
+                        .Collapse(0) : .Expand(0)
                         AppDefaults.CellEditMode = 0
 
                     End With

@@ -1,6 +1,7 @@
 Public Class GridTabTests
 
     Private Const TwoTables As String = "<?xml version=""1.0"" encoding=""UTF-8""?>" & vbLf & "<shelf><book><title>Alpha</title></book><book><title>Beta</title></book><cd><name>X</name></cd></shelf>"
+    Private Const Shop As String = "<shop><customer id=""C1""><name>Ann</name><order num=""101""><total>5.00</total><item sku=""A1""><qty>2</qty></item><item sku=""A2""><qty>1</qty></item></order></customer><customer id=""C2""><name>Bob</name><order num=""102""><total>7.00</total><item sku=""B1""><qty>3</qty></item><item sku=""B2""><qty>4</qty></item></order></customer></shop>"
     Friend Const Orders As String = "<orders><order><customer>Ann</customer><item><n>Pen</n></item><item><n>Ink</n></item></order><order><customer>Bob</customer><item><n>Pad</n></item></order><order><customer>Cy</customer><item><n>Cup</n></item></order></orders>"
 
     ''' <summary>
@@ -25,6 +26,21 @@ Public Class GridTabTests
         TestUi.Raise(v.DGXML, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, y - 2 - fromBottom * v.DGXML.Font.Height, 0))
         TestUi.Pump()
     End Sub
+
+    ''' <summary>
+    ''' Prints the grid's table from the drop-down toolbar and returns the layout the preview printed.
+    ''' </summary>
+    Private Shared Function PrintLayout(ByVal v As XMLView, ByVal table As String) As Grid
+        v.DGXML.NavigateTo(0, table)
+        TestUi.Pump()
+        Dim layout As Grid = Nothing
+        TestUi.AnswerDialog("PrintPreviewDialog", Sub(f)
+                                                      layout = TestUi.Field(TestUi.Field(v, "dataGridPrint"), "layout")
+                                                      f.Close()
+                                                  End Sub)
+        TestUi.Raise(v.btnPrintGrid, "Click")
+        Return layout
+    End Function
 
     <Fact>
     Public Sub RowCountAndTableToolsFollowTheTableShown()
@@ -115,6 +131,39 @@ Public Class GridTabTests
             While v.DGXML.HitTest(1, y).Row <> 0 : y += 1 : End While
             TestUi.Raise(v.DGXML, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, y + v.DGXML.PreferredRowHeight + v.DGXML.Font.Height \ 2, 0))
             Assert.Equal("1", v.btnTblDesign.Tag)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AfterAnotherDocumentTheLastOfFiveNamesOpensItsTable()
+        Using form As New MainForm
+            Open(form, "one.xml", "<a><b><c>1</c></b><b><c>2</c></b></a>")
+            Dim v As XMLView = Open(form, "many.xml", "<shop><book><t>A</t></book><cd><n>B</n></cd><pen><c>red</c></pen><ink><c>blue</c></ink><pad><s>A4</s></pad></shop>")
+            ' pad is the fifth line below the row's own line.
+            Dim y As Integer = 0
+            While v.DGXML.HitTest(1, y).Row <> 0 : y += 1 : End While
+            TestUi.Raise(v.DGXML, "MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 1, y + v.DGXML.PreferredRowHeight + 4 * v.DGXML.Font.Height + v.DGXML.Font.Height \ 2, 0))
+            Assert.Equal("A4", v.DGXML(0, 0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintOfATableWithHiddenColumnsShowsItsShownColumns()
+        Using form As New MainForm
+            Dim layout As Grid = PrintLayout(Open(form, "hidden.xml", Shop), "order")
+            Assert.Equal({"total", "num"}, {layout(0).Text, layout(1).Text})
+            Assert.Equal(2, layout.Columns)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintAfterARowIsDeletedShowsTheRowsLeft()
+        Using form As New MainForm
+            Dim v As XMLView = Open(form, "deleted.xml", Shop)
+            v.ds.Tables("item").Rows(2).Delete()
+            Dim layout As Grid = PrintLayout(v, "item")
+            Assert.Equal({"A1", "A2", "B2"}, {layout(1, 1).Text, layout(2, 1).Text, layout(3, 1).Text})
+            Assert.Equal(3, layout.Rows)
         End Using
     End Sub
 
