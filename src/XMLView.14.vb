@@ -11,10 +11,13 @@ Partial Public Class XMLView
     ''' </summary>
     Private splitterGrab As Integer
     ''' <summary>
-    ''' The values of the row last cut or copied in the Tree tab, and its table's name.
+    ''' The values of the row last cut or copied in the Tree tab, and its table's name; for a cut
+    ''' row also its child rows, each as its relation, its parent's place (0 the cut row, n the nth
+    ''' child row kept) and its values.
     ''' </summary>
     Private treeClipboard() As Object
     Private treeClipboardTable As String
+    Private treeClipboardRows As ArrayList
 
 #Region "Tabs"
 
@@ -193,17 +196,16 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Copy keeps the selected row's values for Paste (columns that number themselves get new
-    ''' values there); Cut also takes the row out of the data.
+    ''' values there); Cut also keeps its child rows and takes the row, with them, out of the data.
     ''' </summary>
     Private Sub TreeCopyClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeCopy.Click, btnTreeCut.Click
         Dim row As DataRow = SelectedTreeRow()
         If row Is Nothing Then Exit Sub
-        treeClipboard = row.ItemArray
-        For Each c As DataColumn In row.Table.Columns
-            If c.AutoIncrement Then treeClipboard(c.Ordinal) = Nothing
-        Next
+        treeClipboard = TreeRowValues(row)
+        treeClipboardRows = New ArrayList
         treeClipboardTable = row.Table.TableName
         If sender Is btnTreeCut Then
+            KeepChildRows(row, 0)
             Dim n As TreeNode = XMLTrVw.DBtrVw.SelectedNode
             row.Table.Rows.Remove(row)
             TreeRowsChanged(n.Parent.Index, n.Index)
@@ -211,9 +213,26 @@ Partial Public Class XMLView
         TreeButtonImage(btnTreePaste, False)
     End Sub
 
+    Private Function TreeRowValues(ByVal row As DataRow) As Object()
+        Dim values() As Object = row.ItemArray
+        For Each c As DataColumn In row.Table.Columns
+            If c.AutoIncrement Then values(c.Ordinal) = Nothing
+        Next
+        Return values
+    End Function
+
+    Private Sub KeepChildRows(ByVal row As DataRow, ByVal place As Integer)
+        For Each relation As DataRelation In row.Table.ChildRelations
+            For Each child As DataRow In row.GetChildRows(relation)
+                treeClipboardRows.Add(New Object() {relation, place, TreeRowValues(child)})
+                KeepChildRows(child, treeClipboardRows.Count)
+            Next
+        Next
+    End Sub
+
     ''' <summary>
     ''' Puts a copy of the kept row after the selected row, or last when its table node is
-    ''' selected.
+    ''' selected, and the child rows kept with it under it.
     ''' </summary>
     Private Sub TreePasteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreePaste.Click
         Dim tableNode As TreeNode = TreePasteTable()
@@ -225,6 +244,14 @@ Partial Public Class XMLView
             Dim row As DataRow = t.NewRow
             row.ItemArray = treeClipboard
             t.Rows.InsertAt(row, position)
+            Dim rows As New ArrayList From {row}
+            For Each kept() As Object In treeClipboardRows
+                Dim child As DataRow = CType(kept(0), DataRelation).ChildTable.NewRow
+                child.ItemArray = kept(2)
+                child.SetParentRow(rows(kept(1)), kept(0))
+                child.Table.Rows.Add(child)
+                rows.Add(child)
+            Next
         Catch ex As Exception
             BottomPanelActivate(ex.Message, 0, 0)
             Exit Sub

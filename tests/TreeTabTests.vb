@@ -124,6 +124,23 @@ Public Class TreeTabTests
             TestUi.Raise(view.btnTreePaste, "Click")
             Assert.Equal(3, view.ds.Tables("author").Rows.Count)
         End Using
+        ' A cut row moves with its child rows.
+        Dim path As String = TestFiles.Write("cutrows.xml", "<library><shelf id=""s1""><book>Alpha</book><book>Beta</book></shelf><shelf id=""s2""/></library>")
+        AppDefaults.SearchText = path & " "
+        Using form As New MainForm
+            form.Show()
+            Dim view As XMLView = form.View
+            view.TabXML.SelectedTab = view.Tab3
+            Dim tree As TreeView = view.XMLTrVw.DBtrVw
+            tree.SelectedNode = tree.Nodes(0).Nodes(0)
+            TestUi.Raise(view.btnTreeCut, "Click")
+            tree.SelectedNode = tree.Nodes(0)
+            TestUi.Raise(view.btnTreePaste, "Click")
+            form.SaveFile()
+            Assert.Matches("(?s)""s2"".*""s1"">\s*<book>Alpha</book>\s*<book>Beta</book>", File.ReadAllText(path))
+        End Using
+        AppDefaults.SearchText = ""
+        AppDefaults.DefaultTabName = "Tab1"
     End Sub
 
     <Fact>
