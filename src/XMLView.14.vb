@@ -73,7 +73,8 @@ Partial Public Class XMLView
         EventHangerOFF(True)
         ReWriteXMLScript(tempFile)
         EventHangerOFF(False)
-        ds.AcceptChanges()
+        ' The tree is built anew from data it may not show yet (grid edits), which accepts them.
+        If ds.HasChanges Then XMLTrVw.DataSet = ds
         XMLTrVw.Modified = False
         AppDefaults.WordWrap = True
     End Sub

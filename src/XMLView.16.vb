@@ -201,6 +201,8 @@ Partial Public Class XMLView
             MessageBox.Show("Cannot find """ & AppDefaults.ExportFolder & """.", "Replace", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             rchTextBox.Text = Replace(rchTextBox.Text, AppDefaults.ExportFolder, AppDefaults.BackupFolder, 1, -1, compare)
+            ' Setting Text clears Modified; the replacement is an edit, for the tree and grid to read.
+            rchTextBox.Modified = True
         End If
     End Sub
 

@@ -87,6 +87,17 @@ Public Class ScriptTabTests
     End Sub
 
     <Fact>
+    Public Sub ReplaceAllReachesTheTreeAndTheGrid()
+        Using form As MainForm = Open("<people><person><name>Ann</name><city>Leeds</city></person><person><name>Bob</name><city>Leeds</city></person></people>")
+            AnswerFind("Leeds", "Paris", False, False, "btnReplaceAll_Click")
+            form.View.MenuEditReplace.PerformClick()
+            form.View.TabXML.SelectedTab = form.View.Tab3
+            Assert.Equal("Paris", form.View.XMLTrVw.DBtrVw.Nodes(0).Nodes(1).Nodes(1).Text)
+            Assert.Equal("Paris", form.View.ds.Tables("person").Rows(0)("city"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub IndentAddsAndRemovesOneLevelOnTheSelectedLines()
         Using form As MainForm = Open("<r>" & vbLf & "<a/>" & vbLf & vbTab & "<b/>" & vbLf & "  <c/>" & vbLf & "</r>")
             Dim box As RSRichTextBox = form.View.rchTextBox

@@ -102,6 +102,24 @@ Public Class TreeTabTests
     End Sub
 
     <Fact>
+    Public Sub TreeTabShowsGridEditsTheScriptOrASaveTookFirst()
+        Using form As MainForm = StartTests.Start(TestFiles.Write("stale.xml", GridTabTests.Orders) & " ")
+            Dim view As XMLView = form.View
+            view.TabXML.SelectedTab = view.Tab4
+            view.DGXML.NavigateTo(0, "order")
+            For Each name As String In {"Bobby", "Bo"}
+                view.DGXML.Focus()
+                view.DGXML.CurrentCell = New DataGridCell(1, 0)
+                view.DGXML.Controls(0).Text = name
+                If name = "Bo" Then form.SaveFile() Else view.TabXML.SelectedTab = view.Tab2
+                view.TabXML.SelectedTab = view.Tab3
+                Assert.Equal(name, view.XMLTrVw.DBtrVw.Nodes(0).Nodes(1).Nodes(0).Text)
+                view.TabXML.SelectedTab = view.Tab4
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CopyPasteDuplicatesAndCutPasteMovesARow()
         Using form As New Form
             Dim view As XMLView = ShelfView(form)
