@@ -47,9 +47,11 @@ Partial Public Class XMLView
     ''' <summary>
     ''' Writes the data back into the script when the tree or the grid changed it since the script
     ''' was last read or written: the prolog kept in TopStringsEdit, then the DataSet's XML, through
-    ''' a temporary file that ReWriteXMLScript shows.
+    ''' a temporary file that ReWriteXMLScript shows. A schema takes its pending Properties change,
+    ''' as when the mouse reaches the script.
     ''' </summary>
     Friend Sub ScriptFromData()
+        If editMode = 1 Then RecompileSchemaOnMouseUp(rchTextBox, Nothing)
         If editMode <> 0 OrElse ds Is Nothing OrElse XMLTrVw.DataSet IsNot ds Then Exit Sub
         ' Leaving the grid, as a tab click does, takes its cell's edit box and drops an untouched
         ' new row.
@@ -76,8 +78,10 @@ Partial Public Class XMLView
         EventHangerOFF(True)
         ReWriteXMLScript(tempFile)
         EventHangerOFF(False)
-        ' The tree is built anew from data it may not show yet (grid edits), which accepts them.
-        If ds.HasChanges Then XMLTrVw.DataSet = ds
+        ' Away from the Tree tab, the tree is built anew from data it may not show yet (grid
+        ' edits), which accepts them; in it, the tree shows them already and keeps its state.
+        If ds.HasChanges AndAlso TabXML.SelectedTab IsNot Tab3 Then XMLTrVw.DataSet = ds
+        ds.AcceptChanges()
         XMLTrVw.Modified = False
         AppDefaults.WordWrap = True
     End Sub

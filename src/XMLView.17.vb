@@ -54,7 +54,8 @@ Partial Public Class XMLView
 
     ''' <summary>
     ''' Edits the selected node's schema object in the properties form; a change sets its
-    ''' SchemaChanged, and the script is rewritten when the mouse next reaches it.
+    ''' SchemaChanged, and the script is rewritten when the mouse next reaches it or the host
+    ''' saves or prints.
     ''' </summary>
     Private Sub ShowSchemaProperties()
         If Not _focusSuppressed Or editMode <> 1 Then Exit Sub

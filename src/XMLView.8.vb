@@ -112,9 +112,9 @@ Partial Public Class XMLView
 
     Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmCut.Click
 
-        ' Cut needs focus suppression and editMode of 1 or less. The top node is refused, so the
-        ' root item can never be cut.
-        If Not _focusSuppressed Or editMode > 1 Or tvSchema.SelectedNode Is tvSchema.TopNode Then Exit Sub
+        ' Cut needs focus suppression and editMode of 1 or less. The root item is refused, so it
+        ' can never be cut.
+        If Not _focusSuppressed Or editMode > 1 Or tvSchema.SelectedNode Is tvSchema.Nodes(0) Then Exit Sub
 
         Dim schmItem As XmlSchemaObject
         Try

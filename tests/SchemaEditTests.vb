@@ -6,20 +6,21 @@ Imports System.Xml.Schema
 Public Class SchemaEditTests
     Implements IDisposable
 
-    Private ReadOnly form As New Form
-    Private ReadOnly view As New XMLView
+    Private ReadOnly form As MainForm
+    Private ReadOnly view As XMLView
+    Private ReadOnly file As String
 
     ''' <summary>
-    ''' Opens a schema in an XMLView with the schema tree focused.
+    ''' Opens a schema in the main window with the schema tree focused.
     ''' </summary>
     Public Sub New()
-        form.Controls.Add(view)
-        form.Show()
-        view.PopulateTabs(TestFiles.Write("edit.xsd", "<?xml version=""1.0""?>" & vbLf &
+        file = TestFiles.Write("edit.xsd", "<?xml version=""1.0""?>" & vbLf &
             "<xs:schema xmlns:xs=""http://www.w3.org/2001/XMLSchema""><xs:element name=""shelf""><xs:complexType>" &
             "<xs:sequence><xs:element name=""book"" type=""xs:string""/><xs:element name=""cd"" type=""xs:string""/></xs:sequence>" &
             "<xs:attribute name=""owner"" type=""xs:string""/></xs:complexType></xs:element>" &
-            "<xs:simpleType name=""code""><xs:restriction base=""xs:string""/></xs:simpleType></xs:schema>"))
+            "<xs:simpleType name=""code""><xs:restriction base=""xs:string""/></xs:simpleType></xs:schema>")
+        form = StartTests.Start(file)
+        view = form.View
         view.tvSchema.Focus()
         TestUi.Pump()
     End Sub
@@ -57,6 +58,9 @@ Public Class SchemaEditTests
 
     <Fact>
     Public Sub RightClickSelectsTheNodeAndTheMenuFollowsTheFocus()
+        ' Scrolled to the top row, a node other than the root keeps Delete and the moves.
+        form.Height = 160
+        view.tvSchema.TopNode = Node("cd")
         Dim cd As TreeNode = Node("cd")
         TestUi.Raise(view.tvSchema, "MouseDown", New MouseEventArgs(MouseButtons.Right, 1, cd.Bounds.X + 2, cd.Bounds.Y + 2, 0))
         Assert.Same(cd, view.tvSchema.SelectedNode)
@@ -110,6 +114,14 @@ Public Class SchemaEditTests
         Choose("Schema:")
         view.MenuSchmDelete.PerformClick()
         Assert.Contains("shelf", view.rchTextBox.Text)
+        ' Scrolled, the root is still refused and the top row is cut like any other.
+        form.Height = 160
+        view.tvSchema.TopNode = Node("code")
+        view.MenuSchmCut.PerformClick()
+        Choose("code")
+        view.MenuSchmCut.PerformClick()
+        Assert.Contains("shelf", view.rchTextBox.Text)
+        Assert.DoesNotContain("""code""", view.rchTextBox.Text)
     End Sub
 
     <Fact>
@@ -136,8 +148,10 @@ Public Class SchemaEditTests
                                              End Sub)
         TestUi.Raise(view.tvSchema, "KeyDown", New KeyEventArgs(Keys.Enter))
         Assert.Same(Node("cd").Tag, shown)
-        TestUi.Raise(view.rchTextBox, "MouseEnter")
+        ' Save takes the change before the mouse reaches the script.
+        TestUi.Raise(view.btnSave, "Click")
         Assert.Contains("<xs:element name=""disc"" type=""xs:string"" />", view.rchTextBox.Text)
+        Assert.Contains("<xs:element name=""disc"" type=""xs:string"" />", System.IO.File.ReadAllText(file))
         Assert.Contains("book,disc,", Tree)
     End Sub
 
