@@ -97,7 +97,7 @@ Partial Public Class XMLView
                 ' unchanged. For a 500-character text, characters 1–200 are rewritten and 201–500
                 ' are appended as they are. The file is in the encoding the text then declares.
                 Dim str As String = Replace(Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), " encoding=""utf-16""", " encoding=""utf-8"""), "UTF-16", "UTF-8") + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
-                File.WriteAllText(MyTempFile, str, IIf(RSRichTextBox.DeclaredEncoding.CodePage = 1200, System.Text.Encoding.UTF8, RSRichTextBox.DeclaredEncoding))
+                File.WriteAllText(MyTempFile, str, IIf(RSRichTextBox.DeclaredEncoding.WebName = "utf-16", System.Text.Encoding.UTF8, RSRichTextBox.DeclaredEncoding))
 
                 Dim dSet As DataSet = New DataSet()
                 Dim fs As New FileStream(MyTempFile, FileMode.Open, FileAccess.Read)

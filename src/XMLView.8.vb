@@ -114,7 +114,7 @@ Partial Public Class XMLView
 
         ' Cut needs focus suppression and editMode of 1 or less. The root item is refused, so it
         ' can never be cut.
-        If Not _focusSuppressed Or editMode > 1 Or tvSchema.SelectedNode Is tvSchema.Nodes(0) Then Exit Sub
+        If Not _focusSuppressed Or editMode > 1 Or tvSchema.Nodes.IndexOf(tvSchema.SelectedNode) = 0 Then Exit Sub
 
         Dim schmItem As XmlSchemaObject
         Try

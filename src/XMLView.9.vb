@@ -49,18 +49,18 @@ Partial Public Class XMLView
                                     itMain.Enabled = (Not .SelectedNode Is Nothing) And editMode = 1 And clipboard.Length > 0
                                 Case "Delete"
                                     ' Delete is refused for the tree's root node.
-                                    itMain.Enabled = (Not .SelectedNode Is Nothing) And editMode = 1 And Not .SelectedNode Is .Nodes(0)
+                                    itMain.Enabled = (Not .SelectedNode Is Nothing) And editMode = 1 And .Nodes.IndexOf(.SelectedNode) <> 0
                                 Case "Move Up"
                                     ' AndAlso stops the check before SelectedNode.Index is read
                                     ' when nothing is selected. Index > 0 means the node is not
                                     ' its parent's first child. For example, with 3 siblings at
                                     ' index 0, Move Up is off.
-                                    itMain.Enabled = (Not .SelectedNode Is Nothing) AndAlso numChlNodes > 1 AndAlso .SelectedNode.Index > 0 And editMode = 1 And Not .SelectedNode Is .Nodes(0)
+                                    itMain.Enabled = (Not .SelectedNode Is Nothing) AndAlso numChlNodes > 1 AndAlso .SelectedNode.Index > 0 And editMode = 1 And .Nodes.IndexOf(.SelectedNode) <> 0
                                 Case "Move Down"
                                     ' The last sibling has Index = numChlNodes - 1. For example,
                                     ' with 3 siblings, index 2 fails Index < 2, so Move Down is
                                     ' off.
-                                    itMain.Enabled = (Not .SelectedNode Is Nothing) AndAlso numChlNodes > 1 AndAlso .SelectedNode.Index < numChlNodes - 1 And editMode = 1 And Not .SelectedNode Is .Nodes(0)
+                                    itMain.Enabled = (Not .SelectedNode Is Nothing) AndAlso numChlNodes > 1 AndAlso .SelectedNode.Index < numChlNodes - 1 And editMode = 1 And .Nodes.IndexOf(.SelectedNode) <> 0
                                 Case "Add"
                                     Dim itm As ToolStripMenuItem
                                     itMain.Enabled = (Not .SelectedNode Is Nothing) And editMode = 1
