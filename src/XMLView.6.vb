@@ -96,7 +96,7 @@ Partial Public Class XMLView
                 x = tvSchema
                 StopAtRow = 0
                 e1 = x.SelectedNode
-                x.SelectedNode = x.TopNode
+                x.SelectedNode = x.Nodes.Item(0)
                 xRow = 1
                 line = Mid(rchTextBox.Text, 1, rchTextBox.SelectionStart)
                 Do While True

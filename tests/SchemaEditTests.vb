@@ -118,6 +118,12 @@ Public Class SchemaEditTests
         form.Height = 160
         view.tvSchema.TopNode = Node("code")
         view.MenuSchmCut.PerformClick()
+        ' Scrolled, the caret's line picks its own node, not the top row.
+        view.tvSchema.TopNode = Node("cd")
+        view.rchTextBox.SelectionStart = view.rchTextBox.Text.IndexOf("""shelf""")
+        TestUi.Raise(view.rchTextBox, "GotFocus")
+        TestUi.Raise(view.tvSchema, "MouseEnter")
+        Assert.Equal("shelf", view.tvSchema.SelectedNode.Text)
         Choose("code")
         view.MenuSchmCut.PerformClick()
         Assert.Contains("shelf", view.rchTextBox.Text)
