@@ -9,7 +9,7 @@ Public Class frmDGVOptions
         Dim modeList() As DataGridViewEditMode
         Dim borderList() As DataGridViewCellBorderStyle
 
-        ' Any exception leaves the remaining controls unset, and nothing is reported.
+        ' Any exception leaves the remaining controls unset, and is shown.
         Try
             btnAltBackColor.BackColor = pri_VariousFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
             chbAlter.Checked = AppDefaults.ShowGridLines
@@ -64,7 +64,7 @@ Public Class frmDGVOptions
             'Allow To Resize Rows
             chb3.Checked = AppDefaults.ShowRowHeaders
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -119,6 +119,8 @@ Public Class frmDGVOptions
             chbAlter.Checked = True
 
             ' Reset writes AppDefaults immediately, so a later Cancel keeps these values.
+            AppDefaults.HeaderBackColor = "-2894893"
+            AppDefaults.ShowGridLines = True
             AppDefaults.TooltipFontFamily = "Tahoma"
             AppDefaults.TooltipFontStyle = "Regular"
             AppDefaults.TooltipFontSize = "8"

@@ -25,4 +25,20 @@ Public Class FormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GridOptionsResetRestoresTheAlternateRowColour()
+        AppDefaults.HeaderBackColor = CStr(Color.Red.ToArgb)
+        AppDefaults.ShowGridLines = False
+        Using grid As New frmDGVOptions
+            grid.Show()
+            TestUi.Pump()
+            Assert.False(grid.chbAlter.Checked)
+            TestUi.Raise(grid.btnReset, "Click")
+            Assert.Equal(-2894893, grid.btnAltBackColor.BackColor.ToArgb)
+            Assert.True(grid.chbAlter.Checked AndAlso grid.btnAltBackColor.Enabled)
+            Assert.Equal("-2894893", AppDefaults.HeaderBackColor)
+            Assert.True(AppDefaults.ShowGridLines)
+        End Using
+    End Sub
+
 End Class
