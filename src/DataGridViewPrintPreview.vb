@@ -105,6 +105,7 @@ Namespace FenlaRen
 
                 Document.Print()
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "Error")
             End Try
         End Sub
 
@@ -207,26 +208,29 @@ Namespace FenlaRen
                         End If
 
                         If imgType.Equals(Imaging.ImageFormat.Bmp) Then
-                            bmp.Save(strName)
+                            bmp.Save(strName, Imaging.ImageFormat.Bmp)
                         Else
                             bmp.Save(strName, imgType)
                         End If
                     End If
                 Catch ex As Exception
-                    ' Only save-stage errors are shown. Errors elsewhere in this handler are
-                    ' swallowed silently.
                     MessageBox.Show(ex.Message & vbLf & "File cannot be saved!", "Error")
                     Exit Sub
                 End Try
             Catch ex As Exception
+                ' Counting or drawing the pages failed, e.g. a bitmap too large for many pages.
+                MessageBox.Show(ex.Message & vbLf & "File cannot be saved!", "Error")
             End Try
         End Sub
 
         Private Sub FindPagesCount()
-            ' Counts pages by drawing onto a scratch page-sized bitmap until Print returns False.
-            ' The last call is counted too, so the result is at least 1. The count adds to the
-            ' current PagesCount, so callers only run this while it is 0.
+            ' Counts pages by drawing onto a scratch page-sized bitmap until Print returns False,
+            ' with dgPrint1's title and footer, which take room on every page. The last call is
+            ' counted too, so the result is at least 1. The count adds to the current PagesCount,
+            ' so callers only run this while it is 0.
             dgPrint = New DataGridViewPrint(Document, dg, True)
+            dgPrint.PrintTitle = dgPrint1.PrintTitle : dgPrint.Title = dgPrint1.Title : dgPrint.TitleFont = dgPrint1.TitleFont
+            dgPrint.PrintFooter = dgPrint1.PrintFooter : dgPrint.Footer = dgPrint1.Footer : dgPrint.FooterFont = dgPrint1.FooterFont
             Dim bmt As Bitmap = New Bitmap(1, 1)
             Dim bmp As Bitmap = New Bitmap(Document.DefaultPageSettings.PaperSize.Width, Document.DefaultPageSettings.PaperSize.Height, bmt.PixelFormat)
             Dim g As Graphics = Graphics.FromImage(bmp)

@@ -151,9 +151,12 @@ Public Class Grid
 
             grd.TableStyles.Add(tbl)
         Catch ex As Exception
+            ' The failure is shown, and the columns styled so far still make the grid's style, so
+            ' the layout and GetDefaults have the one style they read.
+            MessageBox.Show(ex.Message, "Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If Not grd.TableStyles.Contains(tbl) Then grd.TableStyles.Add(tbl)
         Finally
-            ' The Graphics is released even when styling fails, because errors above are caught
-            ' and ignored.
+            ' The Graphics is released even when styling fails.
             g.Dispose()
         End Try
     End Sub
@@ -183,6 +186,7 @@ Public Class Grid
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Print", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
