@@ -113,6 +113,9 @@ Namespace FenlaRen
         Private Sub SaveFile(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dlgSave.FileOk
             Dim fileNum As Integer
             Try
+                ' Built first, so a stylesheet that fails, and is shown, leaves the old file as it is.
+                Dim text As String = Me.XSLtext
+                If text = "" Then Exit Sub
                 fileNum = FreeFile()
                 Try
                     ' The old file is deleted first, because opening in Binary mode does not
@@ -124,19 +127,20 @@ Namespace FenlaRen
                 End Try
                 fileNum = FreeFile()
                 FileOpen(fileNum, dlgSave.FileName, OpenMode.Binary)
-                FilePut(fileNum, Me.XSLtext)
+                FilePut(fileNum, text)
                 FileClose(fileNum)
                 ' Set only after the write finishes, so any failure leaves the previous name in
                 ' place.
                 Me.XSLfileName = dlgSave.FileName
             Catch ex As System.Exception
-
+                FileClose(fileNum)
+                MessageBox.Show(ex.Message & vbLf & "File cannot be saved!", "Error")
             End Try
         End Sub
 
         ''' <summary>
-        ''' Builds the whole stylesheet as one string. Any exception makes it return an empty
-        ''' string, which SaveFile then writes as an empty file.
+        ''' Builds the whole stylesheet as one string. Any exception is shown and makes it return an
+        ''' empty string, which SaveFile does not write.
         ''' </summary>
         Private Function XSLtext() As String
             Try
@@ -165,7 +169,8 @@ Namespace FenlaRen
                     If table.ParentRelations.Count = 0 Then
                         ' Only when id is 0 is the select path prefixed with StylesheetPath plus a
                         ' slash. For example, "Root" and table "Item" give "Root/Item". id counts
-                        ' every table in the set, root or not.
+                        ' the root tables only, as PopulateNames does for ColumnCounts and
+                        ' ColumnNames.
                         Outp = Outp & "<xsl:for-each select=""" & IIf(id = 0 And table.TableName <> AppDefaults.StylesheetPath, AppDefaults.StylesheetPath & "/", "") & table.TableName & """>" & Environment.NewLine
                         Outp = Outp & "	<tr>" & Environment.NewLine
                         ' position() mod 2 gives 1 on odd records and 0 on even ones. m = 1 writes
@@ -255,8 +260,8 @@ Namespace FenlaRen
                         Outp = AppendChildTables(table, Outp, id)
                         Outp = Outp & "</tr>" & Environment.NewLine
                         Outp = Outp & "</xsl:for-each>" & Environment.NewLine
+                        id = id + 1
                     End If
-                    id = id + 1
                 Next table
                 Outp = Outp & "</table>" & Environment.NewLine
                 Outp = Outp & "</center>" & Environment.NewLine
@@ -314,14 +319,15 @@ Namespace FenlaRen
 
                 Return Outp
             Catch ex As Exception
+                MessageBox.Show(ex.Message & vbLf & "File cannot be saved!", "Error")
                 Return ""
             End Try
         End Function
 
         ''' <summary>
         ''' Writes one nested for-each per child relation, recursing into grandchildren. part is the
-        ''' root table's index in ColumnCounts. On an exception it returns an empty string, so the
-        ''' text built so far, including the caller's, is replaced.
+        ''' root table's index in ColumnCounts. An exception goes on to XSLtext, which shows it. A
+        ''' table nested in itself is written once, as the header holds its columns once.
         ''' </summary>
         Private Function AppendChildTables(ByVal parent As DataTable, ByVal Outp As String, ByVal part As Integer) As String
             Try
@@ -330,6 +336,7 @@ Namespace FenlaRen
                 Dim strColumn As String
                 Dim j, m, n As Integer
                 For Each childRel In parent.ChildRelations
+                    If childRel.ChildTable Is parent Then Continue For
                     Outp = Outp & Environment.NewLine & _
                     "	<xsl:for-each select=""" & childRel.ChildTable.TableName & """>" & Environment.NewLine
                     Outp = Outp & _
@@ -418,15 +425,15 @@ Namespace FenlaRen
                 Next childRel
                 Return Outp
             Catch ex As Exception
-                Return ""
+                Throw
             End Try
         End Function
 
         ''' <summary>
         ''' Builds one header row per root table: its visible columns followed by all descendants'
         ''' columns. Hidden columns are skipped here just as in XSLtext and AppendChildTables, so
-        ''' header and cell counts agree. ColumnNames and ColumnCounts must already be large enough;
-        ''' an index error silently stops the fill.
+        ''' header and cell counts agree. ColumnNames and ColumnCounts are sized here: a row per
+        ''' table at most, each as wide as all the set's columns.
         ''' </summary>
         Private Sub PopulateNames()
             Try
@@ -434,6 +441,11 @@ Namespace FenlaRen
                 Dim x As Integer
                 Dim Connect As DataTable
                 Dim strColumn As String
+                x = 0
+                For Each Connect In Me.DBDataSet.Tables
+                    x = x + Connect.Columns.Count
+                Next Connect
+                ReDim ColumnNames(Me.DBDataSet.Tables.Count, x), ColumnCounts(Me.DBDataSet.Tables.Count)
                 x = 0
                 For Each Connect In Me.DBDataSet.Tables
                     If Connect.ParentRelations.Count = 0 Then
@@ -466,6 +478,7 @@ Namespace FenlaRen
                 Dim strColumn As String
                 Dim childRel As DataRelation
                 For Each childRel In Parent.ChildRelations
+                    If childRel.ChildTable Is Parent Then Continue For
                     For Each row In childRel.ChildTable.Columns
                         If row.ColumnMapping <> MappingType.Hidden Then
                             strColumn = row.ColumnName
