@@ -104,7 +104,7 @@ Namespace FenlaRen
     ''' initialized to appear as if it's part of the DataGrid.
     ''' </summary>
     Protected Overrides Sub Edit(ByVal Source As System.Windows.Forms.CurrencyManager, ByVal Rownum As Integer, ByVal Bounds As System.Drawing.Rectangle, ByVal [ReadOnly] As Boolean, ByVal InstantText As String, ByVal CellIsVisible As Boolean)
-      If Me.ReadOnly Then Exit Sub
+      If Me.ReadOnly OrElse [ReadOnly] Then Exit Sub
 
       Try
         dataSourceType = Replace(DataGridTableStyle.DataGrid.DataSource.GetType().ToString(), "System.Data.", "")
@@ -149,7 +149,6 @@ Namespace FenlaRen
       hTextBox.Text = String.Empty
 
       Dim Bounds1 As System.Drawing.Rectangle = Bounds
-      previousContent.Text = hTextBox.Text
       If CellIsVisible Then
         ' The picker is inset by the margins: a 100x20 cell with xMargin 2 and yMargin 1 gives a
         ' 96x19 picker placed at +2,+1.
@@ -171,6 +170,8 @@ Namespace FenlaRen
       Catch x As FormatException
       End Try
       currentText = hTextBox.Text
+      ' RollBack restores the cell's own text, taken before any InstantText.
+      previousContent.Text = hTextBox.Text
 
       'Instant szöveg
       If Not InstantText Is Nothing Then hTextBox.Text = InstantText
@@ -283,9 +284,11 @@ Namespace FenlaRen
       Dim strText As String
       Try
         strText = FormatDate(GetColumnValueAtRow(Source, RowNum))
-        ' A non-empty value is parsed back to a date and shown in the picker's CustomFormat.
+        ' A non-empty value is parsed back to a date and shown in the picker's CustomFormat. Text
+        ' that is no date, such as the NullText of a null cell, is shown as it is.
         If strText <> "" Then strText = Format(CDate(strText), picker.CustomFormat)
       Catch fe As FormatException
+      Catch ice As InvalidCastException
 
       End Try
 
@@ -308,6 +311,8 @@ Namespace FenlaRen
       Dim foreBrush As Brush = New SolidBrush(IIf((Source.Position = RowNum) And currentGrid.IsSelected(RowNum), DataGridTableStyle.SelectionForeColor, IIf(GetDayMetrics(System.Windows.Forms.SystemInformation.UserName).Foreground.Equals(System.Drawing.Color.Empty), DataGridTableStyle.ForeColor, GetDayMetrics(System.Windows.Forms.SystemInformation.UserName).Foreground)))
 
       Paint(g, Bounds, strText, backBrush, foreBrush, AlignToRight)
+      backBrush.Dispose()
+      foreBrush.Dispose()
 
     End Sub
 
@@ -317,6 +322,7 @@ Namespace FenlaRen
         strText = FormatDate(GetColumnValueAtRow(Source, RowNum))
         If strText <> "" Then strText = Format(CDate(strText), picker.CustomFormat)
       Catch x As FormatException
+      Catch ice As InvalidCastException
 
       End Try
 
@@ -395,7 +401,6 @@ Namespace FenlaRen
     Private Overloads Sub Paint(ByVal g As System.Drawing.Graphics, ByVal Bounds As System.Drawing.Rectangle, ByVal Text As String, ByVal BackBrush As System.Drawing.Brush, ByVal ForeBrush As System.Drawing.Brush, ByVal AlignToRight As Boolean)
       Dim stringFormat As StringFormat
       Dim hBounds As System.Drawing.Rectangle = Bounds
-      Dim rect As RectangleF = hBounds
       stringFormat = New StringFormat
       If (AlignToRight) Then
         stringFormat.FormatFlags = StringFormatFlags.DirectionRightToLeft
@@ -421,6 +426,7 @@ Namespace FenlaRen
       ' small offset all around
       hBounds.Offset(0, yMargin)
       hBounds.Height -= yMargin
+      Dim rect As RectangleF = hBounds
       'Felirat Kiírása 'Text
       g.DrawString(Text, DataGridTableStyle.DataGrid.Font, ForeBrush, rect, stringFormat)
 
