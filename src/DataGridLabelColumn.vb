@@ -137,8 +137,8 @@ Inherits DataGridColumnStyle
     Protected Overrides Sub Edit(ByVal Source As CurrencyManager, ByVal Rownum As Integer, ByVal Bounds As System.Drawing.Rectangle, _
         ByVal [ReadOnly] As Boolean, ByVal InstantText As String, ByVal CellIsVisible As Boolean)
 
-        'Don't open Label if the column is read-only
-        If Me.ReadOnly Then Return
+        'Don't open Label if the column or the grid is read-only
+        If Me.ReadOnly OrElse [ReadOnly] Then Return
 
         'Store the original bounds
         Dim rect As Rectangle
@@ -151,8 +151,6 @@ Inherits DataGridColumnStyle
         ' Bounds is a structure passed ByVal, so rect keeps the unshifted cell while Bounds is
         ' adjusted below.
         rect = Bounds
-        'Remember the original text for RollBack
-        _firstLVal.Text = _Label.Text
 
         'Show the Label if the cell is visible
         If CellIsVisible Then
@@ -179,6 +177,8 @@ Inherits DataGridColumnStyle
 
         'Set the internal edited text to the Label.Text
         _LabelText = _Label.Text
+        'Remember the original text for RollBack
+        _firstLVal.Text = _Label.Text
 
         'Add the InstantText to the Label.Text
         If Not InstantText Is Nothing Then _Label.Text = InstantText
@@ -201,12 +201,11 @@ Inherits DataGridColumnStyle
     End Function
 
     ''' <summary>
-    ''' Returns a count, not pixels. In VB "r\n" is the plain three-character text, and the search
-    ''' starts at index 1, so text without a match gives 1. For an empty value, start index 1
-    ''' exceeds the length and IndexOf throws.
+    ''' One label line height for each line of the text, plus the top margin. An empty value is one
+    ''' line.
     ''' </summary>
     Protected Overrides Function GetPreferredHeight(ByVal g As Graphics, ByVal Value As Object) As Integer
-    Dim i As Integer = 0
+    Dim i As Integer = -1
     Dim _counter_height As Integer = 0
 
         Dim _cellX As New LabelContent(ValueToString(Value))
@@ -216,12 +215,12 @@ Inherits DataGridColumnStyle
         _cellX.Width = Label.Width
         _cellX.Height = Label.Height
         _cellX.IsVisible = True
-        Do While i <> -1
-            i = _cellX.Text.IndexOf("r\n", i + 1)
+        Do
+            i = _cellX.Text.IndexOf(Environment.NewLine, i + 1)
             _counter_height += 1
-        Loop
+        Loop Until i = -1
 
-        Return _counter_height
+        Return _counter_height * Label.Font.Height + _TopMargin
     End Function
 
     Protected Overrides Function GetPreferredSize(ByVal g As Graphics, ByVal Value As Object) As Size
@@ -262,8 +261,10 @@ Inherits DataGridColumnStyle
         ' Selection colours apply only when the row is both the current position and selected.
         ' Otherwise a non-empty column colour wins over the table style. IIf evaluates every
         ' branch, so DefaultGraphix runs on each call.
-        DrawText(g, Bounds, Val, New SolidBrush(CType(IIf(Source.Position = RowNum And dg.IsSelected(RowNum), DataGridTableStyle.SelectionBackColor, IIf(DefaultGraphix(SystemInformation.UserName).Background.Equals(Color.Empty), IIf(_mod, DataGridTableStyle.AlternatingBackColor, DataGridTableStyle.BackColor), DefaultGraphix(SystemInformation.UserName).Background)), Color)), _
-            New SolidBrush(CType(IIf(Source.Position = RowNum And dg.IsSelected(RowNum), DataGridTableStyle.SelectionForeColor, IIf(DefaultGraphix(SystemInformation.UserName).Foreground.Equals(Color.Empty), DataGridTableStyle.ForeColor, DefaultGraphix(SystemInformation.UserName).Foreground)), Color)), AlignToRight)
+        Using backBrush As New SolidBrush(CType(IIf(Source.Position = RowNum And dg.IsSelected(RowNum), DataGridTableStyle.SelectionBackColor, IIf(DefaultGraphix(SystemInformation.UserName).Background.Equals(Color.Empty), IIf(_mod, DataGridTableStyle.AlternatingBackColor, DataGridTableStyle.BackColor), DefaultGraphix(SystemInformation.UserName).Background)), Color)), _
+            foreBrush As New SolidBrush(CType(IIf(Source.Position = RowNum And dg.IsSelected(RowNum), DataGridTableStyle.SelectionForeColor, IIf(DefaultGraphix(SystemInformation.UserName).Foreground.Equals(Color.Empty), DataGridTableStyle.ForeColor, DefaultGraphix(SystemInformation.UserName).Foreground)), Color))
+            DrawText(g, Bounds, Val, backBrush, foreBrush, AlignToRight)
+        End Using
     End Sub
 
     ''' <summary>
@@ -375,8 +376,6 @@ Inherits DataGridColumnStyle
     Private Overloads Sub DrawText(ByVal g As Graphics, ByVal bounds As Rectangle, _
         ByVal s As String, ByVal backBrush As Brush, ByVal foreBrush As Brush, ByVal DirectionRTL As Boolean)
 
-        Dim textBounds As RectangleF = bounds
-
         'Create a string format based on the alignment settings,
         'specify right-to-left text
         Dim format As New StringFormat
@@ -405,6 +404,7 @@ Inherits DataGridColumnStyle
         'adjust the offset to account for the vertical margin
         bounds.Offset(0, _TopMargin)
         bounds.Height -= _TopMargin
+        Dim textBounds As RectangleF = bounds
         'Draw the text in the grid cell
         g.DrawString(s, Me.DataGridTableStyle.DataGrid.Font, foreBrush, textBounds, format)
 
