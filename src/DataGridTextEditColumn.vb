@@ -414,9 +414,9 @@ Public Class DataGridTextEditColumn
 
     Protected Overrides Sub Edit(ByVal Source As System.Windows.Forms.CurrencyManager, ByVal Rownum As Integer, ByVal Bounds As System.Drawing.Rectangle, ByVal [ReadOnly] As Boolean, ByVal InstantText As String, ByVal CellIsVisible As Boolean)
 
-        ' Only the column's ReadOnly property is checked here. A read-only column never shows the
+        ' A read-only column, or a read-only grid or table (the ReadOnly argument), never shows the
         ' box and never sets showText.
-        If Me.ReadOnly Then
+        If Me.ReadOnly OrElse [ReadOnly] Then
 
 
             Exit Sub
@@ -491,8 +491,6 @@ Public Class DataGridTextEditColumn
             .Text = String.Empty
             Dim realcellr As Rectangle
             realcellr = Bounds
-            ' Undo restores this snapshot.
-            oldStruc.Text = .Text
 
 
             ' The box is inset inside the cell: x moves by pxHeight, y by pxWidth, the width
@@ -532,8 +530,9 @@ Public Class DataGridTextEditColumn
             Catch FEx As FormatException
             End Try
             ' This is captured before InstantText replaces the text, so it holds the stored value,
-            ' not the typed one.
+            ' not the typed one. Undo restores the same snapshot.
             currentValueStr = .Text
+            oldStruc.Text = .Text
 
             If Not InstantText Is Nothing Then
 
@@ -660,11 +659,11 @@ Public Class DataGridTextEditColumn
     End Function
 
     ''' <summary>
-    ''' Returns one more than the number of matches found from index 1 onward. Text with no match
-    ''' gives 1.
+    ''' One line height of the box's font for each line of the text, plus the vertical inset. An
+    ''' empty value is one line.
     ''' </summary>
     Protected Overrides Function GetPreferredHeight(ByVal g As System.Drawing.Graphics, ByVal Value As Object) As Integer
-        Dim curPos As Integer = 0
+        Dim curPos As Integer = -1
         Dim currentHash As Integer = 0
         Dim prefHSetxt As TextCellStyle = New TextCellStyle(IfNullReturnDB(Value))
         prefHSetxt.BackColor4 = txtBox.BackColor
@@ -675,19 +674,12 @@ Public Class DataGridTextEditColumn
         prefHSetxt.IsEnabled = True
 
         Do
-            If (curPos = -1) Then
-
-                Exit Do
-
-
-            End If
-
-            curPos = prefHSetxt.Text.IndexOf("r\n", curPos + 1)
+            curPos = prefHSetxt.Text.IndexOf(Environment.NewLine, curPos + 1)
             currentHash += 1
 
 
         Loop Until curPos = -1
-        Return currentHash
+        Return currentHash * txtBox.Font.Height + pxWidth
 
     End Function
 
@@ -745,7 +737,8 @@ Public Class DataGridTextEditColumn
         Dim cellfore As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionForeColor, IIf((NumberEdit(SystemInformation.UserName).ForeColor3.Equals(System.Drawing.Color.Empty)), Me.DataGridTableStyle.ForeColor, NumberEdit(SystemInformation.UserName).ForeColor3)))
 
         OverrideCellMeasurement(g, Bounds, txt, cellback, cellfore, AlignToRight)
-
+        cellback.Dispose()
+        cellfore.Dispose()
 
     End Sub
 
@@ -909,7 +902,6 @@ Public Class DataGridTextEditColumn
     Private Sub OverrideCellMeasurement(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal txt As String, ByVal back As Brush, ByVal fore As Brush, ByVal horiz As Boolean)
 
         Dim str As StringFormat
-        Dim textRect As RectangleF = bounds
         str = New StringFormat
         If horiz Then str.FormatFlags = StringFormatFlags.DirectionRightToLeft
         Select Case Alignment
@@ -932,6 +924,7 @@ Public Class DataGridTextEditColumn
         g.FillRectangle(back, bounds)
         bounds.Offset(0, pxWidth)
         bounds.Height -= pxWidth
+        Dim textRect As RectangleF = bounds
         g.DrawString(txt, DataGridTableStyle.DataGrid.Font, fore, textRect, str)
         str.Dispose()
 
