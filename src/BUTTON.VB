@@ -78,6 +78,7 @@ Public Class Button
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Me._TipShow.Hide()
+        If disposing Then Me._TipShow.Dispose()
         MyBase.Dispose(disposing)
     End Sub 'Dispose
 
@@ -118,12 +119,12 @@ Public Class Button
     End Sub 'OnMouseDown
 
     Protected Overrides Sub OnEnter(ByVal e As EventArgs)
-        Me.Invalidate(Me.Bounds)
+        Me.Invalidate()
         MyBase.OnEnter(e)
     End Sub 'OnEnter
 
     Protected Overrides Sub OnLeave(ByVal e As EventArgs)
-        Me.Invalidate(Me.Bounds)
+        Me.Invalidate()
         If Me.m_ButtonTipText <> String.Empty Then Me._TipShow.Hide()
         MyBase.OnLeave(e)
     End Sub 'OnLeave
@@ -279,6 +280,7 @@ Public Class Button
                 _atrib.SetGamma(0.6F)
                 Dim _t_rect As New Rectangle(iOffsetX, iOffsetY, Me.Image.Width, Me.Image.Height)
                 e.Graphics.DrawImage(Me.Image, _t_rect, 0, 0, Me.Image.Width, Me.Image.Height, GraphicsUnit.Pixel, _atrib)
+                _atrib.Dispose()
             End If
         End If
         e.Graphics.DrawString(Me.Text, Me.Font, System.Drawing.SystemBrushes.ControlText, CType(ptCentered.X, Single), CType(ptCentered.Y, Single))
@@ -287,7 +289,7 @@ Public Class Button
     Protected Overrides Sub OnClick(ByVal e As EventArgs)
         If Me._State = States.Clicked Then
             Me._State = States.Normal
-            Me.Invalidate(Me.Bounds)
+            Me.Invalidate()
         End If
         If Me._DialogResult <> System.Windows.Forms.DialogResult.None Then
 
@@ -304,13 +306,15 @@ Public Class Button
     End Sub 'OnKeyDown
 
     Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
+        ' Enter pressed the button in OnKeyDown; its release clicks it.
+        If e.KeyData = Keys.Enter And Me._State = States.Clicked Then Me.PerformClick()
         MyBase.OnKeyUp(e)
     End Sub 'OnKeyUp
 
     Protected Overrides Sub OnResize(ByVal e As EventArgs)
         Me.Bounds = New Rectangle(Me.Left, Me.Top, Me.Width, Me.Height)
         OnParentChanged(e)
-        Me.Invalidate(Me.Bounds)
+        Me.Invalidate()
         MyBase.OnResize(e)
     End Sub 'OnResize
 
@@ -327,7 +331,10 @@ Public Class Button
         Dim outline As New Drawing2D.GraphicsPath
         outline.AddPolygon(New Point() {New Point(1, 0), New Point(w - 1, 0), New Point(w - 1, 1), New Point(w, 1), New Point(w, h - 1), New Point(w - 1, h - 1), _
             New Point(w - 1, h), New Point(1, h), New Point(1, h - 1), New Point(0, h - 1), New Point(0, 1), New Point(1, 1)})
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(outline)
+        outline.Dispose()
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
         Me.BackColor = Color.FromKnownColor(KnownColor.Window)
         SetRects()
         MyBase.OnParentChanged(e)
@@ -391,6 +398,11 @@ Public Class Button
         Dim w As Integer = Me.Width
         Dim h As Integer = Me.Height
         ci = New ColorInterface
+        ' The brushes and pens made for the previous size are released first.
+        For Each old As IDisposable In New IDisposable() {_Brush00, _Brush01, _Brush02, _Brush03, _Brush04, _Brush07, _Brush10, _Brush11, _Pen01, _Pen02, _Pen03, _Pen04, _Pen05, _Pen06, _
+                _Pen07, _Pen08, _Pen09, _Pen10, _Pen11, _Pen12, _Pen13, _Pen14, _Pen15, _Pen16, _Pen17, _Pen18, _Pen19, _Pen20, _Pen21, _Pen22, _Pen23, _Pen24}
+            If old IsNot Nothing Then old.Dispose()
+        Next
 
         Me._Brush00 = ci.Brush00(New Rectangle(0, 0, w, h))
         Me._Brush02 = ci.Brush02(New Rectangle(2, 3, (w - 4), (h - 7)))

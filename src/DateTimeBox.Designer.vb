@@ -7,6 +7,11 @@ Partial Public Class DateTimeBox
     'Required by the Control Designer
     Private components As System.ComponentModel.IContainer
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
             If Not (components Is Nothing) Then

@@ -71,10 +71,11 @@ Partial Public Class DateTimeBox
                             If dgCell.ColumnNumber + 1 <> dg.VisibleColumnCount And DateTimeInput.SelectionStart >= DateTimeInput.TextLength Then
                                 Me.Finalize()
                                 pendingMove = "END"
+                                atBoundary = False
                                 Exit Function
                             End If
                         Else
-                            If DateTimeInput.SelectionStart = 0 Then
+                            If DateTimeInput.SelectionStart >= DateTimeInput.TextLength Then
                                 atBoundary = True
                             End If
 
@@ -86,6 +87,7 @@ Partial Public Class DateTimeBox
                             If dgCell.ColumnNumber > 0 And DateTimeInput.SelectionStart = 0 Then
                                 Me.Finalize()
                                 pendingMove = "HOME"
+                                atBoundary = False
                                 Exit Function
                             End If
                         Else

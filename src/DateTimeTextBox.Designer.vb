@@ -13,10 +13,16 @@ Partial Class DateTimeTextBox
 
     Dim components As System.ComponentModel.Container
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
     Dim dateTT As System.Windows.Forms.ToolTip
 
     Private Sub InitializeComponent()
-        dateTT = New ToolTip()
+        components = New System.ComponentModel.Container
+        dateTT = New ToolTip(components)
         Me.ResumeLayout()
     End Sub
 End Class

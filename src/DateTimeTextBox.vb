@@ -126,7 +126,7 @@ Public Class DateTimeTextBox
     Private pendingText As String
 
     'functions to set range and behaviour
-    Private Sub DateTimeTextBox_Enter(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DateTimeTextBox_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Enter
         ' fieldLength is the full text length for the stencil: "12/31/2024" is 10, "12/31/24" and
         ' "23:59:59" are 8, and "23:59" is 5. It stays 0 until this runs.
         Try
@@ -164,6 +164,7 @@ Public Class DateTimeTextBox
         'Save the initial state in case it is unavoidable 
         'and has to be restored on focus loss
         activeString = Me.Text
+        MyBase.OnGotFocus(e)
     End Sub
 
     Protected Overrides Sub OnLostFocus(ByVal e As System.EventArgs)
@@ -176,11 +177,14 @@ Public Class DateTimeTextBox
 
             'Make sure month is not > 13 etc
             If _Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMM24 Or _Stencil = Stencils.HHMMSS12 Or _Stencil = Stencils.HHMMSS24 Then
-                ' Hours up to 12 (12-hour) or 24 (24-hour) pass.
+                ' Hours up to 12 (12-hour) or 24 (24-hour) pass, 24 only with zero minutes and seconds.
                 If CInt(Me.Text.Substring(0, 2)) > IIf(_Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMMSS12, 12, 24) Then
                     Me.Text = activeString
                     Exit Sub
                 ElseIf CInt(Me.Text.Substring(3, 2)) > 59 Then
+                    Me.Text = activeString
+                    Exit Sub
+                ElseIf CInt(Me.Text.Substring(0, 2)) = 24 And CInt(Replace(Me.Text.Substring(3), _DelimiterChar, "")) > 0 Then
                     Me.Text = activeString
                     Exit Sub
                 End If
@@ -237,13 +241,17 @@ Public Class DateTimeTextBox
             End If
 
         Catch ex As Exception
-            ' Non-digits in a field make the parse throw, and the text is then kept as typed.
-            Exit Sub
+            ' Non-digits in a field make the parse throw, and the saved text is restored; an empty
+            ' box stays empty.
+            If Me.Text <> "" Then Me.Text = activeString
+        Finally
+            MyBase.OnLostFocus(e)
         End Try
     End Sub
 
     Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
         DateTimeTextBox_KeyUp(Me, e)
+        MyBase.OnKeyUp(e)
     End Sub
     'Prevents 'slipage 'into bad state
     Private Sub DateTimeTextBox_KeyUp(ByVal sender As Object, ByVal e As EventArgs)
@@ -355,6 +363,9 @@ Public Class DateTimeTextBox
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Try
+            ' Control characters other than backspace are the clipboard and select-all shortcuts,
+            ' left to the box.
+            If Char.IsControl(e.KeyChar) And e.KeyChar <> ChrW(8) Then Exit Sub
             'Prevent screwing up with delimiter in date fields
             'Set delimiter char if empty
             If _Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY Or _Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY Or _Stencil = Stencils.YYYYMMDD Then
@@ -376,6 +387,8 @@ Public Class DateTimeTextBox
             ' A failure leaves e.Handled as already set, so a key not yet marked handled is
             ' inserted as typed.
             Exit Sub
+        Finally
+            MyBase.OnKeyPress(e)
         End Try
     End Sub
 
@@ -550,10 +563,14 @@ Public Class DateTimeTextBox
                 Else
                     'Don't allow a single digit before the delimiter
                     Dim position As StyledText = GetValues(CType(IIf(pm = -1, Text.Substring(pm + 1), Text), String))
-                    If TextBoxElements.Count = 1 Then
+                    ' Count = 2 is a one-digit field at the end of the text, which gets its zero
+                    ' when another field follows; an empty or one-digit field takes no delimiter.
+                    If TextBoxElements.Count = 2 And SelectionStart = textLength And textLength + 2 < fieldLength Then
                         Text = position.Text.Insert(pm + 1, "0")
                         Me.AppendText(_DelimiterChar)
                         LastElement.Count += 1
+                        e.Handled = True
+                    ElseIf TextBoxElements.Count < 3 Then
                         e.Handled = True
                     End If
                 End If
@@ -688,10 +705,9 @@ Public Class DateTimeTextBox
                                     Text = position1.Text.Insert(8, "")
                                     LastElement.Count += 1
                                 End If
-                                ' The year passed is -1, so February is judged against the current
-                                ' year, not the typed one. An invalid day only shows a message,
-                                ' because the digit is already appended.
-                                If Not ValidMonthDay(CType(Replace(Text.Substring(5, 2), _DelimiterChar, ""), Integer), CType(firstHalf, Integer), -1) Then
+                                ' February is judged against the typed year. An invalid day only
+                                ' shows a message, because the digit is already appended.
+                                If Not ValidMonthDay(CType(Replace(Text.Substring(5, 2), _DelimiterChar, ""), Integer), CType(firstHalf, Integer), CType(Text.Substring(0, 4), Integer)) Then
                                     showMsg(IIf(ErrMessageRightDay = "", "Make sure this month has that day", ErrMessageRightDay))
                                 Else
                                     If TextBoxElements.Count = 2 Then LastElement.Count += 1
@@ -737,6 +753,14 @@ Public Class DateTimeTextBox
                             End If
                             AppendText(_DelimiterChar)
                             LastElement.Count += 1
+                            e.Handled = True
+                        ElseIf LastElement.Count = 1 And TextBoxElements.Count = 2 Then
+                            ' A one-digit month gets a zero before the typed delimiter.
+                            Text = Text.Insert(pm + 1, "0")
+                            AppendText(_DelimiterChar)
+                            LastElement.Count += 1
+                            e.Handled = True
+                        ElseIf TextBoxElements.Count < 3 Then
                             e.Handled = True
                         End If
                     End If
@@ -944,12 +968,14 @@ Public Class DateTimeTextBox
                     Else
                         'Don't allow single digits for days or months
                         Dim position As StyledText = GetValues(CType(IIf(pm = -1, Text.Substring(pm + 1), Text), String))
-                        ' As in the time handler, only an empty field gets a zero before the typed
-                        ' delimiter.
-                        If TextBoxElements.Count = 1 Then
+                        ' As in the time handler, a one-digit day or month gets a zero before the
+                        ' typed delimiter, and an empty or one-digit field takes none.
+                        If TextBoxElements.Count = 2 And LastElement.Count < 2 Then
                             Text = position.Text.Insert(pm + 1, "0")
                             Me.AppendText(_DelimiterChar)
                             LastElement.Count += 1
+                            e.Handled = True
+                        ElseIf TextBoxElements.Count < 3 Then
                             e.Handled = True
                         End If
                     End If

@@ -13,6 +13,11 @@ Partial Class NumericBox
 
     Private components As System.ComponentModel.IContainer
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
     Public WithEvents EditBox As NumericTextBox
 
 #Region " Windows Form Designer generated code "

@@ -57,8 +57,9 @@ Public Class NumericBox
                                 Finalize()
                                 currentDirection = "END"
                             End If
+                            GoPosIsHome = False
 
-                        ElseIf EditBox.SelectionStart = 0 Then
+                        ElseIf EditBox.SelectionStart >= EditBox.TextLength Then
                             GoPosIsHome = True
                         End If
 
@@ -70,6 +71,7 @@ Public Class NumericBox
                                 Finalize()
                                 currentDirection = "HOME"
                             End If
+                            GoPosIsHome = False
                         Else
                             If EditBox.SelectionStart = 0 Then
                                 GoPosIsHome = True

@@ -15,8 +15,14 @@ Partial Class NumericTextBox
 
     Dim components As System.ComponentModel.Container
 
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
     Private Sub InitializeComponent()
-        ToolTip1 = New System.Windows.Forms.ToolTip()
+        components = New System.ComponentModel.Container
+        ToolTip1 = New System.Windows.Forms.ToolTip(components)
         Me.ResumeLayout()
     End Sub
 

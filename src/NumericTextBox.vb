@@ -135,6 +135,7 @@ Public Class NumericTextBox
 
         ' Kept so OnLostFocus can restore the text when the final value breaks a limit.
         OldText = Me.Text
+        MyBase.OnGotFocus(e)
 
     End Sub
     Protected Overrides Sub OnLostFocus(ByVal e As System.EventArgs)
@@ -174,12 +175,15 @@ Public Class NumericTextBox
                 End If
             End If
         Catch ex As Exception
+        Finally
+            MyBase.OnLostFocus(e)
         End Try
 
     End Sub
 
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
         onUpJump(Me, e)
+        MyBase.OnKeyUp(e)
     End Sub
 
     Private Sub onUpJump(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -194,8 +198,10 @@ Public Class NumericTextBox
             If maxValueField <> 0 Then
                 If CDbl(IIf(DelimiterChar = ".", Me.Text, Replace(Me.Text, delimiterField, "."))) > maxValueField Then
                     ' CheckMaxValue is the text before the last keystroke. With maximum 100,
-                    ' typing "5" after "10" returns the text to "10".
+                    ' typing "5" after "10" returns the text to "10", the caret back before the "5".
+                    Dim caret As Integer = Me.SelectionStart - Me.TextLength + Len(CheckMaxValue)
                     Me.Text = CheckMaxValue
+                    Me.SelectionStart = caret
                     RunErrMessage(IIf(ErrMessageMaxValue = "", "Max value is " & maxValueField, ErrMessageMaxValue))
 
                 End If
@@ -255,7 +261,7 @@ Public Class NumericTextBox
             If e.KeyChar <> DelimiterChar Then
                 ' Blocks a digit right of the separator once DecimalLength decimals exist before
                 ' the caret.
-                If DecimalLength <> 0 And pointer.Index > 0 Then
+                If DecimalLength <> 0 And pointer.Index > 0 And Not Char.IsControl(e.KeyChar) Then
                     If ddigits.Index >= DecimalLength And Me.SelectionStart > pointer.Index Then
                         e.Handled = True
                         RunErrMessage(IIf(ErrMessageDigits = "", "Please enter " & DecimalLength & " digits after dot only", ErrMessageDigits))
@@ -281,8 +287,9 @@ Public Class NumericTextBox
                 End Try
 
 
-                ' A minus is accepted only at the start of the text.
-                If Char.IsDigit(e.KeyChar) Or (e.KeyChar = "-" And Me.SelectionStart = 0 And claud = True) Then
+                ' A minus is accepted only at the start of the text. Control characters are the
+                ' clipboard and select-all shortcuts, left to the box.
+                If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or (e.KeyChar = "-" And Me.SelectionStart = 0 And claud = True) Then
                     e.Handled = False
                 Else
                     e.Handled = True
@@ -308,6 +315,8 @@ Public Class NumericTextBox
 
         Catch ex As Exception
 
+        Finally
+            MyBase.OnKeyPress(e)
         End Try
     End Sub
 

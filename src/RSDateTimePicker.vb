@@ -13,6 +13,7 @@ Inherits DateTimePicker
 
     Protected Overrides Function ProcessKeyMessage(ByRef m As System.Windows.Forms.Message) As Boolean
         PreProcessKey = m.WParam.ToInt32
+        Return MyBase.ProcessKeyMessage(m)
     End Function
 End Class
 

@@ -41,6 +41,7 @@ Public Class TextEdit
         ' WParam is the virtual-key code for key-down and key-up messages, but the character code
         ' for character messages.
         Me.PreProcessKey = m.WParam.ToInt32
+        Return MyBase.ProcessKeyMessage(m)
     End Function
 
 

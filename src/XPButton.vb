@@ -72,6 +72,7 @@ Public Class XPButton
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Hiding the tip first keeps it from staying on screen after the button is disposed.
         tip.Hide()
+        If disposing Then tip.Dispose()
         MyBase.Dispose(disposing)
     End Sub
     Protected Overrides Sub OnMouseEnter(ByVal e As System.EventArgs)
@@ -119,11 +120,11 @@ Public Class XPButton
     End Sub
     Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
         ' Focus changes image brightness, so entering or leaving repaints the button.
-        Me.Invalidate(Me.Bounds)
+        Me.Invalidate()
         MyBase.OnEnter(e)
     End Sub
     Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
-        Me.Invalidate(Me.Bounds)
+        Me.Invalidate()
         If mButtonTipText <> String.Empty Then
             tip.Hide()
         End If
@@ -287,6 +288,7 @@ Public Class XPButton
                         imageAtb.SetGamma(0.6)
                         Dim r As Rectangle = New Rectangle(intImageXPos, intImageYPos, mImage.Width, mImage.Height)
                         e.Graphics.DrawImage(mImage, r, 0, 0, mImage.Width, mImage.Height, GraphicsUnit.Pixel, imageAtb)
+                        imageAtb.Dispose()
                     End If
                 End If
                 e.Graphics.DrawString(Me.Text, Me.Font, System.Drawing.SystemBrushes.ControlText, pTextPoint.X, pTextPoint.Y)
@@ -301,7 +303,7 @@ Public Class XPButton
         ' was Clicked.
         If State = States.Clicked Then
             State = States.Normal
-            Me.Invalidate(Me.Bounds)
+            Me.Invalidate()
         End If
         ' Setting a form's DialogResult to anything but None closes it when it is shown modally.
         ' None leaves the form open, so the property is only written when a result was chosen.
@@ -343,21 +345,24 @@ Public Class XPButton
         somepath.AddPolygon(curveButton)
         ' The twelve points trace the outline with one pixel cut from each corner, so the clip
         ' region makes the corners look rounded. It depends on Width and Height and is rebuilt on
-        ' every resize.
+        ' every resize, and the previous region is released.
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(somepath)
+        somepath.Dispose()
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
         Me.BackColor = Drawing.Color.FromKnownColor(KnownColor.Window)
         RefreshColor()
         MyBase.OnParentChanged(e)
     End Sub
     Protected Overrides Sub OnKeyDown(ByVal ke As System.Windows.Forms.KeyEventArgs)
         If ke.KeyData = Keys.Enter Then
-            ' Enter only gives the pressed look through a synthetic left press; OnKeyUp raises no
-            ' click of its own.
+            ' Enter gives the pressed look through a synthetic left press, and OnKeyUp clicks.
             Me.OnMouseDown(New System.Windows.Forms.MouseEventArgs(Windows.Forms.MouseButtons.Left, 1, 2, 2, 0))
         End If
         MyBase.OnKeyDown(ke)
     End Sub
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
+        If e.KeyData = Keys.Enter And State = States.Clicked Then Me.PerformClick()
         MyBase.OnKeyUp(e)
     End Sub
     Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
@@ -366,7 +371,7 @@ Public Class XPButton
         ' step with the new size. Each resize also resets BackColor to Window and raises the
         ' ParentChanged event again.
         Me.OnParentChanged(e)
-        Me.Invalidate(Me.Bounds)
+        Me.Invalidate()
         MyBase.OnResize(e)
     End Sub
     ''' <summary>
@@ -452,6 +457,13 @@ Public Class XPButton
     Private Sub RefreshColor()
         Dim buttonsize As Integer = Me.Width
         Dim ibuttonsize As Integer = Me.Height
+        ' The brushes and pens made for the previous size are released first.
+        For Each old As IDisposable In New IDisposable() {brBackgroundSet001, brMouseOveredGradientSet001, brBorderSet001, brBorderSet002, brBaseColor04, brClickedGradientSet001, _
+                pnMouseOveredGradientSet001, pnMouseOveredGradientSet002, pnMouseOveredGradientSet003, pnMouseOveredGradientSet004, pnMouseOveredGradientSet005, _
+                pnBorderSet001, pnBorderSet002, pnBorderSet003, pnBorderSet004, pnBorderSet005, pnBorderSet006, pnBorderSet007, pnBorderSet008, pnBaseColor05, pnBaseColor03, pnBaseColor04, _
+                pnClickedGradientSet001, pnClickedGradientSet002, pnClickedGradientSet003, pnClickedGradientSet004, pnClickedGradientSet005, pnClickedGradientSet006, brBaseColor02, brBaseColor01, pnBaseColor01, pnBaseColor02}
+            If old IsNot Nothing Then old.Dispose()
+        Next
         With New ColorInterface
             brBackgroundSet001 = .Brush00(New Rectangle(0, 0, buttonsize, ibuttonsize))
             brMouseOveredGradientSet001 = .Brush01(New Rectangle(2, 2, buttonsize - 5, ibuttonsize - 7))
