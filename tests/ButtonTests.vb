@@ -23,13 +23,18 @@ Public Class ButtonTests
     End Function
 
     ''' <summary>
-    ''' Sees the button on screen, shows its tip on hover and hides it on leave, and checks that
-    ''' normal, hovered, pressed and disabled paint differently. tipField names the button's tip window.
+    ''' Sees the button on screen, repaints it when it takes the focus, shows its tip on hover and
+    ''' hides it on leave, and checks that normal, hovered, pressed and disabled paint differently.
+    ''' tipField names the button's tip window.
     ''' </summary>
     Private Sub CheckStatesAndTip(ByVal b As Object, ByVal tipField As String)
         Dim tip As TipTextMark = TestUi.Field(b, tipField)
         Dim colours As New HashSet(Of Integer) From {EdgeColor(b)}
         Assert.Equal(EdgeColor(b), ScreenColor(b))
+        Dim repainted As Boolean
+        AddHandler CType(b, Control).Invalidated, Sub(s, e) repainted = e.InvalidRect.IntersectsWith(b.ClientRectangle)
+        TestUi.Raise(b, "Enter")
+        Assert.True(repainted)
         b.ButtonTipText = "Tip"
         TestUi.Raise(b, "MouseEnter")
         Assert.True(tip.Visible)
@@ -47,15 +52,30 @@ Public Class ButtonTests
         Assert.Equal(4, colours.Count)
     End Sub
 
+    ''' <summary>
+    ''' Presses and releases Enter on the button (its form has no default button): it clicks once
+    ''' and is drawn released again.
+    ''' </summary>
+    Private Sub EnterClicksOnce(ByVal b As Control)
+        Dim clicks As Integer
+        AddHandler b.Click, Sub() clicks += 1
+        TestUi.Raise(b, "KeyDown", New KeyEventArgs(Keys.Enter))
+        Dim pressed As Integer = EdgeColor(b)
+        TestUi.Raise(b, "KeyUp", New KeyEventArgs(Keys.Enter))
+        Assert.Equal(1, clicks)
+        Assert.NotEqual(pressed, EdgeColor(b))
+    End Sub
+
     <Fact>
     Public Sub ButtonPaintsItsStatesShowsItsTipClicksAndDisposes()
         Dim f As New Form
         Dim b As New FenlaRen.Button
         f.Controls.Add(b)
-        b.Size = New Size(90, 24)
+        b.Bounds = New Rectangle(120, 40, 90, 24)
         f.Show()
         TestUi.Pump()
         CheckStatesAndTip(b, "_TipShow")
+        EnterClicksOnce(b)
         Dim clicks As Integer
         AddHandler b.Click, Sub() clicks += 1
         b.DialogResult = DialogResult.OK
@@ -72,6 +92,7 @@ Public Class ButtonTests
         f.Show()
         TestUi.Pump()
         CheckStatesAndTip(f.Button1, "tip")
+        EnterClicksOnce(f.btnSecureCode)
         f.Button1.PerformClick()
         Assert.True(f.IsDisposed)
     End Sub

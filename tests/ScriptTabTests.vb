@@ -64,6 +64,14 @@ Public Class ScriptTabTests
             form.View.MenuEditFind.PerformClick()
             Assert.Equal({3, 4}, {box.SelectionStart, box.SelectionLength})
             Assert.False(AppDefaults.WordWrap)
+            ' A new term far into a long script is highlighted match by match, in well under the
+            ' seconds a step of one term length at a time took.
+            box.Text = "<r>" & String.Join(vbLf, Enumerable.Repeat("<a>alpha</a>", 4000)) & "gamma</r>"
+            AnswerFind("gamma", "", False, False, "btnFind_Click")
+            Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+            Press(form.View.btnFind)
+            Assert.InRange(watch.ElapsedMilliseconds, 0, 3000)
+            Assert.Equal({box.TextLength - 9, 5}, {box.SelectionStart, box.SelectionLength})
         End Using
     End Sub
 
