@@ -11,6 +11,9 @@ Partial Public Class XMLView
 
         Except = 0
 
+        ' The schema reader opened in either branch below is closed when the load ends, however it
+        ' ends.
+        Dim ValidateThis As StreamReader = Nothing
         Try
 
 
@@ -84,8 +87,6 @@ Partial Public Class XMLView
             btnAssignTo.Visible = False
             btnAssignFrom.Visible = False
             Refresh()
-
-            Dim ValidateThis As StreamReader
 
             If Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strFileExtn2 Then
                 btnAssignTo.Visible = True
@@ -528,9 +529,9 @@ Partial Public Class XMLView
 
                     ' A schema is kept in the encoding its declaration names, as a document is.
                     AppDefaults.ErrorLogPath = StringConstants.strT2
-                    Dim declReader As New XmlTextReader(filename)
-                    If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.ErrorLogPath = declReader.GetAttribute("encoding")
-                    declReader.Close()
+                    Using declReader As New XmlTextReader(filename)
+                        If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.ErrorLogPath = declReader.GetAttribute("encoding")
+                    End Using
 
                     If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
 
@@ -691,8 +692,6 @@ Partial Public Class XMLView
                 BuildSchemaTreeSafely(schema, tvSchema.Nodes(0))
                 tvSchema.ExpandAll()
             End If
-            ' Closes the schema reader opened in either branch.
-            ValidateThis.Close()
 
 
             OpenProgress.Value = 100
@@ -776,6 +775,8 @@ Partial Public Class XMLView
             ' Any failure is shown in the bottom panel. EndCircularProgress after it runs on
             ' success and on error, but not on the Exit Sub paths, which call it themselves.
             BottomPanelActivate(ex.Message, 0, 0)
+        Finally
+            If ValidateThis IsNot Nothing Then ValidateThis.Close()
         End Try
         EndCircularProgress()
     End Sub

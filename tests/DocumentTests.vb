@@ -87,6 +87,23 @@ Public Class DocumentTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MalformedSchemaIsShownAndItsMendSaved()
+        Const Root As String = "<xs:schema xmlns:xs=""http://www.w3.org/2001/XMLSchema"">"
+        ' A broken declaration, then a broken element.
+        For Each content As String In {"<?xml version=1.0?>" & vbLf & Root & "</xs:schema>", "<?xml version=""1.0""?>" & vbLf & Root & "<xs:element name=""a""></xs:schema>"}
+            Using form As MainForm = Open("broken.xsd", content)
+                Assert.Equal(content, form.View.rchTextBox.Text)
+                ' The failed read holds the file no longer, so the mended text is saved.
+                form.View.rchTextBox.Text = "<?xml version=""1.0""?>" & vbLf & Root & "</xs:schema>"
+                Dim refused As Timer = TestUi.AnswerDialog("MessageBoxForm", Sub(f) f.Close())
+                TestUi.Raise(form.View.btnSave, "Click")
+                refused.Dispose()
+                Assert.Equal(form.View.rchTextBox.Text, System.IO.File.ReadAllText(Path.Combine(Path.GetTempPath(), "FenlaRenTests", "broken.xsd")))
+            End Using
+        Next
+    End Sub
+
     Private Const Shelf As String = "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<shelf>" & vbLf &
         "  <book><title>A</title><year>2001</year><isbn>1</isbn></book>" & vbLf & "</shelf>" & vbLf
 
