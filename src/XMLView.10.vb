@@ -43,10 +43,6 @@ Partial Public Class XMLView
             frmparent = frmparent.parent
             Try
                 frmparent.createNewFile(1)
-                ' These two settings change only after createNewFile(1) has returned without
-                ' throwing.
-                AppDefaults.ErrorLogPath = AppDefaults.XsltPath
-                AppDefaults.TemplateName = AppDefaults.XmlDeclaration
                 Exit Do
             Catch ex As Exception
             End Try

@@ -220,8 +220,6 @@ Partial Public Class XMLView
                 tmpX = CallByName(tmpX, StringConstants.avo, CallType.Get)
                 Try
                     CallByName(tmpX, StringConstants.avq, CallType.Method, 1)
-                    AppDefaults.ErrorLogPath = AppDefaults.XsltPath
-                    AppDefaults.TemplateName = AppDefaults.XmlDeclaration
                     Exit Do
                 Catch ex As Exception
                 End Try

@@ -154,6 +154,17 @@ Public Class FileKindTests
             TestUi.Raise(form.View.NewXmlButton, "Click")
             Convert(form.View, "ISO-8859-1")
             Assert.StartsWith("<?xml version=""1.0"" encoding=""ISO-8859-1""?>", form.View.rchTextBox.Text)
+            ' A new document given up for a cancelled save keeps the encoding it is saved in.
+            form.View.rchTextBox.Text = form.View.rchTextBox.Text.Replace("<root>", "<root>Zürich")
+            form.View.rchTextBox.Modified = True
+            TestUi.AnswerDialog("MessageBoxForm", Sub(f) f.DialogResult = DialogResult.Yes)
+            TestUi.AnswerDialog("DialogForm", Sub(f) f.CancelButton.PerformClick())
+            TestUi.Raise(form.View.NewXmlButton, "Click")
+            Dim saved As String = TestFiles.Write("latin1.xml", "")
+            System.IO.File.Delete(saved)
+            TestUi.ChooseFile(saved)
+            TestUi.Raise(form.View.btnSave, "Click")
+            Assert.Contains("<root>Zürich", System.Text.Encoding.GetEncoding("ISO-8859-1").GetString(System.IO.File.ReadAllBytes(saved)))
         End Using
     End Sub
 
