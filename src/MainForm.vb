@@ -58,11 +58,11 @@ Public Class MainForm
         If Not CheckFileModified() Then Exit Sub
         Dim path As String = AppDefaults.UserDataFolder & "New1.xml"
         ' As Assign XSD from file does, the schema goes beside the data's root, both in an element
-        ' named after the document, so the root is validated.
+        ' named after the document (encoded as an element name), so the root is validated.
         Using writer As New XmlTextWriter(path, System.Text.Encoding.UTF8)
             writer.Formatting = Formatting.Indented
             writer.WriteStartDocument()
-            writer.WriteStartElement(View.XMLfileName)
+            writer.WriteStartElement(XmlConvert.EncodeLocalName(View.XMLfileName))
             View.XMLTrVw.DataSet.WriteXmlSchema(writer)
             View.XMLTrVw.DataSet.WriteXml(writer, XmlWriteMode.IgnoreSchema)
             writer.WriteEndElement()

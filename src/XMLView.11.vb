@@ -361,8 +361,9 @@ Partial Public Class XMLView
                         End If
                     Next
                     ' Wraps the inserted schema and the existing root in a new element named after
-                    ' XMLfileName, so the document still has a single root.
-                    tmptext = Mid(tmptext, 1, tmp) & "<" & XMLfileName & ">" & vbLf & rawData & Mid(tmptext, tmp + 1) & vbLf & "</" & XMLfileName & ">"
+                    ' XMLfileName, encoded as an element name, so the document still has a single
+                    ' root. "2 shelf.xml" gives "_x0032__x0020_shelf.xml".
+                    tmptext = Mid(tmptext, 1, tmp) & "<" & XmlConvert.EncodeLocalName(XMLfileName) & ">" & vbLf & rawData & Mid(tmptext, tmp + 1) & vbLf & "</" & XmlConvert.EncodeLocalName(XMLfileName) & ">"
 
 
                     Try

@@ -121,6 +121,14 @@ Public Class DocumentTests
             form.View.ValidateXML(False)
             Assert.Equal(0, form.View.ErrorListBox.Items.Count)
         End Using
+        ' A document whose name is no element name is wrapped all the same.
+        Using form As MainForm = Open("2 shelf.xml", Shelf)
+            TestUi.ChooseFile(xsd)
+            TestUi.Raise(form.View.btnAssignFrom, "Click")
+            Assert.Contains("<_x0032__x0020_shelf.xml>", form.View.rchTextBox.Text)
+            form.View.ValidateXML(False)
+            Assert.Equal(0, form.View.ErrorListBox.Items.Count)
+        End Using
     End Sub
 
     <Fact>
@@ -133,6 +141,10 @@ Public Class DocumentTests
             Assert.Contains("<title>A</title>", text)
             form.View.ValidateXML(False)
             Assert.Equal(0, form.View.ErrorListBox.Items.Count)
+        End Using
+        Using form As MainForm = Open("2 shelf.xml", Shelf)
+            TestUi.Raise(form.View.btnAssignTo, "Click")
+            Assert.Matches("<_x0032__x0020_shelf.xml>\s*<xs:schema id=""shelf""", form.View.rchTextBox.Text)
         End Using
     End Sub
 
