@@ -14,7 +14,7 @@ Public Class HelpSystem
 			Close()
 			System.Diagnostics.Process.Start(HSystem, AppDefaults.ApplicationFolder + sHelpFile + IIf(htm = "", "", "::" + htm + ".htm"))
 		Catch ex As Exception
-
+			MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 		End Try
 	End Sub
 
@@ -24,8 +24,9 @@ Public Class HelpSystem
 			Dim p As Process
 			For Each p In ps
 				p.CloseMainWindow()
-				' A viewer that has not exited is killed.
-				If p.HasExited Then p.Close() Else p.Kill()
+				' A viewer that has not exited a second after the request is killed.
+				If Not p.WaitForExit(1000) Then p.Kill()
+				p.Close()
 			Next
 		Catch ex As Exception
 

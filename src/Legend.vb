@@ -31,7 +31,7 @@ Partial Public Class Legend
             Process.Start("http://www.xsd-help.example/hxf_schema.htm")
         Catch ex As Exception
             ' The inner Try swallows any failure of the local help as well, so a click never
-            ' raises. If both fail, nothing happens and the user sees no message.
+            ' raises. A help viewer that cannot start is reported by Activate itself.
             Try
                 Dim HelpSys As New HelpSystem
                 ' The key passed to Activate is the entry's topic name, not the page file name.
