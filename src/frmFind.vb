@@ -161,10 +161,10 @@ Public Class frmFind
             Dim IndexExist As Integer
             Dim c As Integer
             If Text <> String.Empty Then
-                Exist = InStr(AppDefaults.LastFilePath, Text & " ^" & Chr(28)) > 0
+                Exist = InStr(" ^" & Chr(28) & AppDefaults.LastFilePath, " ^" & Chr(28) & Text & " ^" & Chr(28)) > 0
                 If Not Exist Then
                     AppDefaults.LastFilePath = Text & " ^" & Chr(28) & AppDefaults.LastFilePath
-                    IndexExist = 1
+                    IndexExist = -2
                     c = 1
                     ' Walks the separators, stopping after fifteen; if that many exist, the string
                     ' is cut there so the oldest terms drop off.
@@ -173,7 +173,7 @@ Public Class frmFind
                         c += 1
                         If IndexExist = 0 Or c > 15 Then Exit Do
                     Loop
-                    If IndexExist > 0 And c = 16 Then AppDefaults.LastFilePath = Mid(AppDefaults.LastFilePath, 1, IndexExist + 3)
+                    If IndexExist > 0 And c = 16 Then AppDefaults.LastFilePath = Mid(AppDefaults.LastFilePath, 1, IndexExist + 2)
                 End If
             End If
             cbxFind.Items.Clear()
@@ -202,17 +202,17 @@ Public Class frmFind
             Dim IndexExist As Integer
             Dim c As Integer
             If Text <> String.Empty Then
-                Exist = InStr(AppDefaults.LastFolder, Text & " ^" & Chr(28)) > 0
+                Exist = InStr(" ^" & Chr(28) & AppDefaults.LastFolder, " ^" & Chr(28) & Text & " ^" & Chr(28)) > 0
                 If Not Exist Then
                     AppDefaults.LastFolder = Text & " ^" & Chr(28) & AppDefaults.LastFolder
-                    IndexExist = 1
+                    IndexExist = -2
                     c = 1
                     Do While True
                         IndexExist = InStr(IndexExist + 3, AppDefaults.LastFolder, " ^" & Chr(28))
                         c += 1
                         If IndexExist = 0 Or c > 15 Then Exit Do
                     Loop
-                    If IndexExist > 0 And c = 16 Then AppDefaults.LastFolder = Mid(AppDefaults.LastFolder, 1, IndexExist + 3)
+                    If IndexExist > 0 And c = 16 Then AppDefaults.LastFolder = Mid(AppDefaults.LastFolder, 1, IndexExist + 2)
                 End If
             End If
             cbxReplace.Items.Clear()
