@@ -15,8 +15,9 @@ Partial Public Class XMLView
       .Items.Clear()
       .BeginUpdate()
       .Items.Add("<!-- comments -->")
-      ' VB strings have no escape sequences, so "\n" in these items is a backslash and an n, and
-      ' is inserted into the text as those two characters.
+      ' VB strings have no escape sequences, so "\n" in these items is a backslash and an n,
+      ' which keeps each item on one row of the list; it is inserted into the text as a line
+      ' break.
       .Items.Add("<![CDATA[\nany characters (including markup)\n]]>")
       .Items.Add("<![IGNORE[\nmarkup declarations\n]]>")
       .Items.Add("<![INCLUDE[\nmarkup declarations\n]]>")
@@ -442,7 +443,7 @@ Partial Public Class XMLView
       If lstbxHints.Tag = "" Then
         ' With no partial tag, the snippet goes in at the caret and nothing is removed. Both
         ' branches rewrite the whole Text property rather than the selection.
-        .Text = Mid(.Text, 1, ind) & lstbxHints.SelectedItem.ToString & _
+        .Text = Mid(.Text, 1, ind) & Replace(lstbxHints.SelectedItem.ToString, "\n", vbLf) & _
               Mid(.Text, ind + 1)
       Else
         ' Removes the Len(Tag) characters just before the caret, which ShowHints captured as the
@@ -450,7 +451,7 @@ Partial Public Class XMLView
         ' & vbLf & "<xs", the caret at 6 and Tag "<xs", Mid(Text, 1, 3) keeps "ab" & vbLf and the
         ' snippet follows it.
         .Text = Mid(.Text, 1, ind - Len(lstbxHints.Tag)) & _
-                lstbxHints.SelectedItem.ToString & Mid(.Text, ind + 1)
+                Replace(lstbxHints.SelectedItem.ToString, "\n", vbLf) & Mid(.Text, ind + 1)
       End If
       .Refresh()
       ' The caret returns to the old offset ind, not to the end of the snippet. After a partial
