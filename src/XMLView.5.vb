@@ -116,14 +116,15 @@ Partial Public Class XMLView
             End If
 
             ' simpleType is reused and overwritten. When SchemaType is Nothing the cast yields
-            ' Nothing, so nothing is added here for an attribute without an inline type.
+            ' Nothing, so nothing is added here for an attribute without an inline type. A
+            ' compiled inline type is the AttributeType added above, so it is not added twice.
             Try
                 simpleType = CType(attributeItem.SchemaType, XmlSchemaSimpleType)
 
             Catch ex As Exception
             End Try
 
-            If simpleType IsNot Nothing Then
+            If simpleType IsNot Nothing AndAlso simpleType IsNot attributeItem.AttributeType Then
                 Dim typeNode As TreeNode = AddSchemaNode(simpleType, node)
                 typeNode.Text = "Simple Type"
             End If
