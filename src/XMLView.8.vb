@@ -78,16 +78,18 @@ Partial Public Class XMLView
                 SetSchemaUpdating(False)
 
                 tvs.Focus()
-                ' This reselects the moved item by matching the neighbour's line number from
-                ' before the rewrite, since the swapped item now starts where the neighbour did.
-                ' The tree nodes are rebuilt by validation, so the old node references cannot be
-                ' reused.
+                ' This reselects the moved item by the neighbour's line number from before the
+                ' rewrite: moved up, the item now starts where the neighbour did; moved down, as
+                ' many lines further on as the neighbour spans more lines than the item. The tree
+                ' nodes are rebuilt by validation, so the old node references cannot be reused.
                 Dim tn As TreeNode
+                Dim movedTo As Integer = besch.LineNumber
+                If ind <> 1 Then movedTo += UBound(Split(xClipboard2, vbLf)) - UBound(Split(clipboard, vbLf))
                 tn = tvs.Nodes.Item(0)
                 Try
                     While True
                         selsch = tn.Tag
-                        If selsch.LineNumber = besch.LineNumber Then
+                        If selsch.LineNumber = movedTo Then
                             tvs.SelectedNode = tn
                             Exit While
                         Else
