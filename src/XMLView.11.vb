@@ -160,9 +160,10 @@ Partial Public Class XMLView
                 ' any old bytes past the new end. The text is shorter after the replacements.
                 FileOpen(tmpFileNum, FileName1, OpenMode.Binary)
                 ' Every value in this file comes from the single placeholder row, so each exact 0
-                ' is a placeholder and is blanked into an empty element or attribute.
+                ' is a placeholder and is blanked into an empty element or attribute, and so is
+                ' the placeholder date, with whatever time zone offset it is written in.
                 str = Replace(Replace(str, ">0<", "><"), """0""", """""")
-                str = Replace(Replace(str, ">2001-01-01T00:00:00.0000000-06:00<", "><"), """2001-01-01T00:00:00.0000000-06:00""", """""")
+                str = System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(str, ">2001-01-01T00:00:00(\.0+)?([+-]\d\d:\d\d|Z)?<", "><"), """2001-01-01T00:00:00(\.0+)?([+-]\d\d:\d\d|Z)?""", """""")
                 FilePut(tmpFileNum, str)
                 FileClose(tmpFileNum)
 
