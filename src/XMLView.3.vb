@@ -9,8 +9,6 @@ Partial Public Class XMLView
 
     Public Sub PopulateTabs(ByVal filename As String, Optional ByVal Except As Integer = 0, Optional ByVal FileExtn As String = "")
 
-        Except = 0
-
         ' The schema reader opened in either branch below is closed when the load ends, however it
         ' ends.
         Dim ValidateThis As StreamReader = Nothing
