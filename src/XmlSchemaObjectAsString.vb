@@ -94,8 +94,11 @@ Public Class XmlSchemaObjectAsString
 
     Sub Highlight(Optional ByVal FirstOnly As Boolean = True)
         Try
+            ' Start is the 1-based position just before the element (or its indentation), so as a
+            ' 0-based index it starts the selection, which ends at the opening tag's last
+            ' character, or the element's.
             rtbMain.SelectionStart = Start
-            rtbMain.SelectionLength = IIf(FirstOnly, FirstStringLength, Length)
+            rtbMain.SelectionLength = IIf(FirstOnly, FirstStringLength, Length) - 1
             rtbMain.Focus()
         Catch ex As Exception
 
