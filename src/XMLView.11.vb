@@ -160,9 +160,10 @@ Partial Public Class XMLView
                 ' any old bytes past the new end. The text is shorter after the replacements.
                 FileOpen(tmpFileNum, FileName1, OpenMode.Binary)
                 ' Every value in this file comes from the single placeholder row, so each exact 0
-                ' is a placeholder and is blanked into an empty element or attribute.
+                ' is a placeholder and is blanked into an empty element or attribute, and so is
+                ' the placeholder date, with whatever time zone offset it is written in.
                 str = Replace(Replace(str, ">0<", "><"), """0""", """""")
-                str = Replace(Replace(str, ">2001-01-01T00:00:00.0000000-06:00<", "><"), """2001-01-01T00:00:00.0000000-06:00""", """""")
+                str = System.Text.RegularExpressions.Regex.Replace(System.Text.RegularExpressions.Regex.Replace(str, ">2001-01-01T00:00:00(\.0+)?([+-]\d\d:\d\d|Z)?<", "><"), """2001-01-01T00:00:00(\.0+)?([+-]\d\d:\d\d|Z)?""", """""")
                 FilePut(tmpFileNum, str)
                 FileClose(tmpFileNum)
 
@@ -220,8 +221,6 @@ Partial Public Class XMLView
                 tmpX = CallByName(tmpX, StringConstants.avo, CallType.Get)
                 Try
                     CallByName(tmpX, StringConstants.avq, CallType.Method, 1)
-                    AppDefaults.ErrorLogPath = AppDefaults.XsltPath
-                    AppDefaults.TemplateName = AppDefaults.XmlDeclaration
                     Exit Do
                 Catch ex As Exception
                 End Try
@@ -363,8 +362,9 @@ Partial Public Class XMLView
                         End If
                     Next
                     ' Wraps the inserted schema and the existing root in a new element named after
-                    ' XMLfileName, so the document still has a single root.
-                    tmptext = Mid(tmptext, 1, tmp) & "<" & XMLfileName & ">" & vbLf & rawData & Mid(tmptext, tmp + 1) & vbLf & "</" & XMLfileName & ">"
+                    ' XMLfileName, encoded as an element name, so the document still has a single
+                    ' root. "2 shelf.xml" gives "_x0032__x0020_shelf.xml".
+                    tmptext = Mid(tmptext, 1, tmp) & "<" & XmlConvert.EncodeLocalName(XMLfileName) & ">" & vbLf & rawData & Mid(tmptext, tmp + 1) & vbLf & "</" & XmlConvert.EncodeLocalName(XMLfileName) & ">"
 
 
                     Try
