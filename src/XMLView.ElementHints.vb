@@ -339,7 +339,7 @@ Partial Public Class XMLView
   ''' Runs when the list button is clicked. It reads the partial tag on the caret's line and opens
   ''' the list for it.
   ''' </summary>
-  Private Sub OnEditorSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnListMbrs.Click
+  Private Sub OnListMembersClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnListMbrs.Click
     Dim ipt As String, start As Integer, ind As Integer
     With rchTextBox
       ipt = ""
@@ -359,7 +359,7 @@ Partial Public Class XMLView
   ''' and replace later.
   ''' </summary>
   Private Sub ShowHints(Optional ByVal ipt As String = "")
-    Dim ind As Integer, loc As Point, w As Integer
+    Dim listHeight As Integer, loc As Point, w As Integer
 
     ' The button's Tag "1" acts as the on switch. With it off, or with an empty editor, no list is
     ' shown, but the button image is still reset below.
@@ -373,18 +373,18 @@ Partial Public Class XMLView
         ' Width runs from the caret to the editor's right edge, less the vertical scroll bar and
         ' one pixel. Under 40 the list is hidden; above 600 it is capped at 600.
         w = rchTextBox.Width - .Left - SystemInformation.VerticalScrollBarWidth - 1
-        ind = 120
+        listHeight = 120
         ' This exit skips setting Tag and skips the button image reset at the end of the method.
         If w < 40 Then .Visible = False : Exit Sub
         If w > 600 Then w = 600
-        ' Height is fixed at 120, held in ind. When fewer than 120 pixels remain below, less the
+        ' Height is fixed at 120, held in listHeight. When fewer than 120 pixels remain below, less the
         ' horizontal scroll bar, the list moves up by 122. Caret Y 300 and font height 15 give Top
         ' 340; in a 400-pixel editor with a 17-pixel bar only 43 remain, so Top becomes 218.
-        If rchTextBox.Height - .Top - SystemInformation.HorizontalScrollBarHeight < ind Then _
-            .Top -= ind + 2
+        If rchTextBox.Height - .Top - SystemInformation.HorizontalScrollBarHeight < listHeight Then _
+            .Top -= listHeight + 2
         ' Tag keeps the partial tag so InsertSelectedHint knows how many characters before the
         ' caret to replace.
-        .Width = w : .Height = ind : .Tag = ipt
+        .Width = w : .Height = listHeight : .Tag = ipt
         PopulateHints(ipt)
       End With
     End If
@@ -396,7 +396,7 @@ Partial Public Class XMLView
   ''' Runs on MouseEnter. It shows the hover image only when the button is enabled, and gives the
   ''' editor focus unless it is read-only.
   ''' </summary>
-  Private Sub OnListMembersButtonLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseEnter
+  Private Sub OnListButtonMouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseEnter
     If btnListMbrs.Tag = "1" Then btnListMbrs.Image = _imageResources.StringImage(_imageResources.IconVariantOneA)
     If Not _isReadOnly Then rchTextBox.Focus()
   End Sub
@@ -425,7 +425,7 @@ Partial Public Class XMLView
   ''' <summary>
   ''' Runs on DoubleClick; a single click only moves the selection.
   ''' </summary>
-  Private Sub OnHintsClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstbxHints.DoubleClick
+  Private Sub OnHintsDoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lstbxHints.DoubleClick
     InsertSelectedHint()
   End Sub
 
