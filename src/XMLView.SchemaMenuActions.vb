@@ -8,61 +8,58 @@ Partial Public Class XMLView
 #Region "Menu Item Re-Order"
 
     ''' <summary>
-    ''' This swaps the selected schema item with its previous sibling when ind is 1, and with its
+    ''' This swaps the selected schema item with its previous sibling when direction is 1, and with its
     ''' next sibling for any other value, by rewriting the editor text and rebuilding the tree.
     ''' </summary>
-    Private Sub SwapWithSibling(ByVal ind As Integer)
+    Private Sub SwapWithSibling(ByVal direction As Integer)
         Dim schoA As XmlSchemaObjectAsString
         Dim schoB As XmlSchemaObjectAsString
-        Dim xClipboard2 As String
+        Dim neighbourCopy As String
         Dim newText As String
-        Dim tvs As TreeView
         Try
 
 
             If _focusSuppressed Then
 
-                tvs = tvSchema
-
-                Dim selsch As XmlSchemaObject
-                Dim besch As XmlSchemaObject
+                Dim item As XmlSchemaObject
+                Dim neighbour As XmlSchemaObject
                 Try
                     ' A missing selection, or no previous or next sibling, throws on the property
                     ' access. The swap is then abandoned without touching the text.
-                    selsch = tvs.SelectedNode.Tag
-                    If ind = 1 Then
-                        besch = tvs.SelectedNode.PrevNode.Tag
+                    item = tvSchema.SelectedNode.Tag
+                    If direction = 1 Then
+                        neighbour = tvSchema.SelectedNode.PrevNode.Tag
                     Else
-                        besch = tvs.SelectedNode.NextNode.Tag
+                        neighbour = tvSchema.SelectedNode.NextNode.Tag
                     End If
                 Catch ex As Exception
                     Exit Sub
                 End Try
 
-                schoA = New XmlSchemaObjectAsString(selsch, rchTextBox)
-                schoB = New XmlSchemaObjectAsString(besch, rchTextBox)
+                schoA = New XmlSchemaObjectAsString(item, rchTextBox)
+                schoB = New XmlSchemaObjectAsString(neighbour, rchTextBox)
                 ' The swap overwrites the shared clipboard field with the selected item's text, so
                 ' a later paste inserts that item.
                 clipboard = schoA.Copy
 
-                xClipboard2 = schoB.Copy
+                neighbourCopy = schoB.Copy
 
 
-                If ind = 1 Then ' we are moving UP
+                If direction = 1 Then ' we are moving UP
                     ' Mid is 1-based, so the prefix keeps characters 1 to schoB.Start - 1. The
                     ' tail restarts after both items plus one more character. For example, with
                     ' schoB.Start = 10, schoA.Length = 20 and schoB.Length = 15, characters 10 to
                     ' 45 (36 of them) are replaced by the two copies in swapped order, each run
                     ' wrapped in vbLf.
                     newText = Mid(rchTextBox.Text, 1, schoB.Start - 1) & vbLf & _
-                              clipboard & xClipboard2 & vbLf & _
+                              clipboard & neighbourCopy & vbLf & _
                               Mid(rchTextBox.Text, schoB.Start + schoA.Length + schoB.Length + 1)
                 Else
                     ' This mirrors the upward case with the selected item first in the text. The
                     ' span from schoA.Start, one character longer than both items together, is
                     ' rewritten as the neighbour followed by the selected item.
                     newText = Mid(rchTextBox.Text, 1, schoA.Start - 1) & vbLf & _
-                              xClipboard2 & clipboard & vbLf & _
+                              neighbourCopy & clipboard & vbLf & _
                               Mid(rchTextBox.Text, schoA.Start + schoA.Length + schoB.Length + 1)
                 End If
                 rchTextBox.Text = newText
@@ -74,23 +71,23 @@ Partial Public Class XMLView
                 ValidateXML(False)
                 ' Every node must be expanded before the search below, because NextVisibleNode
                 ' skips children of collapsed nodes.
-                tvs.ExpandAll()
+                tvSchema.ExpandAll()
                 SetSchemaUpdating(False)
 
-                tvs.Focus()
+                tvSchema.Focus()
                 ' This reselects the moved item by the neighbour's line number from before the
                 ' rewrite: moved up, the item now starts where the neighbour did; moved down, as
                 ' many lines further on as the neighbour spans more lines than the item. The tree
                 ' nodes are rebuilt by validation, so the old node references cannot be reused.
                 Dim tn As TreeNode
-                Dim movedTo As Integer = besch.LineNumber
-                If ind <> 1 Then movedTo += UBound(Split(xClipboard2, vbLf)) - UBound(Split(clipboard, vbLf))
-                tn = tvs.Nodes.Item(0)
+                Dim movedTo As Integer = neighbour.LineNumber
+                If direction <> 1 Then movedTo += UBound(Split(neighbourCopy, vbLf)) - UBound(Split(clipboard, vbLf))
+                tn = tvSchema.Nodes.Item(0)
                 Try
                     While True
-                        selsch = tn.Tag
-                        If selsch.LineNumber = movedTo Then
-                            tvs.SelectedNode = tn
+                        item = tn.Tag
+                        If item.LineNumber = movedTo Then
+                            tvSchema.SelectedNode = tn
                             Exit While
                         Else
                             ' Past the last node tn becomes Nothing. The resulting exception is
@@ -101,7 +98,6 @@ Partial Public Class XMLView
                     End While
                 Catch ex As Exception
                 End Try
-                tvs = Nothing
             End If
 
         Catch ex As Exception
@@ -112,7 +108,7 @@ Partial Public Class XMLView
 
 #End Region
 
-    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmCut.Click
+    Private Sub OnCutClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmCut.Click
 
         ' Cut needs focus suppression and editMode of 1 or less. The root item is refused, so it
         ' can never be cut.

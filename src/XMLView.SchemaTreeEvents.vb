@@ -72,7 +72,7 @@ Partial Public Class XMLView
     ''' </summary>
     Private Sub OnSchemaDeleteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmDelete.Click
         Dim kept As String = clipboard
-        OnDeleteClick(sender, e)
+        OnCutClick(sender, e)
         clipboard = kept
     End Sub
 
