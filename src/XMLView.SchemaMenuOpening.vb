@@ -144,8 +144,7 @@ Partial Public Class XMLView
                                                     snType = 4
                                                     Dim xCType As XmlSchemaComplexType = xObj
                                                     bReplaceAnnotation = HasNoAnnotation(xObj)
-                                                    Dim xAtrGr As XmlSchemaAnyAttribute = xCType.AnyAttribute
-                                                    If Not xAtrGr Is Nothing Then bAnyAttr = 1
+                                                    If Not xCType.AnyAttribute Is Nothing Then bAnyAttr = 1
                                                     Dim xSeq As XmlSchemaSequence = Nothing
                                                     Dim xChoice As XmlSchemaChoice = Nothing
                                                     Dim xAll As XmlSchemaAll = Nothing
@@ -250,8 +249,7 @@ Partial Public Class XMLView
                                                     Dim xAtrGr As XmlSchemaAttributeGroup = xObj
                                                     ' Only one anyAttribute is allowed, so an existing
                                                     ' one hides New AnyAttribute.
-                                                    Dim xAny As XmlSchemaAnyAttribute = xAtrGr.AnyAttribute
-                                                    If Not xAny Is Nothing Then bAnyAttr = 1
+                                                    If Not xAtrGr.AnyAttribute Is Nothing Then bAnyAttr = 1
                                                     bReplaceAnnotation = HasNoAnnotation(xObj)
                                                 Case "System.Xml.Schema.XmlSchemaSequence"
                                                     snType = 9
@@ -316,20 +314,17 @@ Partial Public Class XMLView
                                                     Dim xUnique As XmlSchemaUnique = xObj
                                                     ' An existing selector hides the Selector entry.
                                                     ' Fields can still be added.
-                                                    Dim xSelector As XmlSchemaXPath = xUnique.Selector
-                                                    If Not xSelector Is Nothing Then bSelector = 1
+                                                    If Not xUnique.Selector Is Nothing Then bSelector = 1
                                                     bReplaceAnnotation = HasNoAnnotation(xObj)
                                                 Case "System.Xml.Schema.XmlSchemaKey"
                                                     snType = 29
                                                     Dim xKey As XmlSchemaKey = xObj
-                                                    Dim xSelector As XmlSchemaXPath = xKey.Selector
-                                                    If Not xSelector Is Nothing Then bSelector = 1
+                                                    If Not xKey.Selector Is Nothing Then bSelector = 1
                                                     bReplaceAnnotation = HasNoAnnotation(xObj)
                                                 Case "System.Xml.Schema.XmlSchemaKeyref"
                                                     snType = 30
                                                     Dim xKeyref As XmlSchemaKeyref = xObj
-                                                    Dim xSelector As XmlSchemaXPath = xKeyref.Selector
-                                                    If Not xSelector Is Nothing Then bSelector = 1
+                                                    If Not xKeyref.Selector Is Nothing Then bSelector = 1
                                                     bReplaceAnnotation = HasNoAnnotation(xObj)
                                                 Case "System.Xml.Schema.XmlSchemaXPath"
                                                     snType = 31
@@ -368,8 +363,7 @@ Partial Public Class XMLView
                                         ' enabled with a selection, so the SelectedNode test in
                                         ' each line below is always True here.
                                         For Each itm In itMain.DropDownItems
-                                            Dim vName As String = itm.Text
-                                            Select Case vName
+                                            Select Case itm.Text
                                                 Case "New Element"
                                                     ' 9 to 11 are sequence, choice and all.
                                                     itm.Visible = (Not .SelectedNode Is Nothing) And (snType = 1 Or (snType > 8 And snType < 12))
