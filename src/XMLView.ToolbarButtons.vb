@@ -21,8 +21,8 @@ Partial Public Class XMLView
     Private Function HasNoAnnotation(ByVal node As Object) As Boolean
         Try
             ' A node whose Annotation is Nothing returns True.
-            Dim nodeanmtn As XmlSchemaAnnotation = node.Annotation
-            If nodeanmtn Is Nothing Then
+            Dim annotation As XmlSchemaAnnotation = node.Annotation
+            If annotation Is Nothing Then
                 Return True
             Else
                 Return False
