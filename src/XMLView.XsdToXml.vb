@@ -40,7 +40,6 @@ Partial Public Class XMLView
                     Exit Sub
                 End Try
 
-                Dim file_version_info As FileVersionInfo = FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
                 Dim FileName As String = AppDefaults.UserDataFolder & "New1.xsd"
                 Try
                     ' Kill throws when the file does not exist, and that case is ignored on
@@ -56,18 +55,18 @@ Partial Public Class XMLView
                     ' 110.
                     SaveSetting("FenlaRen", "Positions", "WindTop", Me.Top)
                     SaveSetting("FenlaRen", "Positions", "WindLeft", Me.Left)
-                    Dim FenlaRenTop As String = GetSetting("FenlaRen", "Positions", "WindTop", "")
-                    If FenlaRenTop <> "" Then
-                        Dim tmpStr As Integer = CInt(FenlaRenTop) - 10
-                        If tmpStr < 0 Then tmpStr = 0
-                        SaveSetting("FenlaRen", "Positions", "WindTop", tmpStr)
+                    Dim position As String = GetSetting("FenlaRen", "Positions", "WindTop", "")
+                    If position <> "" Then
+                        Dim newTop As Integer = CInt(position) - 10
+                        If newTop < 0 Then newTop = 0
+                        SaveSetting("FenlaRen", "Positions", "WindTop", newTop)
                     End If
                     ' "Windleft" and "WindLeft" refer to the same value because registry names are
                     ' case-insensitive.
-                    FenlaRenTop = GetSetting("FenlaRen", "Positions", "Windleft", "")
-                    If FenlaRenTop <> "" Then
-                        Dim tmpStr As Integer = CInt(FenlaRenTop) + 10
-                        SaveSetting("FenlaRen", "Positions", "Windleft", tmpStr)
+                    position = GetSetting("FenlaRen", "Positions", "Windleft", "")
+                    If position <> "" Then
+                        Dim newLeft As Integer = CInt(position) + 10
+                        SaveSetting("FenlaRen", "Positions", "Windleft", newLeft)
                     End If
                     ' Both paths are quoted so that paths containing spaces stay single arguments.
                     Shell("""" & RegPath & """ """ & FileName & """", vbNormalFocus)
@@ -167,17 +166,17 @@ Partial Public Class XMLView
                 FilePut(tmpFileNum, str)
                 FileClose(tmpFileNum)
 
-                Dim tmpX As Object = sender
+                Dim ancestor As Object = sender
                 ' Walks up the parent chain to the control named "Form1", using late binding. If
-                ' no such parent exists, tmpX becomes Nothing and the next access throws, which
+                ' no such parent exists, ancestor becomes Nothing and the next access throws, which
                 ' the outer handler reports.
                 Do
-                    tmpX = tmpX.parent
-                    If tmpX.Name = "Form1" Then
-                        If Not tmpX.CheckFileModified() Then Exit Sub
+                    ancestor = ancestor.parent
+                    If ancestor.Name = "Form1" Then
+                        If Not ancestor.CheckFileModified() Then Exit Sub
                         currentFilePath = FileName1
                         XMLfileName = Dir(currentFilePath, FileAttribute.Normal)
-                        tmpX.Text = IIf(currentFilePath.Length > 0, Dir(currentFilePath, FileAttribute.Normal) & " - ", "") + "FenlaRen"
+                        ancestor.Text = IIf(currentFilePath.Length > 0, Dir(currentFilePath, FileAttribute.Normal) & " - ", "") + "FenlaRen"
                         Exit Do
                     End If
                 Loop While True
@@ -213,14 +212,14 @@ Partial Public Class XMLView
 
     Public Sub AssignXSD2XML(ByVal selectedTab As String)
         Try
-            Dim tmpX As Object = TabXML.TabPages(selectedTab)
+            Dim ancestor As Object = TabXML.TabPages(selectedTab)
             Do
                 ' Each pass reads the member named by StringConstants.avo from the current object
                 ' and tries the method named by avq with argument 1. The first success ends the
                 ' loop. A failed read ends it silently through the outer handler.
-                tmpX = CallByName(tmpX, StringConstants.avo, CallType.Get)
+                ancestor = CallByName(ancestor, StringConstants.avo, CallType.Get)
                 Try
-                    CallByName(tmpX, StringConstants.avq, CallType.Method, 1)
+                    CallByName(ancestor, StringConstants.avq, CallType.Method, 1)
                     Exit Do
                 Catch ex As Exception
                 End Try
@@ -255,33 +254,33 @@ Partial Public Class XMLView
 
     Private Sub ConvertEncoding()
         Try
-            Dim tempText As String
+            Dim tempFile As String
             Dim newText As String
-            Dim XMLfileName2 As New frmUTFConvert
-            XMLfileName2.ShowDialog()
-            If XMLfileName2.Result Then
+            Dim dialog As New frmUTFConvert
+            dialog.ShowDialog()
+            If dialog.Result Then
                 ScriptFromData()
-                tempText = AppDefaults.UserDataFolder & "TempTemp2.xml"
+                tempFile = AppDefaults.UserDataFolder & "TempTemp2.xml"
                 XMLTrVw.Modified = False
                 Try
-                    Kill(tempText)
+                    Kill(tempFile)
                 Catch ex As Exception
-                    tempText = AppDefaults.UserDataFolder & "Temp.xml"
+                    tempFile = AppDefaults.UserDataFolder & "Temp.xml"
                 End Try
                 ' Same 200-character window as the schema export, so only the declaration area is
                 ' changed.
-                newText = Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), AppDefaults.ErrorLogPath, XMLfileName2.newEncoding, 1, -1, CompareMethod.Text) + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
+                newText = Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), AppDefaults.ErrorLogPath, dialog.newEncoding, 1, -1, CompareMethod.Text) + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
                 rchTextBox.Text = newText
                 ' The byte order mark is added only for the UTF-16 save and is cut from the box
                 ' text again afterwards.
-                If Not isLoading And XMLfileName2.newEncoding = "UTF-16" Then
+                If Not isLoading And dialog.newEncoding = "UTF-16" Then
                     rchTextBox.Text = AppDefaults.ByteOrderMark & rchTextBox.Text
-                    rchTextBox.SaveFile(tempText, RichTextBoxStreamType.UnicodePlainText)
+                    rchTextBox.SaveFile(tempFile, RichTextBoxStreamType.UnicodePlainText)
                     rchTextBox.Text = Mid(rchTextBox.Text, 2)
                 Else
-                    File.WriteAllText(tempText, rchTextBox.Text, System.Text.Encoding.GetEncoding(XMLfileName2.newEncoding))
+                    File.WriteAllText(tempFile, rchTextBox.Text, System.Text.Encoding.GetEncoding(dialog.newEncoding))
                 End If
-                PopulateTabs(tempText, 0, "")
+                PopulateTabs(tempFile, 0, "")
                 AppDefaults.WordWrap = False
             End If
         Catch ex As Exception
@@ -294,10 +293,10 @@ Partial Public Class XMLView
             Dim rawData As String
             Dim XSDBegin As Integer
             Dim UserSelection As String
-            Dim tmptext As String
-            Dim tempText As String
-            Dim RR As Integer
-            Dim tmp As Integer
+            Dim xmlText As String
+            Dim tempFile As String
+            Dim lineEnd As Integer
+            Dim rootOffset As Integer
             openDialog.Title = "Assign XSD Schema From"
             openDialog.DefaultExt = "xsd"
             openDialog.CheckFileExists = True
@@ -319,22 +318,22 @@ Partial Public Class XMLView
                     ' Drops a leading "<?xml " line so the result does not contain a second
                     ' declaration.
                     If InStr(Mid(rawData, 1, XSDBegin), "<?xml ") > 0 Then rawData = Mid(rawData, XSDBegin + 1)
-                    tempText = AppDefaults.UserDataFolder & "TempTemp2.xml"
+                    tempFile = AppDefaults.UserDataFolder & "TempTemp2.xml"
                     XMLTrVw.Modified = False
 
                     Try
-                        Kill(tempText)
+                        Kill(tempFile)
                     Catch ex As Exception
-                        tempText = AppDefaults.UserDataFolder & "Temp" & Replace(Replace(Now.TimeOfDay.ToString, ":", ""), ".", "") & ".xml"
+                        tempFile = AppDefaults.UserDataFolder & "Temp" & Replace(Replace(Now.TimeOfDay.ToString, ":", ""), ".", "") & ".xml"
                     End Try
                     ' Writes the current tree to disk to find the line where its first element
                     ' starts.
-                    XMLTrVw.DataSet.WriteXml(tempText, XmlWriteMode.IgnoreSchema)
+                    XMLTrVw.DataSet.WriteXml(tempFile, XmlWriteMode.IgnoreSchema)
 
                     Dim LineNumber As Integer = 1
                     Dim xmlr As XmlTextReader = Nothing
                     Try
-                        xmlr = New XmlTextReader(tempText)
+                        xmlr = New XmlTextReader(tempFile)
                         While xmlr.Read()
                             Select Case xmlr.NodeType
                                 Case XmlNodeType.Element, XmlNodeType.Attribute, XmlNodeType.Entity
@@ -348,38 +347,38 @@ Partial Public Class XMLView
                     End Try
                     xmlr.Close()
 
-                    FileOpen(fileNum, tempText, OpenMode.Binary)
-                    tmptext = Space(FileLen(tempText))
-                    FileGet(fileNum, tmptext)
+                    FileOpen(fileNum, tempFile, OpenMode.Binary)
+                    xmlText = Space(FileLen(tempFile))
+                    FileGet(fileNum, xmlText)
                     FileClose(fileNum)
 
-                    Dim tmpRawAttrib As String = tmptext
+                    Dim remaining As String = xmlText
                     For L As Integer = 0 To LineNumber - 1
-                        RR = InStr(tmpRawAttrib, vbLf)
-                        If RR > 0 Then
-                            tmpRawAttrib = Mid(tmpRawAttrib, RR + 1)
-                            tmp += RR
+                        lineEnd = InStr(remaining, vbLf)
+                        If lineEnd > 0 Then
+                            remaining = Mid(remaining, lineEnd + 1)
+                            rootOffset += lineEnd
                         End If
                     Next
                     ' Wraps the inserted schema and the existing root in a new element named after
                     ' XMLfileName, encoded as an element name, so the document still has a single
                     ' root. "2 shelf.xml" gives "_x0032__x0020_shelf.xml".
-                    tmptext = Mid(tmptext, 1, tmp) & "<" & XmlConvert.EncodeLocalName(XMLfileName) & ">" & vbLf & rawData & Mid(tmptext, tmp + 1) & vbLf & "</" & XmlConvert.EncodeLocalName(XMLfileName) & ">"
+                    xmlText = Mid(xmlText, 1, rootOffset) & "<" & XmlConvert.EncodeLocalName(XMLfileName) & ">" & vbLf & rawData & Mid(xmlText, rootOffset + 1) & vbLf & "</" & XmlConvert.EncodeLocalName(XMLfileName) & ">"
 
 
                     Try
                         ' Deleted before rewriting for the same reason as the sample file: a
                         ' Binary FilePut over an existing file leaves any old bytes past the new
                         ' end.
-                        Kill(tempText)
+                        Kill(tempFile)
                     Catch ex As Exception
-                        tempText = AppDefaults.UserDataFolder & "Temp" & Replace(Replace(Now.TimeOfDay.ToString, ":", ""), ".", "") & ".xml"
+                        tempFile = AppDefaults.UserDataFolder & "Temp" & Replace(Replace(Now.TimeOfDay.ToString, ":", ""), ".", "") & ".xml"
                     End Try
-                    FileOpen(fileNum, tempText, OpenMode.Binary)
-                    FilePut(fileNum, tmptext)
+                    FileOpen(fileNum, tempFile, OpenMode.Binary)
+                    FilePut(fileNum, xmlText)
                     FileClose(fileNum)
-                    DecorateText(tempText)
-                    PopulateTabs(tempText, 0, "")
+                    DecorateText(tempFile)
+                    PopulateTabs(tempFile, 0, "")
                     TabXML.SelectedTab = Tab2
                     ' Marks the text as changed so the insertion counts as unsaved.
                     rchTextBox.Modified = True
