@@ -290,7 +290,7 @@ Partial Public Class XMLView
             parentNode.Nodes.Add(node)
 
 
-            ᝦᜇ(complexTypeItem, node)
+            AddSkippedSchemaNodes(complexTypeItem, node)
 
             ' Only attribute group references get a node here. Plain attributes in this collection
             ' are added by the reflection loop at the end, because Attributes is an
@@ -362,7 +362,7 @@ Partial Public Class XMLView
                     derivationNode.SelectedImageIndex = 6
                     contentNode.Nodes.Add(derivationNode)
 
-                    ᝦᜇ(extension, derivationNode)
+                    AddSkippedSchemaNodes(extension, derivationNode)
 
                     ' Unlike the complex type's own Attributes, this collection is not a property
                     ' of schemaObject, so the reflection loop never reaches it. Every item is
@@ -392,7 +392,7 @@ Partial Public Class XMLView
                     derivationNode.SelectedImageIndex = 6
                     contentNode.Nodes.Add(derivationNode)
 
-                    ᝦᜇ(restriction, derivationNode)
+                    AddSkippedSchemaNodes(restriction, derivationNode)
 
                     For Each facet As XmlSchemaFacet In restriction.Facets
                         AddSchemaNode(facet, derivationNode)
@@ -458,7 +458,7 @@ Partial Public Class XMLView
                     derivationNode.SelectedImageIndex = 6
                     contentNode.Nodes.Add(derivationNode)
 
-                    ᝦᜇ(extension, derivationNode)
+                    AddSkippedSchemaNodes(extension, derivationNode)
                     For Each item As XmlSchemaObject In extension.Attributes
                         If InStr(item.GetType.ToString, "XmlSchemaAttributeGroupRef") > 0 Then
                             Dim groupRefNode As New TreeNode("AttributeGroupRef")
@@ -484,7 +484,7 @@ Partial Public Class XMLView
                     derivationNode.SelectedImageIndex = 6
                     contentNode.Nodes.Add(derivationNode)
 
-                    ᝦᜇ(restriction, derivationNode)
+                    AddSkippedSchemaNodes(restriction, derivationNode)
                     For Each item As XmlSchemaObject In restriction.Attributes
                         If InStr(item.GetType.ToString, "XmlSchemaAttributeGroupRef") > 0 Then
                             Dim groupRefNode As New TreeNode("AttributeGroupRef")
@@ -538,7 +538,7 @@ Partial Public Class XMLView
             node.SelectedImageIndex = 2
             parentNode.Nodes.Add(node)
 
-            ᝦᜇ(groupItem, node)
+            AddSkippedSchemaNodes(groupItem, node)
 
 
         ElseIf attributeGroupItem IsNot Nothing Then

@@ -181,7 +181,7 @@ Partial Public Class XMLView
     ''' Adds what AddSchemaNode leaves out for complex types, extensions, restrictions and groups:
     ''' the annotation, the particle with its items, and the anyAttribute.
     ''' </summary>
-    Private Sub ᝦᜇ(ByVal obj As XmlSchemaObject, ByVal node As TreeNode)
+    Private Sub AddSkippedSchemaNodes(ByVal obj As XmlSchemaObject, ByVal node As TreeNode)
         Dim annotated As XmlSchemaAnnotated = TryCast(obj, XmlSchemaAnnotated)
         If annotated IsNot Nothing AndAlso annotated.Annotation IsNot Nothing Then AddSchemaNode(annotated.Annotation, node)
         Dim particle As XmlSchemaParticle = Nothing
