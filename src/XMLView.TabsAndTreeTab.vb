@@ -164,29 +164,28 @@ Partial Public Class XMLView
     ''' or hover (gifX1) under the mouse.
     ''' </summary>
     Private Sub TreeButtonImage(ByVal button As PictureBox, ByVal hover As Boolean)
-        Dim i As ImagingVariables = _imageResources
         Dim images() As Object
         Dim enabled As Boolean = CStr(button.Tag) = "1"
         If button Is btnTreeCut Then
-            images = New Object() {i.gifCut0, i.gifCut, i.gifCut1}
+            images = New Object() {_imageResources.gifCut0, _imageResources.gifCut, _imageResources.gifCut1}
             enabled = SelectedTreeRow() IsNot Nothing
         ElseIf button Is btnTreeCopy Then
-            images = New Object() {i.gifCopy0, i.gifCopy, i.gifCopy1}
+            images = New Object() {_imageResources.gifCopy0, _imageResources.gifCopy, _imageResources.gifCopy1}
             enabled = SelectedTreeRow() IsNot Nothing
         ElseIf button Is btnTreePaste Then
-            images = New Object() {i.gifPaste0, i.gifPaste, i.gifPaste1}
+            images = New Object() {_imageResources.gifPaste0, _imageResources.gifPaste, _imageResources.gifPaste1}
             enabled = TreePasteTable() IsNot Nothing
         ElseIf button Is btnTreeEdit Then
-            images = New Object() {i.TreeEdit, i.TreeEdit, i.TreeEdit1}
+            images = New Object() {_imageResources.TreeEdit, _imageResources.TreeEdit, _imageResources.TreeEdit1}
             enabled = True
         ElseIf button Is btnTreeFind Then
-            images = New Object() {i.gifFind0, i.gifFind, i.gifFind1}
+            images = New Object() {_imageResources.gifFind0, _imageResources.gifFind, _imageResources.gifFind1}
         ElseIf button Is btnTreeReplace Then
-            images = New Object() {i.gifReplace0, i.gifReplace, i.gifReplace1}
+            images = New Object() {_imageResources.gifReplace0, _imageResources.gifReplace, _imageResources.gifReplace1}
         Else
-            images = New Object() {i.gifFont0, i.gifFont, i.gifFont1}
+            images = New Object() {_imageResources.gifFont0, _imageResources.gifFont, _imageResources.gifFont1}
         End If
-        button.Image = i.StringImage(images(IIf(enabled, IIf(hover, 2, 1), 0)))
+        button.Image = _imageResources.StringImage(images(IIf(enabled, IIf(hover, 2, 1), 0)))
     End Sub
 
     Private Sub TreeButtonHoverEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeCut.MouseEnter, _
