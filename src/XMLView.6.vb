@@ -27,9 +27,9 @@ Partial Public Class XMLView
             ' The flag is cleared even when the rewrite failed, so it is not tried again until the
             ' next property change.
             _propertiesForm.SchemaChanged = False
-            EventHangerOFF(True)
+            EventHandlerOFF(True)
             ValidateXML(False)
-            EventHangerOFF(False)
+            EventHandlerOFF(False)
         End If
     End Sub
 
@@ -49,9 +49,9 @@ Partial Public Class XMLView
             End Try
 
             _propertiesForm.SchemaChanged = False
-            EventHangerOFF(True)
+            EventHandlerOFF(True)
             ValidateXML(False)
-            EventHangerOFF(False)
+            EventHandlerOFF(False)
         End If
         If editMode = 1 And AppDefaults.ShowLineNumbers And _focusSuppressed And Not AppDefaults.AllowDragDrop Then
             Try

@@ -162,10 +162,10 @@ Partial Public Class XMLView
         If Not AppDefaults.ConfirmExit Then
             ' The highlight is the view's own change, not an edit of the document.
             Dim changed As Boolean = AppDefaults.WordWrap
-            EventHangerOFF(True)
+            EventHandlerOFF(True)
             rchTextBox.TextBackColorSet(rchTextBox.BackColor)
             rchTextBox.FindHighlight(term, Color.Yellow, AppDefaults.ShowStatusBar, False)
-            EventHangerOFF(False)
+            EventHandlerOFF(False)
             AppDefaults.WordWrap = changed
             AppDefaults.ConfirmExit = True
         End If

@@ -34,9 +34,9 @@ Partial Public Class XMLView
         If TabXML.SelectedTab Is Tab2 Then
             ScriptFromData()
         ElseIf editMode = 0 And rchTextBox.Modified Then
-            EventHangerOFF(True)
+            EventHandlerOFF(True)
             PopulateTabs(rchTextBox.Text, 0, StringConstants.strFileExtn2)
-            EventHangerOFF(False)
+            EventHandlerOFF(False)
         ElseIf TabXML.SelectedTab Is Tab3 AndAlso ds IsNot Nothing AndAlso XMLTrVw.DataSet Is ds AndAlso ds.HasChanges Then
             XMLTrVw.DataSet = ds
             XMLTrVw.Modified = True
@@ -75,9 +75,9 @@ Partial Public Class XMLView
         Dim tempFile As String = AppDefaults.UserDataFolder & "TempTree.xml"
         ' Written the way ReWriteXMLScript reads it: in the document's encoding, Unicode for UTF-16.
         System.IO.File.WriteAllText(tempFile, text.ToString, IIf(isLoading, System.Text.Encoding.Unicode, RSRichTextBox.DeclaredEncoding))
-        EventHangerOFF(True)
+        EventHandlerOFF(True)
         ReWriteXMLScript(tempFile)
-        EventHangerOFF(False)
+        EventHandlerOFF(False)
         ' Away from the Tree tab, the tree is built anew from data it may not show yet (grid
         ' edits), which accepts them; in it, the tree shows them already and keeps its state.
         If ds.HasChanges AndAlso TabXML.SelectedTab IsNot Tab3 Then XMLTrVw.DataSet = ds

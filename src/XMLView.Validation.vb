@@ -152,7 +152,7 @@ Partial Public Class XMLView
     ''' <summary>
     ''' On while the script is changed by the view itself, so the text handlers leave it alone.
     ''' </summary>
-    Private Sub EventHangerOFF(ByVal value As Boolean)
+    Private Sub EventHandlerOFF(ByVal value As Boolean)
         eventsOff = value
     End Sub
 
@@ -160,9 +160,9 @@ Partial Public Class XMLView
     ''' Re-reads the edited script into the schema tree, and expands the tree when asked.
     ''' </summary>
     Private Sub RefreshValidation(ByVal expand As Boolean)
-        EventHangerOFF(True)
+        EventHandlerOFF(True)
         ValidateXML(False)
-        EventHangerOFF(False)
+        EventHandlerOFF(False)
         rchTextBox.Modified = False
         If expand Then tvSchema.ExpandAll()
     End Sub

@@ -168,9 +168,9 @@ Public Class ScriptTabTests
             Assert.Equal(box.TextLength, box.SelectionLength)
             ' The view's own rewrites leave the document unchanged.
             AppDefaults.WordWrap = False
-            TestUi.Invoke(view, "EventHangerOFF", True)
+            TestUi.Invoke(view, "EventHandlerOFF", True)
             box.Text = "<r/>"
-            TestUi.Invoke(view, "EventHangerOFF", False)
+            TestUi.Invoke(view, "EventHandlerOFF", False)
             Assert.False(AppDefaults.WordWrap)
         End Using
     End Sub
