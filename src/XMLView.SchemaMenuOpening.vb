@@ -12,7 +12,7 @@ Partial Public Class XMLView
 	''' selection. Any exception ends the handler silently, so entries not yet reached keep whatever
 	''' state they had before.
 	''' </summary>
-	Private Sub OnSchemaMenuOpening(ByVal sender As Object, ByVal e As EventArgs) Handles menuSchm.Opened
+	Private Sub OnSchemaMenuOpened(ByVal sender As Object, ByVal e As EventArgs) Handles menuSchm.Opened
 		Try
             Dim i As Integer
             With tvSchema
