@@ -68,7 +68,7 @@ Public Class XPButton
             Return False
         End Get
     End Property
-#Region "Overiremas"
+#Region "Overrides"
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Hiding the tip first keeps it from staying on screen after the button is disposed.
         tip.Hide()
