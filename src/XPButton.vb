@@ -143,8 +143,8 @@ Public Class XPButton
     End Sub
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim consoleApp As Boolean = Licensing.AppState.bConsoleApp
-        Dim buttonsize As Integer = Me.Width
-        Dim ibuttonsize As Integer = Me.Height
+        Dim buttonWidth As Integer = Me.Width
+        Dim buttonHeight As Integer = Me.Height
         Dim pTextPoint As New Point
         pTextPoint.X = 0
         pTextPoint.Y = 0
@@ -156,14 +156,14 @@ Public Class XPButton
 
         If mImage Is Nothing Then
             'No image
-            pTextPoint.X = (buttonsize - lenText) / 2
-            pTextPoint.Y = (ibuttonsize - Me.Font.Height) / 2
+            pTextPoint.X = (buttonWidth - lenText) / 2
+            pTextPoint.Y = (buttonHeight - Me.Font.Height) / 2
         ElseIf Me.Text.Length = 0 Then
             ' Display Image only
-            intImageXPos = (buttonsize - mImage.Width) / 2
-            intImageYPos = (ibuttonsize - mImage.Height) / 2
+            intImageXPos = (buttonWidth - mImage.Width) / 2
+            intImageYPos = (buttonHeight - mImage.Height) / 2
             pTextPoint.X = 7 + mImage.Width + 7  'Image Last Image X left + Image Width + 7
-            pTextPoint.Y = (ibuttonsize - Me.Font.Height) / 2
+            pTextPoint.Y = (buttonHeight - Me.Font.Height) / 2
         Else
             ' Alignment is used only when both an image and text exist; with no text, the image is
             ' centred whatever ImageAlign says. Example with a 75 by 23 button and a 16 pixel
@@ -172,25 +172,25 @@ Public Class XPButton
             Select Case mImageAlign
                 Case ImageAligns.Left
                     intImageXPos = 7
-                    intImageYPos = (ibuttonsize - mImage.Height) / 2
+                    intImageYPos = (buttonHeight - mImage.Height) / 2
                     pTextPoint.X = 7 + mImage.Width + 7  'Image Last Image X left + Image Width + 7
-                    pTextPoint.Y = (ibuttonsize - Me.Font.Height) / 2
+                    pTextPoint.Y = (buttonHeight - Me.Font.Height) / 2
                 Case ImageAligns.Right
-                    intImageXPos = buttonsize - 7 - mImage.Width
-                    intImageYPos = (ibuttonsize - mImage.Height) / 2
+                    intImageXPos = buttonWidth - 7 - mImage.Width
+                    intImageYPos = (buttonHeight - mImage.Height) / 2
                     pTextPoint.X = 7
-                    pTextPoint.Y = (ibuttonsize - Me.Font.Height) / 2
+                    pTextPoint.Y = (buttonHeight - Me.Font.Height) / 2
                 Case ImageAligns.Top
-                    intImageXPos = (buttonsize - mImage.Width) / 2
+                    intImageXPos = (buttonWidth - mImage.Width) / 2
                     intImageYPos = 7
-                    pTextPoint.X = (buttonsize - lenText) / 2
+                    pTextPoint.X = (buttonWidth - lenText) / 2
                     ' The text starts below the image plus 7 pixels of padding. With a 16 pixel
                     ' image, that is 7 + 16 + 7 = 30.
                     pTextPoint.Y = 7 + mImage.Height + 7
                 Case ImageAligns.Bottom
-                    intImageXPos = (buttonsize - mImage.Width) / 2
-                    intImageYPos = ibuttonsize - 7 - mImage.Height
-                    pTextPoint.X = (buttonsize - lenText) / 2
+                    intImageXPos = (buttonWidth - mImage.Width) / 2
+                    intImageYPos = buttonHeight - 7 - mImage.Height
+                    pTextPoint.X = (buttonWidth - lenText) / 2
                     pTextPoint.Y = 7
             End Select
         End If
@@ -200,16 +200,16 @@ Public Class XPButton
 
         If Not Enabled Then
 
-            e.Graphics.FillRectangle(brBaseColor01, 2, 2, buttonsize - 4, ibuttonsize - 4)
-            e.Graphics.DrawLine(pnBaseColor01, 3, 1, buttonsize - 4, 1)
-            e.Graphics.DrawLine(pnBaseColor01, 3, ibuttonsize - 2, buttonsize - 4, ibuttonsize - 2)
-            e.Graphics.DrawLine(pnBaseColor01, 1, 3, 1, ibuttonsize - 4)
-            e.Graphics.DrawLine(pnBaseColor01, buttonsize - 2, 3, buttonsize - 2, ibuttonsize - 4)
+            e.Graphics.FillRectangle(brBaseColor01, 2, 2, buttonWidth - 4, buttonHeight - 4)
+            e.Graphics.DrawLine(pnBaseColor01, 3, 1, buttonWidth - 4, 1)
+            e.Graphics.DrawLine(pnBaseColor01, 3, buttonHeight - 2, buttonWidth - 4, buttonHeight - 2)
+            e.Graphics.DrawLine(pnBaseColor01, 1, 3, 1, buttonHeight - 4)
+            e.Graphics.DrawLine(pnBaseColor01, buttonWidth - 2, 3, buttonWidth - 2, buttonHeight - 4)
 
             e.Graphics.DrawLine(pnBaseColor02, 1, 2, 2, 1)
-            e.Graphics.DrawLine(pnBaseColor02, 1, ibuttonsize - 3, 2, ibuttonsize - 2)
-            e.Graphics.DrawLine(pnBaseColor02, buttonsize - 2, 2, buttonsize - 3, 1)
-            e.Graphics.DrawLine(pnBaseColor02, buttonsize - 2, ibuttonsize - 3, buttonsize - 3, ibuttonsize - 2)
+            e.Graphics.DrawLine(pnBaseColor02, 1, buttonHeight - 3, 2, buttonHeight - 2)
+            e.Graphics.DrawLine(pnBaseColor02, buttonWidth - 2, 2, buttonWidth - 3, 1)
+            e.Graphics.DrawLine(pnBaseColor02, buttonWidth - 2, buttonHeight - 3, buttonWidth - 3, buttonHeight - 2)
 
             e.Graphics.FillRectangles(brBaseColor02, rectangleFillCorner)
 
@@ -221,59 +221,59 @@ Public Class XPButton
             e.Graphics.DrawString(Me.Text, Me.Font, System.Drawing.SystemBrushes.ControlText, pTextPoint.X, pTextPoint.Y)
         Else
             With e.Graphics
-                .FillRectangle(brBackgroundSet001, New Rectangle(Me.Left, Me.Top, buttonsize, ibuttonsize))
+                .FillRectangle(brBackgroundSet001, New Rectangle(Me.Left, Me.Top, buttonWidth, buttonHeight))
                 Select Case State
                     Case States.Normal
-                        e.Graphics.FillRectangle(brMouseOveredGradientSet001, 2, 2, buttonsize - 4, ibuttonsize - 7)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet001, 2, ibuttonsize - 5, buttonsize - 2, ibuttonsize - 5)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet002, 2, ibuttonsize - 4, buttonsize - 2, ibuttonsize - 4)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet003, 2, ibuttonsize - 3, buttonsize - 2, ibuttonsize - 3)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet004, buttonsize - 4, 4, buttonsize - 4, ibuttonsize - 5)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet005, buttonsize - 3, 4, buttonsize - 3, ibuttonsize - 5)
+                        e.Graphics.FillRectangle(brMouseOveredGradientSet001, 2, 2, buttonWidth - 4, buttonHeight - 7)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet001, 2, buttonHeight - 5, buttonWidth - 2, buttonHeight - 5)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet002, 2, buttonHeight - 4, buttonWidth - 2, buttonHeight - 4)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet003, 2, buttonHeight - 3, buttonWidth - 2, buttonHeight - 3)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet004, buttonWidth - 4, 4, buttonWidth - 4, buttonHeight - 5)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet005, buttonWidth - 3, 4, buttonWidth - 3, buttonHeight - 5)
                         ' The form calls NotifyDefault when this button becomes its default, and
                         ' the extra border is drawn only in the Normal state.
                         If mNotifyDefault = True Then
                             e.Graphics.FillRectangles(brBorderSet001, rectangleBorderCorner1)
-                            e.Graphics.DrawLine(pnBorderSet001, 2, 2, buttonsize - 3, 2)
-                            e.Graphics.DrawLine(pnBorderSet002, 2, 3, buttonsize - 3, 3)
-                            e.Graphics.DrawLine(pnBorderSet003, 2, ibuttonsize - 4, buttonsize - 3, ibuttonsize - 4)
-                            e.Graphics.DrawLine(pnBorderSet004, 2, ibuttonsize - 3, buttonsize - 3, ibuttonsize - 3)
+                            e.Graphics.DrawLine(pnBorderSet001, 2, 2, buttonWidth - 3, 2)
+                            e.Graphics.DrawLine(pnBorderSet002, 2, 3, buttonWidth - 3, 3)
+                            e.Graphics.DrawLine(pnBorderSet003, 2, buttonHeight - 4, buttonWidth - 3, buttonHeight - 4)
+                            e.Graphics.DrawLine(pnBorderSet004, 2, buttonHeight - 3, buttonWidth - 3, buttonHeight - 3)
                         End If
                     Case States.MouseOn
-                        e.Graphics.FillRectangle(brMouseOveredGradientSet001, 2, 2, buttonsize - 4, ibuttonsize - 7)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet001, 2, ibuttonsize - 5, buttonsize - 4, ibuttonsize - 5)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet002, 2, ibuttonsize - 4, buttonsize - 4, ibuttonsize - 4)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet003, 2, ibuttonsize - 3, buttonsize - 4, ibuttonsize - 3)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet004, buttonsize - 4, 4, buttonsize - 4, ibuttonsize - 5)
-                        e.Graphics.DrawLine(pnMouseOveredGradientSet005, buttonsize - 3, 4, buttonsize - 3, ibuttonsize - 5)
+                        e.Graphics.FillRectangle(brMouseOveredGradientSet001, 2, 2, buttonWidth - 4, buttonHeight - 7)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet001, 2, buttonHeight - 5, buttonWidth - 4, buttonHeight - 5)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet002, 2, buttonHeight - 4, buttonWidth - 4, buttonHeight - 4)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet003, 2, buttonHeight - 3, buttonWidth - 4, buttonHeight - 3)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet004, buttonWidth - 4, 4, buttonWidth - 4, buttonHeight - 5)
+                        e.Graphics.DrawLine(pnMouseOveredGradientSet005, buttonWidth - 3, 4, buttonWidth - 3, buttonHeight - 5)
                         e.Graphics.FillRectangles(brBorderSet002, rectangleBorderCorner1)
-                        e.Graphics.DrawLine(pnBorderSet005, 2, 2, buttonsize - 3, 2)
-                        e.Graphics.DrawLine(pnBorderSet006, 2, 3, buttonsize - 3, 3)
-                        e.Graphics.DrawLine(pnBorderSet007, 2, ibuttonsize - 4, buttonsize - 3, ibuttonsize - 4)
-                        e.Graphics.DrawLine(pnBorderSet008, 2, ibuttonsize - 3, buttonsize - 3, ibuttonsize - 3)
+                        e.Graphics.DrawLine(pnBorderSet005, 2, 2, buttonWidth - 3, 2)
+                        e.Graphics.DrawLine(pnBorderSet006, 2, 3, buttonWidth - 3, 3)
+                        e.Graphics.DrawLine(pnBorderSet007, 2, buttonHeight - 4, buttonWidth - 3, buttonHeight - 4)
+                        e.Graphics.DrawLine(pnBorderSet008, 2, buttonHeight - 3, buttonWidth - 3, buttonHeight - 3)
                     Case States.Clicked
-                        e.Graphics.FillRectangle(brClickedGradientSet001, 2, 4, buttonsize - 4, ibuttonsize - 8)
-                        e.Graphics.DrawLine(pnClickedGradientSet001, 2, 3, 2, ibuttonsize - 4)
-                        e.Graphics.DrawLine(pnClickedGradientSet002, 3, 3, 3, ibuttonsize - 4)
-                        e.Graphics.DrawLine(pnClickedGradientSet003, 2, 2, buttonsize - 3, 2)
-                        e.Graphics.DrawLine(pnClickedGradientSet004, 2, 3, buttonsize - 3, 3)
-                        e.Graphics.DrawLine(pnClickedGradientSet005, 2, ibuttonsize - 4, buttonsize - 3, ibuttonsize - 4)
-                        e.Graphics.DrawLine(pnClickedGradientSet006, 2, ibuttonsize - 3, buttonsize - 3, ibuttonsize - 3)
+                        e.Graphics.FillRectangle(brClickedGradientSet001, 2, 4, buttonWidth - 4, buttonHeight - 8)
+                        e.Graphics.DrawLine(pnClickedGradientSet001, 2, 3, 2, buttonHeight - 4)
+                        e.Graphics.DrawLine(pnClickedGradientSet002, 3, 3, 3, buttonHeight - 4)
+                        e.Graphics.DrawLine(pnClickedGradientSet003, 2, 2, buttonWidth - 3, 2)
+                        e.Graphics.DrawLine(pnClickedGradientSet004, 2, 3, buttonWidth - 3, 3)
+                        e.Graphics.DrawLine(pnClickedGradientSet005, 2, buttonHeight - 4, buttonWidth - 3, buttonHeight - 4)
+                        e.Graphics.DrawLine(pnClickedGradientSet006, 2, buttonHeight - 3, buttonWidth - 3, buttonHeight - 3)
                 End Select
                 e.Graphics.DrawLine(pnBaseColor04, 1, 3, 3, 1)
-                e.Graphics.DrawLine(pnBaseColor04, buttonsize - 2, 3, buttonsize - 4, 1)
-                e.Graphics.DrawLine(pnBaseColor04, 1, ibuttonsize - 4, 3, ibuttonsize - 2)
-                e.Graphics.DrawLine(pnBaseColor04, buttonsize - 2, ibuttonsize - 4, buttonsize - 4, ibuttonsize - 2)
+                e.Graphics.DrawLine(pnBaseColor04, buttonWidth - 2, 3, buttonWidth - 4, 1)
+                e.Graphics.DrawLine(pnBaseColor04, 1, buttonHeight - 4, 3, buttonHeight - 2)
+                e.Graphics.DrawLine(pnBaseColor04, buttonWidth - 2, buttonHeight - 4, buttonWidth - 4, buttonHeight - 2)
 
                 e.Graphics.DrawLine(pnBaseColor03, 1, 2, 2, 1)
-                e.Graphics.DrawLine(pnBaseColor03, 1, ibuttonsize - 3, 2, ibuttonsize - 2)
-                e.Graphics.DrawLine(pnBaseColor03, buttonsize - 2, 2, buttonsize - 3, 1)
-                e.Graphics.DrawLine(pnBaseColor03, buttonsize - 2, ibuttonsize - 3, buttonsize - 3, ibuttonsize - 2)
+                e.Graphics.DrawLine(pnBaseColor03, 1, buttonHeight - 3, 2, buttonHeight - 2)
+                e.Graphics.DrawLine(pnBaseColor03, buttonWidth - 2, 2, buttonWidth - 3, 1)
+                e.Graphics.DrawLine(pnBaseColor03, buttonWidth - 2, buttonHeight - 3, buttonWidth - 3, buttonHeight - 2)
 
-                e.Graphics.DrawLine(pnBaseColor05, 3, 1, buttonsize - 4, 1)
-                e.Graphics.DrawLine(pnBaseColor05, 3, ibuttonsize - 2, buttonsize - 4, ibuttonsize - 2)
-                e.Graphics.DrawLine(pnBaseColor05, 1, 3, 1, ibuttonsize - 4)
-                e.Graphics.DrawLine(pnBaseColor05, buttonsize - 2, 3, buttonsize - 2, ibuttonsize - 4)
+                e.Graphics.DrawLine(pnBaseColor05, 3, 1, buttonWidth - 4, 1)
+                e.Graphics.DrawLine(pnBaseColor05, 3, buttonHeight - 2, buttonWidth - 4, buttonHeight - 2)
+                e.Graphics.DrawLine(pnBaseColor05, 1, 3, 1, buttonHeight - 4)
+                e.Graphics.DrawLine(pnBaseColor05, buttonWidth - 2, 3, buttonWidth - 2, buttonHeight - 4)
 
                 e.Graphics.FillRectangles(brBaseColor04, rectangleFillCorner)
 
@@ -315,40 +315,40 @@ Public Class XPButton
         MyBase.OnClick(e)
     End Sub
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
-        Dim buttonsize As Integer = Me.Width
-        Dim ibuttonsize As Integer = Me.Height
-        Me.Bounds = New Rectangle(Me.Left, Me.Top, buttonsize, ibuttonsize)
-        rectangleBorderCorner1(0) = New Rectangle(2, 4, 2, ibuttonsize - 8)
-        rectangleBorderCorner1(1) = New Rectangle(buttonsize - 4, 4, 2, ibuttonsize - 8)
+        Dim buttonWidth As Integer = Me.Width
+        Dim buttonHeight As Integer = Me.Height
+        Me.Bounds = New Rectangle(Me.Left, Me.Top, buttonWidth, buttonHeight)
+        rectangleBorderCorner1(0) = New Rectangle(2, 4, 2, buttonHeight - 8)
+        rectangleBorderCorner1(1) = New Rectangle(buttonWidth - 4, 4, 2, buttonHeight - 8)
         rectangleFillCorner(0) = New Rectangle(2, 1, 2, 2)
         rectangleFillCorner(1) = New Rectangle(1, 2, 2, 2)
-        rectangleFillCorner(2) = New Rectangle(buttonsize - 4, 1, 2, 2)
-        rectangleFillCorner(3) = New Rectangle(buttonsize - 3, 2, 2, 2)
-        rectangleFillCorner(4) = New Rectangle(2, ibuttonsize - 3, 2, 2)
-        rectangleFillCorner(5) = New Rectangle(1, ibuttonsize - 4, 2, 2)
-        rectangleFillCorner(6) = New Rectangle(buttonsize - 4, ibuttonsize - 3, 2, 2)
-        rectangleFillCorner(7) = New Rectangle(buttonsize - 3, ibuttonsize - 4, 2, 2)
+        rectangleFillCorner(2) = New Rectangle(buttonWidth - 4, 1, 2, 2)
+        rectangleFillCorner(3) = New Rectangle(buttonWidth - 3, 2, 2, 2)
+        rectangleFillCorner(4) = New Rectangle(2, buttonHeight - 3, 2, 2)
+        rectangleFillCorner(5) = New Rectangle(1, buttonHeight - 4, 2, 2)
+        rectangleFillCorner(6) = New Rectangle(buttonWidth - 4, buttonHeight - 3, 2, 2)
+        rectangleFillCorner(7) = New Rectangle(buttonWidth - 3, buttonHeight - 4, 2, 2)
         Dim curveButton As Point() = New Point(11) {}
         curveButton(0) = New Point(1, 0)
-        curveButton(1) = New Point(buttonsize - 1, 0)
-        curveButton(2) = New Point(buttonsize - 1, 1)
-        curveButton(3) = New Point(buttonsize, 1)
-        curveButton(4) = New Point(buttonsize, ibuttonsize - 1)
-        curveButton(5) = New Point(buttonsize - 1, ibuttonsize - 1)
-        curveButton(6) = New Point(buttonsize - 1, ibuttonsize)
-        curveButton(7) = New Point(1, ibuttonsize)
-        curveButton(8) = New Point(1, ibuttonsize - 1)
-        curveButton(9) = New Point(0, ibuttonsize - 1)
+        curveButton(1) = New Point(buttonWidth - 1, 0)
+        curveButton(2) = New Point(buttonWidth - 1, 1)
+        curveButton(3) = New Point(buttonWidth, 1)
+        curveButton(4) = New Point(buttonWidth, buttonHeight - 1)
+        curveButton(5) = New Point(buttonWidth - 1, buttonHeight - 1)
+        curveButton(6) = New Point(buttonWidth - 1, buttonHeight)
+        curveButton(7) = New Point(1, buttonHeight)
+        curveButton(8) = New Point(1, buttonHeight - 1)
+        curveButton(9) = New Point(0, buttonHeight - 1)
         curveButton(10) = New Point(0, 1)
         curveButton(11) = New Point(1, 1)
-        Dim somepath As New Drawing2D.GraphicsPath
-        somepath.AddPolygon(curveButton)
+        Dim outlinePath As New Drawing2D.GraphicsPath
+        outlinePath.AddPolygon(curveButton)
         ' The twelve points trace the outline with one pixel cut from each corner, so the clip
         ' region makes the corners look rounded. It depends on Width and Height and is rebuilt on
         ' every resize, and the previous region is released.
         Dim oldRegion As Region = Me.Region
-        Me.Region = New Region(somepath)
-        somepath.Dispose()
+        Me.Region = New Region(outlinePath)
+        outlinePath.Dispose()
         If oldRegion IsNot Nothing Then oldRegion.Dispose()
         Me.BackColor = Drawing.Color.FromKnownColor(KnownColor.Window)
         RefreshColor()
@@ -455,8 +455,8 @@ Public Class XPButton
     ''' geometry.
     ''' </summary>
     Private Sub RefreshColor()
-        Dim buttonsize As Integer = Me.Width
-        Dim ibuttonsize As Integer = Me.Height
+        Dim buttonWidth As Integer = Me.Width
+        Dim buttonHeight As Integer = Me.Height
         ' The brushes and pens made for the previous size are released first.
         For Each old As IDisposable In New IDisposable() {brBackgroundSet001, brMouseOveredGradientSet001, brBorderSet001, brBorderSet002, brBaseColor04, brClickedGradientSet001, _
                 pnMouseOveredGradientSet001, pnMouseOveredGradientSet002, pnMouseOveredGradientSet003, pnMouseOveredGradientSet004, pnMouseOveredGradientSet005, _
@@ -465,17 +465,17 @@ Public Class XPButton
             If old IsNot Nothing Then old.Dispose()
         Next
         With New ColorInterface
-            brBackgroundSet001 = .Brush00(New Rectangle(0, 0, buttonsize, ibuttonsize))
-            brMouseOveredGradientSet001 = .Brush01(New Rectangle(2, 2, buttonsize - 5, ibuttonsize - 7))
-            brBorderSet001 = .Brush02(New Rectangle(2, 3, buttonsize - 4, ibuttonsize - 7))
-            brBorderSet002 = .Brush03(New Rectangle(2, 3, buttonsize - 4, ibuttonsize - 7))
+            brBackgroundSet001 = .Brush00(New Rectangle(0, 0, buttonWidth, buttonHeight))
+            brMouseOveredGradientSet001 = .Brush01(New Rectangle(2, 2, buttonWidth - 5, buttonHeight - 7))
+            brBorderSet001 = .Brush02(New Rectangle(2, 3, buttonWidth - 4, buttonHeight - 7))
+            brBorderSet002 = .Brush03(New Rectangle(2, 3, buttonWidth - 4, buttonHeight - 7))
             brBaseColor04 = .Brush04()
-            brClickedGradientSet001 = .Brush05(New Rectangle(2, 2, buttonsize - 5, ibuttonsize - 7))
+            brClickedGradientSet001 = .Brush05(New Rectangle(2, 2, buttonWidth - 5, buttonHeight - 7))
             pnMouseOveredGradientSet001 = .Pen01()
             pnMouseOveredGradientSet002 = .Pen02()
             pnMouseOveredGradientSet003 = .Pen03()
-            pnMouseOveredGradientSet004 = .Pen04(New Rectangle(buttonsize - 3, 4, 1, ibuttonsize - 5))
-            pnMouseOveredGradientSet005 = .Pen05(New Rectangle(buttonsize - 2, 4, 1, ibuttonsize - 5))
+            pnMouseOveredGradientSet004 = .Pen04(New Rectangle(buttonWidth - 3, 4, 1, buttonHeight - 5))
+            pnMouseOveredGradientSet005 = .Pen05(New Rectangle(buttonWidth - 2, 4, 1, buttonHeight - 5))
             pnBorderSet001 = .Pen06()
             pnBorderSet002 = .Pen07()
             pnBorderSet003 = .Pen08()
@@ -487,8 +487,8 @@ Public Class XPButton
             pnBaseColor05 = .Pen14()
             pnBaseColor03 = .Pen16()
             pnBaseColor04 = .Pen15()
-            pnClickedGradientSet001 = .Pen17(New Rectangle(2, 3, buttonsize - 4, ibuttonsize - 7))
-            pnClickedGradientSet002 = .Pen18(New Rectangle(3, 3, buttonsize - 4, ibuttonsize - 7))
+            pnClickedGradientSet001 = .Pen17(New Rectangle(2, 3, buttonWidth - 4, buttonHeight - 7))
+            pnClickedGradientSet002 = .Pen18(New Rectangle(3, 3, buttonWidth - 4, buttonHeight - 7))
             pnClickedGradientSet003 = .Pen19()
             pnClickedGradientSet004 = .Pen20()
             pnClickedGradientSet005 = .Pen21()
