@@ -140,17 +140,13 @@ Public Class Button
 
     ' Kirajzolás
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        Dim bEnhanced As Boolean = AppDefaults.ShowTooltips
-
         Dim ptCentered As Point
-        Dim eTextExt As Size
         Dim w As Integer = Me.Width
         Dim h As Integer = Me.Height
         Dim iOffsetX As Integer = 0
         Dim iOffsetY As Integer = 0
         Const iButtonTHK As Integer = 7 'Button thickness
-        eTextExt = e.Graphics.MeasureString(Me.Text, Me.Font).ToSize
-        Dim iTextWidth As Integer = eTextExt.Width
+        Dim iTextWidth As Integer = e.Graphics.MeasureString(Me.Text, Me.Font).ToSize.Width
 
         'Calculate the text lenght and image lenght sum and 
         'calculate their position with the chosen ImageAlign property.
@@ -199,7 +195,7 @@ Public Class Button
             If Not (Me.m_Image Is Nothing) Then
                 ControlPaint.DrawImageDisabled(e.Graphics, Me.Image, iOffsetX, iOffsetY, Me.BackColor)
             End If
-            e.Graphics.DrawString(Me.Text, Me.Font, System.Drawing.SystemBrushes.ControlText, CType(ptCentered.X, Single), CType(ptCentered.Y, Single))
+            e.Graphics.DrawString(Me.Text, Me.Font, System.Drawing.SystemBrushes.ControlText, ptCentered.X, ptCentered.Y)
             Exit Sub
 
             ' Paint Body
@@ -278,12 +274,11 @@ Public Class Button
             Else
                 Dim _atrib As New Drawing.Imaging.ImageAttributes
                 _atrib.SetGamma(0.6F)
-                Dim _t_rect As New Rectangle(iOffsetX, iOffsetY, Me.Image.Width, Me.Image.Height)
-                e.Graphics.DrawImage(Me.Image, _t_rect, 0, 0, Me.Image.Width, Me.Image.Height, GraphicsUnit.Pixel, _atrib)
+                e.Graphics.DrawImage(Me.Image, New Rectangle(iOffsetX, iOffsetY, Me.Image.Width, Me.Image.Height), 0, 0, Me.Image.Width, Me.Image.Height, GraphicsUnit.Pixel, _atrib)
                 _atrib.Dispose()
             End If
         End If
-        e.Graphics.DrawString(Me.Text, Me.Font, System.Drawing.SystemBrushes.ControlText, CType(ptCentered.X, Single), CType(ptCentered.Y, Single))
+        e.Graphics.DrawString(Me.Text, Me.Font, System.Drawing.SystemBrushes.ControlText, ptCentered.X, ptCentered.Y)
     End Sub 'OnPaint
 
     Protected Overrides Sub OnClick(ByVal e As EventArgs)
@@ -294,8 +289,7 @@ Public Class Button
         If Me._DialogResult <> System.Windows.Forms.DialogResult.None Then
 
             'Set the dialog result on the parent form.
-            Dim frmParentForm As Form : frmParentForm = FindForm()
-            frmParentForm.DialogResult = Me._DialogResult
+            FindForm().DialogResult = Me._DialogResult
         End If
         MyBase.OnClick(e)
     End Sub 'OnClick

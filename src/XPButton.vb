@@ -286,8 +286,7 @@ Public Class XPButton
                         Dim imageAtb As New System.Drawing.Imaging.ImageAttributes
                         ' Change brightness (0.05 is very light, 1 is original)
                         imageAtb.SetGamma(0.6)
-                        Dim r As Rectangle = New Rectangle(intImageXPos, intImageYPos, mImage.Width, mImage.Height)
-                        e.Graphics.DrawImage(mImage, r, 0, 0, mImage.Width, mImage.Height, GraphicsUnit.Pixel, imageAtb)
+                        e.Graphics.DrawImage(mImage, New Rectangle(intImageXPos, intImageYPos, mImage.Width, mImage.Height), 0, 0, mImage.Width, mImage.Height, GraphicsUnit.Pixel, imageAtb)
                         imageAtb.Dispose()
                     End If
                 End If
@@ -308,9 +307,7 @@ Public Class XPButton
         ' Setting a form's DialogResult to anything but None closes it when it is shown modally.
         ' None leaves the form open, so the property is only written when a result was chosen.
         If mDialogResult <> DialogResult.None Then
-            Dim _frm As Form
-            _frm = FindForm()
-            _frm.DialogResult = mDialogResult
+            FindForm().DialogResult = mDialogResult
         End If
         MyBase.OnClick(e)
     End Sub
