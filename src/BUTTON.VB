@@ -330,7 +330,7 @@ Public Class Button
         outline.Dispose()
         If oldRegion IsNot Nothing Then oldRegion.Dispose()
         Me.BackColor = Color.FromKnownColor(KnownColor.Window)
-        SetRects()
+        MakeBrushesAndPens()
         MyBase.OnParentChanged(e)
     End Sub 'OnParentChanged
 
@@ -386,7 +386,7 @@ Public Class Button
 
 
     ' Ajjaj - Megint kell az ablak belümérete - menni mint a féreg
-    Private Sub SetRects()
+    Private Sub MakeBrushesAndPens()
         'This method creates the brushes and pens for the current size of the button.
         Dim ci As ColorInterface
         Dim w As Integer = Me.Width
@@ -435,7 +435,7 @@ Public Class Button
         Me._Pen21 = ci.Pen21()
         Me._Pen22 = ci.Pen22()
 
-    End Sub 'SetRects
+    End Sub 'MakeBrushesAndPens
 
     ' Button Data
     Public Property DialogResult() As System.Windows.Forms.DialogResult Implements System.Windows.Forms.IButtonControl.DialogResult
