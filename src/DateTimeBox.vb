@@ -32,7 +32,7 @@ Partial Public Class DateTimeBox
             If DateTimeInput.forNavigation Then
                 ' WParam carries the virtual key code, which is compared directly with Keys
                 ' values.
-                Select Case CType(m.WParam, System.IntPtr).ToInt32
+                Select Case m.WParam.ToInt32
                     Case Keys.Enter
                         Me.Finalize()
                         Dim dg As DataGrid = CType(Me.Parent, DataGrid)
