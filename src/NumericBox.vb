@@ -6,7 +6,7 @@ Namespace FenlaRen
 Public Class NumericBox
     Private Shared Members As New ArrayList
     Dim currentDirection As String = ""
-    Dim GoPosIsHome As Boolean = False
+    Dim atBoundary As Boolean = False
 
     ''' <summary>
     ''' Runs only while EditBox.forNavigation is True. NumericTextBox clears that flag after every
@@ -48,38 +48,38 @@ Public Class NumericBox
 
                     Case Keys.End
                         ' Left, Right, Home and End need two presses at the edge of the text. The
-                        ' first press at the boundary sets GoPosIsHome, and the next one leaves
+                        ' first press at the boundary sets atBoundary, and the next one leaves
                         ' the cell.
-                        If GoPosIsHome = True Then
+                        If atBoundary = True Then
                             Dim dg As DataGrid = Me.Parent
                             Dim c As DataGridCell = dg.CurrentCell
                             If c.ColumnNumber + 1 <> dg.VisibleColumnCount And EditBox.SelectionStart >= EditBox.TextLength Then
                                 Finalize()
                                 currentDirection = "END"
                             End If
-                            GoPosIsHome = False
+                            atBoundary = False
 
                         ElseIf EditBox.SelectionStart >= EditBox.TextLength Then
-                            GoPosIsHome = True
+                            atBoundary = True
                         End If
 
                     Case Keys.Home
-                        If GoPosIsHome = True Then
+                        If atBoundary = True Then
                             Dim dg As DataGrid = Me.Parent
                             Dim c As DataGridCell = dg.CurrentCell
                             If c.ColumnNumber > 0 And EditBox.SelectionStart = 0 Then
                                 Finalize()
                                 currentDirection = "HOME"
                             End If
-                            GoPosIsHome = False
+                            atBoundary = False
                         Else
                             If EditBox.SelectionStart = 0 Then
-                                GoPosIsHome = True
+                                atBoundary = True
                             End If
                         End If
 
                     Case Keys.Left
-                        If GoPosIsHome Then
+                        If atBoundary Then
                             Dim dg As DataGrid = Me.Parent
                             Dim c As DataGridCell = dg.CurrentCell
                             If c.ColumnNumber > 0 And EditBox.SelectionStart = 0 Then
@@ -88,10 +88,10 @@ Public Class NumericBox
                             End If
                             ' Left and Right clear the flag after the second press, whether or not
                             ' a move was chosen.
-                            GoPosIsHome = False
+                            atBoundary = False
                         Else
                             If EditBox.SelectionStart = 0 Then
-                                GoPosIsHome = True
+                                atBoundary = True
                             End If
                         End If
 
@@ -103,15 +103,15 @@ Public Class NumericBox
                         End If
 
                     Case Keys.Right
-                        If GoPosIsHome Then
+                        If atBoundary Then
                             If EditBox.SelectionStart >= EditBox.TextLength Then
                                 Finalize()
                                 currentDirection = "RIGHT"
                             End If
-                            GoPosIsHome = False
+                            atBoundary = False
                         Else
                             If EditBox.SelectionStart >= EditBox.TextLength Then
-                                GoPosIsHome = True
+                                atBoundary = True
                             End If
                         End If
 
