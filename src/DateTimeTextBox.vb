@@ -102,8 +102,8 @@ Public Class DateTimeTextBox
         Dim SeparatorIndex As Integer
         Dim IsValid As Boolean
 
-        Public Sub New(ByVal String1 As Integer)
-            Me.Count = String1
+        Public Sub New(ByVal count As Integer)
+            Me.Count = count
         End Sub
     End Structure
 
@@ -116,8 +116,8 @@ Public Class DateTimeTextBox
         Dim SeparatorIndex As Integer
         Dim IsValid As Boolean
 
-        Public Sub New(ByVal String1 As String)
-            Me.Text = String1
+        Public Sub New(ByVal text As String)
+            Me.Text = text
         End Sub
     End Structure
 

@@ -13,8 +13,8 @@ Public Class NumericTextBox
         Public StartOffset As Integer
         Public EndOffset As Integer
         Public IsFlagged As Boolean
-        Sub New(ByVal String1 As Integer)
-            Index = String1
+        Sub New(ByVal index As Integer)
+            Me.Index = index
         End Sub
     End Structure
 
