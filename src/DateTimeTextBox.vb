@@ -365,7 +365,7 @@ Public Class DateTimeTextBox
         Try
             ' Control characters other than backspace are the clipboard and select-all shortcuts,
             ' left to the box.
-            If Char.IsControl(e.KeyChar) And e.KeyChar <> ChrW(8) Then Exit Sub
+            If Char.IsControl(e.KeyChar) And e.KeyChar <> ControlChars.Back Then Exit Sub
             'Prevent screwing up with delimiter in date fields
             'Set delimiter char if empty
             If _Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY Or _Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY Or _Stencil = Stencils.YYYYMMDD Then
@@ -457,9 +457,9 @@ Public Class DateTimeTextBox
             textLength = 0
         End If
 
-        If Char.IsDigit(e.KeyChar) Or e.KeyChar = _DelimiterChar Or e.KeyChar = ChrW(8) Then
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = _DelimiterChar Or e.KeyChar = ControlChars.Back Then
 
-            If Not e.KeyChar = ChrW(8) Then
+            If Not e.KeyChar = ControlChars.Back Then
 
                 If e.KeyChar <> _DelimiterChar Then
                     ' In a full 12-hour box, a digit typed one place after a later delimiter flips
@@ -641,9 +641,9 @@ Public Class DateTimeTextBox
             textLength = 0
         End If
 
-        If Char.IsDigit(e.KeyChar) Or e.KeyChar = _DelimiterChar Or e.KeyChar = ChrW(8) Then
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = _DelimiterChar Or e.KeyChar = ControlChars.Back Then
 
-            If Not e.KeyChar = ChrW(8) Then
+            If Not e.KeyChar = ControlChars.Back Then
                 'bad date, wrong length
                 If textLength >= fieldLength And Not SelectedText = Text Then
                     e.Handled = True
@@ -812,9 +812,9 @@ Public Class DateTimeTextBox
         End If
 
 
-        If Char.IsDigit(e.KeyChar) Or e.KeyChar = _DelimiterChar Or e.KeyChar = ChrW(8) Then
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = _DelimiterChar Or e.KeyChar = ControlChars.Back Then
 
-            If Not e.KeyChar = ChrW(8) Then
+            If Not e.KeyChar = ControlChars.Back Then
                 'bad date, wrong length
                 If textLength >= fieldLength And Not SelectedText = Text Then
                     e.Handled = True

@@ -221,7 +221,7 @@ Public Class NumericTextBox
         Try
             ToolTip1.SetToolTip(Me, "")
             ' Backspace is always allowed, before any other rule.
-            If e.KeyChar = Chr(8) Then
+            If e.KeyChar = ControlChars.Back Then
                 e.Handled = False
                 Exit Sub
             End If
