@@ -373,14 +373,14 @@ Public Class DateTimeTextBox
                 ' property.
                 If _DelimiterChar = "" Then _DelimiterChar = "/"
                 If _Stencil = Stencils.YYYYMMDD Then
-                    OnKeyPressForYYYYDDMM(e)
+                    OnKeyPressForYYYYMMDD(e)
                 Else
                     OnKeyPressForDDMMYY(e)
                 End If
             End If
             If _Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMM24 Or _Stencil = Stencils.HHMMSS12 Or _Stencil = Stencils.HHMMSS24 Then
                 If _DelimiterChar = "" Then _DelimiterChar = ":"
-                OnKeyPressForHHMM12(e)
+                OnKeyPressForTime(e)
             End If
 
         Catch ex As Exception
@@ -412,7 +412,7 @@ Public Class DateTimeTextBox
     Private TextBoxElements As CaretState
     Private LastElement As CaretState
 
-    Private Sub OnKeyPressForHHMM12(ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub OnKeyPressForTime(ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim textLength As Integer = Me.Text.Length
         ' This is the last delimiter before the caret, or -1 if there is none. The date handlers
         ' search the whole text instead.
@@ -603,7 +603,7 @@ Public Class DateTimeTextBox
     End Sub
 
 
-    Private Sub OnKeyPressForYYYYDDMM(ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub OnKeyPressForYYYYMMDD(ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim textLength As Integer = Me.Text.Length
         ' This is the last delimiter in the whole text, not just before the caret.
         Dim pm As Integer = Me.Text.LastIndexOf(_DelimiterChar)
