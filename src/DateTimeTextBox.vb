@@ -140,8 +140,8 @@ Public Class DateTimeTextBox
             If _Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMMSS12 Then
                 ' Parent must be a DateTimeBox. Otherwise the cast throws and the catch exits
                 ' before the HHMM override below, which leaves fieldLength at 8.
-                Dim calendar As DateTimeBox = CType(Parent, DateTimeBox)
-                calendar.AMPM.Visible = True
+                Dim parentBox As DateTimeBox = CType(Parent, DateTimeBox)
+                parentBox.AMPM.Visible = True
             End If
 
             If _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then
@@ -416,7 +416,7 @@ Public Class DateTimeTextBox
         Dim textLength As Integer = Me.Text.Length
         ' This is the last delimiter before the caret, or -1 if there is none. The date handlers
         ' search the whole text instead.
-        Dim pm As Integer = Me.Text.Substring(0, SelectionStart).LastIndexOf(_DelimiterChar)
+        Dim lastDelimiter As Integer = Me.Text.Substring(0, SelectionStart).LastIndexOf(_DelimiterChar)
 
         ' This is the 1-based position the typed key will take inside the current field. For
         ' example, "12:3" with the caret at the end gives 4 - 2 = 2, the second minute digit. An
@@ -427,7 +427,7 @@ Public Class DateTimeTextBox
         LastElement.ForeColor = ForeColor
         LastElement.IsActive = True
         LastElement.TextLength = textLength
-        LastElement.SeparatorIndex = pm
+        LastElement.SeparatorIndex = lastDelimiter
         LastElement.IsValid = True
 
         'Counting of delimiters (to avoid entering of, say, two colons)
@@ -450,7 +450,7 @@ Public Class DateTimeTextBox
 
         'Delete selected text if select all and hit digit or non digit (but not delimiter)
         If SelectedText = Text And Not Char.IsLetter(e.KeyChar) Then
-            pm = -1
+            lastDelimiter = -1
             TextBoxElements.Count = 0
             LastElement.Count = 0
             Text = ""
@@ -465,9 +465,9 @@ Public Class DateTimeTextBox
                     ' In a full 12-hour box, a digit typed one place after a later delimiter flips
                     ' AM/PM instead of being inserted.
                     If textLength >= fieldLength And Not SelectedText = Text Then
-                        If pm > 1 And TextBoxElements.Count = 2 And (_Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMMSS12) Then
-                            Dim calendar As DateTimeBox = CType(Parent, DateTimeBox)
-                            calendar.AMPM.Text = IIf(calendar.AMPM.Text = "AM", "PM", "AM")
+                        If lastDelimiter > 1 And TextBoxElements.Count = 2 And (_Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMMSS12) Then
+                            Dim parentBox As DateTimeBox = CType(Parent, DateTimeBox)
+                            parentBox.AMPM.Text = IIf(parentBox.AMPM.Text = "AM", "PM", "AM")
                         End If
                         e.Handled = True
                         Exit Sub
@@ -486,17 +486,17 @@ Public Class DateTimeTextBox
                         ' above 2. For example, "7" in an empty box gives "07:", and in 12-hour
                         ' mode "3" gives "03:".
                         If TextBoxElements.Count = 2 Or (CType(e.KeyChar.ToString, Integer) > 2 And LastElement.Count = 0) Then
-                            Dim firstHalf As String = CType(IIf(pm = -1, e.KeyChar.ToString, Text.Substring(pm + 1) & e.KeyChar.ToString), String)
+                            Dim typedField As String = CType(IIf(lastDelimiter = -1, e.KeyChar.ToString, Text.Substring(lastDelimiter + 1) & e.KeyChar.ToString), String)
                             If LastElement.Count < 2 Then
                                 'Make sure there are two digits after delimiter
                                 If SelectionStart = textLength Then
                                     If TextBoxElements.Count = 1 Then AppendText("0")
                                     AppendText(e.KeyChar.ToString)
                                 End If
-                                If pm < 0 And Text.Length < 3 Then
+                                If lastDelimiter < 0 And Text.Length < 3 Then
                                     'insert zero between delimiter and second digit-hours exception
                                     If (CType(Text, Integer) > IIf(_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMM24, 24, 12) Or CType(Text.Substring(0, 1), Integer) > IIf(_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMM24, 2, 1)) And Text.Length < 3 Then
-                                        Dim position As StyledText = GetValues(Text.Insert(0, "0"))
+                                        Dim padded As StyledText = GetValues(Text.Insert(0, "0"))
                                         Dim minutes As Boolean
                                         Try
                                             ' Text has two characters here, so Substring(1, 1) is
@@ -512,11 +512,11 @@ Public Class DateTimeTextBox
                                         ' the seconds stencils also get a trailing delimiter. In
                                         ' 12-hour mode "19" gives "01:09" but "13" gives "01:3".
                                         If CType(Text, Integer) > IIf(_Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMM24, 25, 15) And minutes Then
-                                            Text = position.Text.Insert(2, _DelimiterChar & "0")
+                                            Text = padded.Text.Insert(2, _DelimiterChar & "0")
                                             LastElement.Count += 1
                                             If _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then AppendText(_DelimiterChar)
                                         Else
-                                            Text = position.Text.Insert(2, _DelimiterChar)
+                                            Text = padded.Text.Insert(2, _DelimiterChar)
                                             AppendText("")
                                         End If
                                         LastElement.Count += 1
@@ -527,12 +527,12 @@ Public Class DateTimeTextBox
                                     e.Handled = True
                                 ElseIf LastElement.Count = 1 Then
                                     'Make sure there is not more than 59 minutes
-                                    If CType(firstHalf, Integer) > 59 Then
-                                        Dim position As StyledText = GetValues(Text.Insert(3, "0"))
+                                    If CType(typedField, Integer) > 59 Then
+                                        Dim padded As StyledText = GetValues(Text.Insert(3, "0"))
                                         If _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then
-                                            Text = position.Text.Insert(5, _DelimiterChar)
+                                            Text = padded.Text.Insert(5, _DelimiterChar)
                                         ElseIf _Stencil = Stencils.HHMM24 Or _Stencil = Stencils.HHMM12 Then
-                                            Text = position.Text.Insert(5, "")
+                                            Text = padded.Text.Insert(5, "")
                                         End If
                                         AppendText("")
                                     ElseIf _Stencil = Stencils.HHMMSS24 Or _Stencil = Stencils.HHMMSS12 Then
@@ -562,11 +562,11 @@ Public Class DateTimeTextBox
                     End If
                 Else
                     'Don't allow a single digit before the delimiter
-                    Dim position As StyledText = GetValues(CType(IIf(pm = -1, Text.Substring(pm + 1), Text), String))
+                    Dim currentText As StyledText = GetValues(CType(IIf(lastDelimiter = -1, Text.Substring(lastDelimiter + 1), Text), String))
                     ' Count = 2 is a one-digit field at the end of the text, which gets its zero
                     ' when another field follows; an empty or one-digit field takes no delimiter.
                     If TextBoxElements.Count = 2 And SelectionStart = textLength And textLength + 2 < fieldLength Then
-                        Text = position.Text.Insert(pm + 1, "0")
+                        Text = currentText.Text.Insert(lastDelimiter + 1, "0")
                         Me.AppendText(_DelimiterChar)
                         LastElement.Count += 1
                         e.Handled = True
@@ -581,19 +581,19 @@ Public Class DateTimeTextBox
                 ' The TextBox performs the deletion. These counter changes are overwritten at the
                 ' next key press.
                 e.Handled = False
-                If textLength - pm = 1 Then
+                If textLength - lastDelimiter = 1 Then
                     LastElement.Count -= 1
-                    If pm > -1 Then TextBoxElements.Count = 2 Else TextBoxElements.Count -= 1
+                    If lastDelimiter > -1 Then TextBoxElements.Count = 2 Else TextBoxElements.Count -= 1
                 Else
-                    If pm > -1 Then TextBoxElements.Count = textLength - pm - 1 Else TextBoxElements.Count = textLength - 1
+                    If lastDelimiter > -1 Then TextBoxElements.Count = textLength - lastDelimiter - 1 Else TextBoxElements.Count = textLength - 1
                 End If
             End If
         Else
             ' In 12-hour stencils any other key toggles AM/PM and is swallowed without a message.
             ' Text that is not "AM" becomes "AM".
             If Not Char.IsDigit(e.KeyChar) And (_Stencil = Stencils.HHMM12 Or _Stencil = Stencils.HHMMSS12) Then
-                Dim calendar As DateTimeBox = CType(Parent, DateTimeBox)
-                calendar.AMPM.Text = IIf(calendar.AMPM.Text = "AM", "PM", "AM")
+                Dim parentBox As DateTimeBox = CType(Parent, DateTimeBox)
+                parentBox.AMPM.Text = IIf(parentBox.AMPM.Text = "AM", "PM", "AM")
                 e.Handled = True
                 Exit Sub
             End If
@@ -606,7 +606,7 @@ Public Class DateTimeTextBox
     Private Sub OnKeyPressForYYYYMMDD(ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim textLength As Integer = Me.Text.Length
         ' This is the last delimiter in the whole text, not just before the caret.
-        Dim pm As Integer = Me.Text.LastIndexOf(_DelimiterChar)
+        Dim lastDelimiter As Integer = Me.Text.LastIndexOf(_DelimiterChar)
 
         TextBoxElements.Count = SelectionStart - Mid(Text, 1, SelectionStart).LastIndexOf(_DelimiterChar)
         LastElement.Count = 0
@@ -614,7 +614,7 @@ Public Class DateTimeTextBox
         LastElement.ForeColor = ForeColor
         LastElement.IsActive = True
         LastElement.TextLength = textLength
-        LastElement.SeparatorIndex = pm
+        LastElement.SeparatorIndex = lastDelimiter
         LastElement.IsValid = True
 
         'Counting of delimiters
@@ -634,7 +634,7 @@ Public Class DateTimeTextBox
 
         'Delete selected text if current selection is entire date
         If SelectedText = Text Then
-            pm = -1
+            lastDelimiter = -1
             TextBoxElements.Count = 0
             LastElement.Count = 0
             Text = ""
@@ -667,7 +667,7 @@ Public Class DateTimeTextBox
 
                         '  Append delimiter and following digit
                         If (TextBoxElements.Count = 2 Or CType(e.KeyChar.ToString, Integer) > 1) And (LastElement.Count = 1 Or LastElement.Count = 2) Then
-                            Dim firstHalf As String = CType(IIf(pm = -1, e.KeyChar.ToString, Text.Substring(pm + 1) & e.KeyChar.ToString), String)
+                            Dim typedField As String = CType(IIf(lastDelimiter = -1, e.KeyChar.ToString, Text.Substring(lastDelimiter + 1) & e.KeyChar.ToString), String)
                             If (TextBoxElements.Count = 1 Or TextBoxElements.Count = 5) And LastElement.Count < 2 Then
                                 'Make sure there are two digits after delimiter
                                 AppendText("0")
@@ -678,17 +678,17 @@ Public Class DateTimeTextBox
                                 End If
                             End If
 
-                            If pm < 0 Or pm = 4 Then
+                            If lastDelimiter < 0 Or lastDelimiter = 4 Then
 
                                 'months
-                                If CType(firstHalf, Integer) > 12 Then
-                                    Dim position As StyledText = GetValues(Text.Insert(5, "0"))
-                                    If CType(firstHalf.Substring(1, 1), Integer) > 3 Then
-                                        Text = position.Text.Insert(7, _DelimiterChar & "0")
+                                If CType(typedField, Integer) > 12 Then
+                                    Dim padded As StyledText = GetValues(Text.Insert(5, "0"))
+                                    If CType(typedField.Substring(1, 1), Integer) > 3 Then
+                                        Text = padded.Text.Insert(7, _DelimiterChar & "0")
                                         LastElement.Count += 1
                                         AppendText("")
                                     Else
-                                        Text = position.Text.Insert(7, _DelimiterChar)
+                                        Text = padded.Text.Insert(7, _DelimiterChar)
                                         LastElement.Count += 1
                                         AppendText("")
                                     End If
@@ -700,14 +700,14 @@ Public Class DateTimeTextBox
                             ElseIf LastElement.Count = 2 Then 'any day of the month checks (like Feb. 31)
                                 ' A first day digit above 3 cannot be followed by another digit.
                                 ' For example, "2024/02/" then "5" gives "2024/02/05".
-                                If CType(Mid(firstHalf, 1, 1), Integer) > 3 Then
-                                    Dim position1 As StyledText = GetValues(Text.Insert(8, "0"))
-                                    Text = position1.Text.Insert(8, "")
+                                If CType(Mid(typedField, 1, 1), Integer) > 3 Then
+                                    Dim padded As StyledText = GetValues(Text.Insert(8, "0"))
+                                    Text = padded.Text.Insert(8, "")
                                     LastElement.Count += 1
                                 End If
                                 ' February is judged against the typed year. An invalid day only
                                 ' shows a message, because the digit is already appended.
-                                If Not ValidMonthDay(CType(Replace(Text.Substring(5, 2), _DelimiterChar, ""), Integer), CType(firstHalf, Integer), CType(Text.Substring(0, 4), Integer)) Then
+                                If Not ValidMonthDay(CType(Replace(Text.Substring(5, 2), _DelimiterChar, ""), Integer), CType(typedField, Integer), CType(Text.Substring(0, 4), Integer)) Then
                                     showMsg(IIf(ErrMessageRightDay = "", "Make sure this month has that day", ErrMessageRightDay))
                                 Else
                                     If TextBoxElements.Count = 2 Then LastElement.Count += 1
@@ -743,20 +743,20 @@ Public Class DateTimeTextBox
                     Else
                         'Complete the year when the delimiter is typed
                         If LastElement.Count = 0 And TextBoxElements.Count > 1 And TextBoxElements.Count < 5 Then
-                            Dim position As StyledText = GetValues(CType(IIf(pm = -1, Text.Substring(pm + 1), Text), String))
+                            Dim currentText As StyledText = GetValues(CType(IIf(lastDelimiter = -1, Text.Substring(lastDelimiter + 1), Text), String))
                             If TextBoxElements.Count = 2 Then
-                                Text = position.Text.Insert(pm + 1, "200")
+                                Text = currentText.Text.Insert(lastDelimiter + 1, "200")
                             ElseIf TextBoxElements.Count = 3 Then
-                                Text = position.Text.Insert(pm + 1, CType(IIf(CType(position.Text, Integer) > 29, "19", "20"), String))
+                                Text = currentText.Text.Insert(lastDelimiter + 1, CType(IIf(CType(currentText.Text, Integer) > 29, "19", "20"), String))
                             ElseIf TextBoxElements.Count = 4 Then
-                                Text = position.Text.Insert(pm + 1, CType(IIf(CType(position.Text, Integer) > 300, "1", "2"), String))
+                                Text = currentText.Text.Insert(lastDelimiter + 1, CType(IIf(CType(currentText.Text, Integer) > 300, "1", "2"), String))
                             End If
                             AppendText(_DelimiterChar)
                             LastElement.Count += 1
                             e.Handled = True
                         ElseIf LastElement.Count = 1 And TextBoxElements.Count = 2 Then
                             ' A one-digit month gets a zero before the typed delimiter.
-                            Text = Text.Insert(pm + 1, "0")
+                            Text = Text.Insert(lastDelimiter + 1, "0")
                             AppendText(_DelimiterChar)
                             LastElement.Count += 1
                             e.Handled = True
@@ -776,7 +776,7 @@ Public Class DateTimeTextBox
 
     Private Sub OnKeyPressForDDMMYY(ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim textLength As Integer = Me.Text.Length
-        Dim pm As Integer = Me.Text.LastIndexOf(_DelimiterChar)
+        Dim lastDelimiter As Integer = Me.Text.LastIndexOf(_DelimiterChar)
 
         TextBoxElements.Count = SelectionStart - Mid(Text, 1, SelectionStart).LastIndexOf(_DelimiterChar)
         LastElement.Count = 0
@@ -784,7 +784,7 @@ Public Class DateTimeTextBox
         LastElement.ForeColor = ForeColor
         LastElement.IsActive = True
         LastElement.TextLength = textLength
-        LastElement.SeparatorIndex = pm
+        LastElement.SeparatorIndex = lastDelimiter
         LastElement.IsValid = True
 
         'Counting of delimiters (to avoid entering of, say, two colons)
@@ -804,7 +804,7 @@ Public Class DateTimeTextBox
 
         'Delete selected text if current selection is entire date
         If SelectedText = Text Then
-            pm = -1
+            lastDelimiter = -1
             TextBoxElements.Count = 0
             LastElement.Count = 0
             Text = ""
@@ -839,17 +839,17 @@ Public Class DateTimeTextBox
                         '  Append delimiter and following digit
                         If TextBoxElements.Count = 2 Or (CType(e.KeyChar.ToString, Integer) > 1 And LastElement.Count = 0 And _
                         (_Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY)) Then
-                            Dim firstHalf As String = CType(IIf(pm = -1, e.KeyChar.ToString, Text.Substring(pm + 1) & e.KeyChar.ToString), String)
+                            Dim typedField As String = CType(IIf(lastDelimiter = -1, e.KeyChar.ToString, Text.Substring(lastDelimiter + 1) & e.KeyChar.ToString), String)
                             If LastElement.Count < 2 Then
                                 If TextBoxElements.Count = 1 Then AppendText("0")
                                 AppendText(e.KeyChar.ToString)
                                 'Append zero to days and months
-                                If pm < 0 And Text.Length < 3 Then
+                                If lastDelimiter < 0 And Text.Length < 3 Then
                                     If _Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY Then
                                         'months
                                         If CType(Text, Integer) > 12 Or CType(Text.Substring(0, 1), Integer) > 1 Then
                                             'Make sure user continues to input the neext digit after delimiter
-                                            Dim position As StyledText = GetValues(Text.Insert(0, "0"))
+                                            Dim padded As StyledText = GetValues(Text.Insert(0, "0"))
                                             Dim days As Boolean
                                             Try
                                                 days = CType(Text.Substring(1, 1), Integer) > 3
@@ -857,11 +857,11 @@ Public Class DateTimeTextBox
                                                 days = False
                                             End Try
                                             If CType(Text, Integer) > 13 And days Then
-                                                Text = position.Text.Insert(2, _DelimiterChar & "0")
+                                                Text = padded.Text.Insert(2, _DelimiterChar & "0")
                                                 LastElement.Count += 1
                                                 AppendText(_DelimiterChar)
                                             Else
-                                                Text = position.Text.Insert(2, _DelimiterChar)
+                                                Text = padded.Text.Insert(2, _DelimiterChar)
                                                 AppendText("")
                                             End If
                                             LastElement.Count += 1
@@ -873,8 +873,8 @@ Public Class DateTimeTextBox
                                         'days
                                         If CType(Text, Integer) > 31 _
                                         Or CType(Text.Substring(0, 1), Integer) > 3 Then
-                                            Dim position As StyledText = GetValues(Text.Insert(0, "0"))
-                                            Text = position.Text.Insert(2, _DelimiterChar)
+                                            Dim padded As StyledText = GetValues(Text.Insert(0, "0"))
+                                            Text = padded.Text.Insert(2, _DelimiterChar)
                                             AppendText("")
                                             LastElement.Count += 1
                                         Else
@@ -890,7 +890,7 @@ Public Class DateTimeTextBox
                                     ' current year.
                                     If LastElement.Count = 1 Then
                                         If _Stencil = Stencils.MMDDYY Or _Stencil = Stencils.MMDDYYYY Then
-                                            If Not ValidMonthDay(CType(Me.Text.Substring(0, pm), Integer), CType(firstHalf, Integer)) Then
+                                            If Not ValidMonthDay(CType(Me.Text.Substring(0, lastDelimiter), Integer), CType(typedField, Integer)) Then
                                                 showMsg(IIf(ErrMessageRightDay = "", "Make sure this month has that day", ErrMessageRightDay))
                                             Else
                                                 AppendText(_DelimiterChar)
@@ -898,15 +898,15 @@ Public Class DateTimeTextBox
                                             End If
                                         ElseIf _Stencil = Stencils.DDMMYY Or _Stencil = Stencils.DDMMYYYY Then
                                             'months
-                                            If CType(firstHalf, Integer) > 12 Then
-                                                Dim position As StyledText = GetValues(Text.Insert(3, "0"))
-                                                Text = position.Text.Insert(5, _DelimiterChar)
+                                            If CType(typedField, Integer) > 12 Then
+                                                Dim padded As StyledText = GetValues(Text.Insert(3, "0"))
+                                                Text = padded.Text.Insert(5, _DelimiterChar)
                                                 AppendText("")
                                                 LastElement.Count += 1
                                             Else
                                                 ' An invalid day for this month only shows a
                                                 ' message, because the digit is already appended.
-                                                If Not ValidMonthDay(CType(firstHalf, Integer), CType(Me.Text.Substring(0, pm), Integer)) Then
+                                                If Not ValidMonthDay(CType(typedField, Integer), CType(Me.Text.Substring(0, lastDelimiter), Integer)) Then
                                                     showMsg(IIf(ErrMessageRightDay = "", "Make sure this month has that day", ErrMessageRightDay))
                                                 Else
                                                     AppendText(_DelimiterChar)
@@ -967,11 +967,11 @@ Public Class DateTimeTextBox
                         End If
                     Else
                         'Don't allow single digits for days or months
-                        Dim position As StyledText = GetValues(CType(IIf(pm = -1, Text.Substring(pm + 1), Text), String))
+                        Dim currentText As StyledText = GetValues(CType(IIf(lastDelimiter = -1, Text.Substring(lastDelimiter + 1), Text), String))
                         ' As in the time handler, a one-digit day or month gets a zero before the
                         ' typed delimiter, and an empty or one-digit field takes none.
                         If TextBoxElements.Count = 2 And LastElement.Count < 2 Then
-                            Text = position.Text.Insert(pm + 1, "0")
+                            Text = currentText.Text.Insert(lastDelimiter + 1, "0")
                             Me.AppendText(_DelimiterChar)
                             LastElement.Count += 1
                             e.Handled = True
@@ -983,11 +983,11 @@ Public Class DateTimeTextBox
                 If SelectionStart >= fieldLength Then e.Handled = True
             Else
                 e.Handled = False
-                If textLength - pm = 1 Then
+                If textLength - lastDelimiter = 1 Then
                     LastElement.Count -= 1
-                    If pm > -1 Then TextBoxElements.Count = 2 Else TextBoxElements.Count -= 1
+                    If lastDelimiter > -1 Then TextBoxElements.Count = 2 Else TextBoxElements.Count -= 1
                 Else
-                    If pm > -1 Then TextBoxElements.Count = textLength - pm - 1 Else TextBoxElements.Count = textLength - 1
+                    If lastDelimiter > -1 Then TextBoxElements.Count = textLength - lastDelimiter - 1 Else TextBoxElements.Count = textLength - 1
                 End If
             End If
         Else
@@ -1017,8 +1017,7 @@ Public Class DateTimeTextBox
                     If yr < 100 Then
                         If yr = -1 Then
                             'Get default (this) century with 2digit year
-                            Dim today As Date = Date.Now
-                            yr = today.Year
+                            yr = Date.Now.Year
                         Else
                             yr = CType(IIf(yr > 29, "19", "20") + yr.ToString("00"), Integer)
                         End If
