@@ -36,7 +36,7 @@ Public Class NumericTextBox
     Public ErrMessageMaxValue As String
     Public ErrMessageIntegerOnly As String
     Public ErrMessagePositiveOnly As String
-    Dim CheckMaxValue As String
+    Dim TextBeforeKey As String
     Dim OldText As String
 
     ''' <summary>
@@ -182,11 +182,11 @@ Public Class NumericTextBox
     End Sub
 
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
-        onUpJump(Me, e)
+        NumericTextBox_KeyUp(Me, e)
         MyBase.OnKeyUp(e)
     End Sub
 
-    Private Sub onUpJump(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NumericTextBox_KeyUp(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
             If minValueField <> 0 Then
                 ' The minimum hint waits until the text is as long as the minimum. With minimum
@@ -197,10 +197,10 @@ Public Class NumericTextBox
             End If
             If maxValueField <> 0 Then
                 If CDbl(IIf(DelimiterChar = ".", Me.Text, Replace(Me.Text, delimiterField, "."))) > maxValueField Then
-                    ' CheckMaxValue is the text before the last keystroke. With maximum 100,
+                    ' TextBeforeKey is the text before the last keystroke. With maximum 100,
                     ' typing "5" after "10" returns the text to "10", the caret back before the "5".
-                    Dim caret As Integer = Me.SelectionStart - Me.TextLength + Len(CheckMaxValue)
-                    Me.Text = CheckMaxValue
+                    Dim caret As Integer = Me.SelectionStart - Me.TextLength + Len(TextBeforeKey)
+                    Me.Text = TextBeforeKey
                     Me.SelectionStart = caret
                     RunErrMessage(IIf(ErrMessageMaxValue = "", "Max value is " & maxValueField, ErrMessageMaxValue))
 
@@ -213,7 +213,7 @@ Public Class NumericTextBox
         forNavigation = False
     End Sub
 
-    Private Sub onNumericBox(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ClearToolTip(ByVal sender As Object, ByVal e As System.EventArgs)
         ToolTip1.SetToolTip(Me, "")
     End Sub
 
@@ -253,9 +253,9 @@ Public Class NumericTextBox
             End If
 
             If minValueField <> 0 Or maxValueField <> 0 Then
-                ' Snapshot taken before the key is applied, used by onUpJump to undo a value over
-                ' the maximum.
-                CheckMaxValue = Me.Text
+                ' Snapshot taken before the key is applied, used by NumericTextBox_KeyUp to undo a
+                ' value over the maximum.
+                TextBeforeKey = Me.Text
             End If
 
             If e.KeyChar <> DelimiterChar Then
@@ -270,26 +270,26 @@ Public Class NumericTextBox
                 End If
                 ' True when a minus may still be typed: the text is empty or does not already
                 ' start with "-".
-                Dim claud As Boolean = False
+                Dim minusAllowed As Boolean = False
                 Try
                     If Me.Text = "" Then
-                        claud = True
+                        minusAllowed = True
 
                     Else
                         If Me.Text <> "" And Me.Text.Substring(0, 1) <> "-" Then
-                            claud = True
+                            minusAllowed = True
                         Else
-                            claud = False
+                            minusAllowed = False
                         End If
                     End If
                 Catch ex As Exception
-                    claud = True
+                    minusAllowed = True
                 End Try
 
 
                 ' A minus is accepted only at the start of the text. Control characters are the
                 ' clipboard and select-all shortcuts, left to the box.
-                If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or (e.KeyChar = "-" And Me.SelectionStart = 0 And claud = True) Then
+                If Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or (e.KeyChar = "-" And Me.SelectionStart = 0 And minusAllowed = True) Then
                     e.Handled = False
                 Else
                     e.Handled = True
