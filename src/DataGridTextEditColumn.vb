@@ -8,17 +8,17 @@ Public Class DataGridTextEditColumn
     Inherits DataGridColumnStyle
 
 #Region "Declarations and options"
-    Private pxHeight, pxWidth As Integer
+    Private xMargin, yMargin As Integer
     ''' <summary>
     ''' The box is a child control of the grid. Edit and Paint cast its Parent to DataGrid, so it
     ''' must be attached through SetDataGridInColumn before either runs.
     ''' </summary>
     Public WithEvents txtBox As TextEdit
 
-    Private oldStruc As TextCellStyle
+    Private previousContent As TextCellStyle
     Private currentValueStr As String
-    Private showText As Boolean
-    Private fullTypeNameOfDsource As String
+    Private isEditing As Boolean
+    Private dataSourceType As String
     Private GridBackColor As System.Drawing.Color
     Private GridForeColor As System.Drawing.Color
     Private marginScale As Double
@@ -337,7 +337,7 @@ Public Class DataGridTextEditColumn
         Conceal()
 
         ' With no active edit there is nothing to write, and success is reported anyway.
-        If (Not showText) Then
+        If (Not isEditing) Then
             Return True
         End If
 
@@ -362,7 +362,7 @@ Public Class DataGridTextEditColumn
 
 
         Catch ex As Exception
-            ' On failure showText stays set and False is returned, so the grid keeps the row in
+            ' On failure isEditing stays set and False is returned, so the grid keeps the row in
             ' edit.
             Undo()
             Return False
@@ -400,8 +400,8 @@ Public Class DataGridTextEditColumn
         NumberTxt.BackColor3 = GridBackColor
         NumberTxt.ForeColor3 = GridForeColor
         NumberTxt.IsVisible = True
-        NumberTxt.Width = pxWidth
-        NumberTxt.Height = pxHeight
+        NumberTxt.Width = yMargin
+        NumberTxt.Height = xMargin
         NumberTxt.IsEnabled = True
 
 
@@ -415,7 +415,7 @@ Public Class DataGridTextEditColumn
     Protected Overrides Sub Edit(ByVal Source As System.Windows.Forms.CurrencyManager, ByVal Rownum As Integer, ByVal Bounds As System.Drawing.Rectangle, ByVal [ReadOnly] As Boolean, ByVal InstantText As String, ByVal CellIsVisible As Boolean)
 
         ' A read-only column, or a read-only grid or table (the ReadOnly argument), never shows the
-        ' box and never sets showText.
+        ' box and never sets isEditing.
         If Me.ReadOnly OrElse [ReadOnly] Then
 
 
@@ -431,48 +431,48 @@ Public Class DataGridTextEditColumn
         Try
             ' This keeps the short name of a System.Data type, for example "System.Data.DataSet"
             ' becomes "DataSet". The tag decides how column types are looked up further down.
-            fullTypeNameOfDsource = Replace(Me.DataGridTableStyle.DataGrid.DataSource.GetType.ToString, "System.Data.", "")
+            dataSourceType = Replace(Me.DataGridTableStyle.DataGrid.DataSource.GetType.ToString, "System.Data.", "")
         Catch fex As FormatException
 
         End Try
         ' Any other source type is probed through late binding in a fixed order, each probe
         ' reading the type of column 0. The first probe that succeeds sets the tag. If every probe
         ' fails, a message is shown and editing never starts.
-        If (fullTypeNameOfDsource <> "DataSet") And
-           (fullTypeNameOfDsource <> "DataTable") And
-           (fullTypeNameOfDsource <> "DataView") And
-           (fullTypeNameOfDsource <> "DataViewManager") Then
+        If (dataSourceType <> "DataSet") And
+           (dataSourceType <> "DataTable") And
+           (dataSourceType <> "DataView") And
+           (dataSourceType <> "DataViewManager") Then
 
 
             Try
                 typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(0).DataType
-                fullTypeNameOfDsource = "DataSet"
+                dataSourceType = "DataSet"
             Catch ex As Exception
                 Try
 
 
                     typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Columns(0).DataType
-                    fullTypeNameOfDsource = "DataTable"
+                    dataSourceType = "DataTable"
                 Catch ex1 As Exception
                     Try
 
 
                         typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Table.Columns(0).DataType
-                        fullTypeNameOfDsource = "DataView"
+                        dataSourceType = "DataView"
                     Catch ex22 As Exception
                         Try
 
 
                             typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.DataSet.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(0).DataType
-                            fullTypeNameOfDsource = "DataViewManager"
+                            dataSourceType = "DataViewManager"
                         Catch ex23 As Exception
                             Try
 
 
                                 typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(0).Columns(0).DataType
-                                fullTypeNameOfDsource = "DataSet"
+                                dataSourceType = "DataSet"
                             Catch ex24 As Exception
-                                System.Windows.Forms.MessageBox.Show("You are using the not eligible DataSource '" & fullTypeNameOfDsource & "' DataType for your DataGrid control!" & Chr(10) & "You must use System.Data.DataSet or System.Data.DataTable or System.Data.DataView or System.Data.DataViewManager only as a DataSource.", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+                                System.Windows.Forms.MessageBox.Show("You are using the not eligible DataSource '" & dataSourceType & "' DataType for your DataGrid control!" & Chr(10) & "You must use System.Data.DataSet or System.Data.DataTable or System.Data.DataView or System.Data.DataViewManager only as a DataSource.", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                                 Exit Sub
                             End Try
 
@@ -493,13 +493,13 @@ Public Class DataGridTextEditColumn
             realcellr = Bounds
 
 
-            ' The box is inset inside the cell: x moves by pxHeight, y by pxWidth, the width
-            ' shrinks by 2*pxHeight and the height by pxWidth. Example: pxHeight 2 and pxWidth 1
+            ' The box is inset inside the cell: x moves by xMargin, y by yMargin, the width
+            ' shrinks by 2*xMargin and the height by yMargin. Example: xMargin 2 and yMargin 1
             ' turn a 100x20 cell at (0,0) into 96x19 at (2,1).
             If CellIsVisible Then
-                Bounds.Offset(pxHeight, pxWidth)
-                Bounds.Width -= pxHeight * 2
-                Bounds.Height -= pxWidth
+                Bounds.Offset(xMargin, yMargin)
+                Bounds.Width -= xMargin * 2
+                Bounds.Height -= yMargin
 
 
                 .Visible = True
@@ -532,7 +532,7 @@ Public Class DataGridTextEditColumn
             ' This is captured before InstantText replaces the text, so it holds the stored value,
             ' not the typed one. Undo restores the same snapshot.
             currentValueStr = .Text
-            oldStruc.Text = .Text
+            previousContent.Text = .Text
 
             If Not InstantText Is Nothing Then
 
@@ -569,13 +569,13 @@ Public Class DataGridTextEditColumn
                         ' "Column 'Name' does not allow nulls." it gives "Name".
                         MaxLen = nnch.Message.Substring(InStr(nnch.Message, "'"))
                         MaxLen = Mid(MaxLen, 1, InStr(MaxLen, "'") - 1)
-                        If fullTypeNameOfDsource = "DataSet" Then
+                        If dataSourceType = "DataSet" Then
                             typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(MaxLen).DataType
-                        ElseIf fullTypeNameOfDsource = "DataTable" Then
+                        ElseIf dataSourceType = "DataTable" Then
                             typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Columns(MaxLen).DataType
-                        ElseIf fullTypeNameOfDsource = "DataView" Then
+                        ElseIf dataSourceType = "DataView" Then
                             typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Table.Columns(MaxLen).DataType
-                        ElseIf fullTypeNameOfDsource = "DataViewManager" Then
+                        ElseIf dataSourceType = "DataViewManager" Then
 
 
                             typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.DataSet.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(MaxLen).DataType
@@ -625,7 +625,7 @@ Public Class DataGridTextEditColumn
                         UniqueCol = Mid(UniqueCol, 1, InStr(UniqueCol, "'") - 1)
 
                         MessageBox.Show("Column '" & UniqueCol & "' is constrained to be unique!", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
-                        ' Leaving here skips re-positioning and leaves showText unchanged.
+                        ' Leaving here skips re-positioning and leaves isEditing unchanged.
                         Exit Sub
 
                     End Try
@@ -644,7 +644,7 @@ Public Class DataGridTextEditColumn
         End With
 
         ' From here on, Commit writes the box text back.
-        showText = True
+        isEditing = True
         Exit Sub
 
     End Sub
@@ -653,7 +653,7 @@ Public Class DataGridTextEditColumn
 
 
         ' This matches the vertical inset used in Edit.
-        Return CInt(Me.txtBox.Height + pxWidth)
+        Return CInt(Me.txtBox.Height + yMargin)
 
 
     End Function
@@ -679,7 +679,7 @@ Public Class DataGridTextEditColumn
 
 
         Loop Until curPos = -1
-        Return currentHash * txtBox.Font.Height + pxWidth
+        Return currentHash * txtBox.Font.Height + yMargin
 
     End Function
 
@@ -692,8 +692,8 @@ Public Class DataGridTextEditColumn
      Me.DataGridTableStyle.DataGrid.Font))
         ' Width gets the same horizontal inset on both sides as Edit, plus one pixel for solid
         ' grid lines.
-        Size.Width += CInt((pxHeight * 2) + DataGridTableGridLineWidth)
-        Size.Height += pxWidth
+        Size.Width += CInt((xMargin * 2) + DataGridTableGridLineWidth)
+        Size.Height += yMargin
         Return Size
 
 
@@ -838,7 +838,7 @@ Public Class DataGridTextEditColumn
 #Region "Functions"
 
     Private Sub StopEditing()
-        showText = False
+        isEditing = False
         Invalidate()
 
     End Sub
@@ -895,7 +895,7 @@ Public Class DataGridTextEditColumn
 
     Private Sub Undo()
 
-        txtBox.Text = oldStruc.Text
+        txtBox.Text = previousContent.Text
 
     End Sub
 
@@ -922,8 +922,8 @@ Public Class DataGridTextEditColumn
         ' Or keeps the right-to-left flag that may have been set above.
         str.FormatFlags = str.FormatFlags Or StringFormatFlags.NoWrap
         g.FillRectangle(back, bounds)
-        bounds.Offset(0, pxWidth)
-        bounds.Height -= pxWidth
+        bounds.Offset(0, yMargin)
+        bounds.Height -= yMargin
         Dim textRect As RectangleF = bounds
         g.DrawString(txt, DataGridTableStyle.DataGrid.Font, fore, textRect, str)
         str.Dispose()
