@@ -89,14 +89,14 @@ Public Class DataGridTextEditColumn
 
     Private Structure SizedCellStyle
         Dim Extent As Integer
-        Dim BackColor3 As System.Drawing.Color
-        Dim ForeColor3 As System.Drawing.Color
+        Dim BackColor As System.Drawing.Color
+        Dim ForeColor As System.Drawing.Color
         Dim IsVisible As Boolean
         Dim Width As Integer
         Dim Height As Integer
         Dim IsEnabled As Boolean
-        Public Sub New(ByVal String1 As Integer)
-            Extent = String1
+        Public Sub New(ByVal initialExtent As Integer)
+            Extent = initialExtent
 
 
         End Sub
@@ -104,14 +104,14 @@ Public Class DataGridTextEditColumn
     End Structure
     Private Structure TextCellStyle
         Dim Text As String
-        Dim BackColor4 As System.Drawing.Color
-        Dim ForeColor4 As System.Drawing.Color
+        Dim BackColor As System.Drawing.Color
+        Dim ForeColor As System.Drawing.Color
         Dim IsVisible As Boolean
         Dim Width As Integer
         Dim Height As Integer
         Dim IsEnabled As Boolean
-        Public Sub New(ByVal String1 As String)
-            Text = String1
+        Public Sub New(ByVal initialText As String)
+            Text = initialText
 
 
         End Sub
@@ -391,21 +391,21 @@ Public Class DataGridTextEditColumn
     ''' <summary>
     ''' Extent is derived from the current month's day count. With 31 days and marginScale 0.5,
     ''' CInt((31 + 0.5) * 0.5) = CInt(15.75) = 16. The colours are the column's own, and Paint reads
-    ''' only BackColor3 and ForeColor3.
+    ''' only BackColor and ForeColor.
     ''' </summary>
-    Private Function NumberEdit(ByVal useByDaysInMonth As String) As SizedCellStyle
-        Dim NumberTxt As SizedCellStyle
+    Private Function GetCellStyle(ByVal userName As String) As SizedCellStyle
+        Dim style As SizedCellStyle
 
-        NumberTxt.Extent = CInt((DateTime.DaysInMonth(Year(Now), Month(Now)) + marginScale) * marginScale)
-        NumberTxt.BackColor3 = GridBackColor
-        NumberTxt.ForeColor3 = GridForeColor
-        NumberTxt.IsVisible = True
-        NumberTxt.Width = yMargin
-        NumberTxt.Height = xMargin
-        NumberTxt.IsEnabled = True
+        style.Extent = CInt((DateTime.DaysInMonth(Year(Now), Month(Now)) + marginScale) * marginScale)
+        style.BackColor = GridBackColor
+        style.ForeColor = GridForeColor
+        style.IsVisible = True
+        style.Width = yMargin
+        style.Height = xMargin
+        style.IsEnabled = True
 
 
-        Return NumberTxt
+        Return style
 
 
     End Function
@@ -519,7 +519,7 @@ Public Class DataGridTextEditColumn
             Try
 
 
-                .Text = IfNullReturnDB(GetColumnValueAtRow(Source, Rownum)).ToString
+                .Text = ValueToString(GetColumnValueAtRow(Source, Rownum)).ToString
                 If .Text = String.Empty Then
 
                     .Text = " "
@@ -665,9 +665,9 @@ Public Class DataGridTextEditColumn
     Protected Overrides Function GetPreferredHeight(ByVal g As System.Drawing.Graphics, ByVal Value As Object) As Integer
         Dim curPos As Integer = -1
         Dim currentHash As Integer = 0
-        Dim prefHSetxt As TextCellStyle = New TextCellStyle(IfNullReturnDB(Value))
-        prefHSetxt.BackColor4 = txtBox.BackColor
-        prefHSetxt.ForeColor4 = txtBox.ForeColor
+        Dim prefHSetxt As TextCellStyle = New TextCellStyle(ValueToString(Value))
+        prefHSetxt.BackColor = txtBox.BackColor
+        prefHSetxt.ForeColor = txtBox.ForeColor
         prefHSetxt.IsVisible = True
         prefHSetxt.Width = txtBox.Width
         prefHSetxt.Height = txtBox.Height
@@ -688,7 +688,7 @@ Public Class DataGridTextEditColumn
         Dim Size As Size
 
 
-        Size = System.Drawing.Size.Ceiling(g.MeasureString(IfNullReturnDB(Value), _
+        Size = System.Drawing.Size.Ceiling(g.MeasureString(ValueToString(Value), _
      Me.DataGridTableStyle.DataGrid.Font))
         ' Width gets the same horizontal inset on both sides as Edit, plus one pixel for solid
         ' grid lines.
@@ -709,7 +709,7 @@ Public Class DataGridTextEditColumn
         Try
 
 
-            txt = IfNullReturnDB(GetColumnValueAtRow(Source, RowNum))
+            txt = ValueToString(GetColumnValueAtRow(Source, RowNum))
 
 
         Catch fex As FormatException
@@ -733,10 +733,10 @@ Public Class DataGridTextEditColumn
         ' Precedence: the selected current row takes the selection colour, then a column BackColor
         ' that is not Empty, then the alternating or normal table colour. Both sides of And are
         ' always evaluated.
-        Dim cellback As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionBackColor, IIf((NumberEdit(SystemInformation.UserName).BackColor3.Equals(System.Drawing.Color.Empty)), IIf(CurrentIsAlternativeWithCurrentPosition, Me.DataGridTableStyle.AlternatingBackColor, Me.DataGridTableStyle.BackColor), NumberEdit(SystemInformation.UserName).BackColor3)))
-        Dim cellfore As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionForeColor, IIf((NumberEdit(SystemInformation.UserName).ForeColor3.Equals(System.Drawing.Color.Empty)), Me.DataGridTableStyle.ForeColor, NumberEdit(SystemInformation.UserName).ForeColor3)))
+        Dim cellback As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionBackColor, IIf((GetCellStyle(SystemInformation.UserName).BackColor.Equals(System.Drawing.Color.Empty)), IIf(CurrentIsAlternativeWithCurrentPosition, Me.DataGridTableStyle.AlternatingBackColor, Me.DataGridTableStyle.BackColor), GetCellStyle(SystemInformation.UserName).BackColor)))
+        Dim cellfore As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionForeColor, IIf((GetCellStyle(SystemInformation.UserName).ForeColor.Equals(System.Drawing.Color.Empty)), Me.DataGridTableStyle.ForeColor, GetCellStyle(SystemInformation.UserName).ForeColor)))
 
-        OverrideCellMeasurement(g, Bounds, txt, cellback, cellfore, AlignToRight)
+        DrawText(g, Bounds, txt, cellback, cellfore, AlignToRight)
         cellback.Dispose()
         cellfore.Dispose()
 
@@ -751,14 +751,14 @@ Public Class DataGridTextEditColumn
         Try
 
 
-            txt = IfNullReturnDB(GetColumnValueAtRow(Source, RowNum))
+            txt = ValueToString(GetColumnValueAtRow(Source, RowNum))
 
 
         Catch fex As FormatException
 
 
         End Try
-        OverrideCellMeasurement(g, Bounds, txt, BackBrush, ForeBrush, AlignToRight)
+        DrawText(g, Bounds, txt, BackBrush, ForeBrush, AlignToRight)
 
 
     End Sub
@@ -794,7 +794,7 @@ Public Class DataGridTextEditColumn
 
 
         Try
-            txtBox.Text = IfNullReturnDB(GetColumnValueAtRow(Source, RowNum))
+            txtBox.Text = ValueToString(GetColumnValueAtRow(Source, RowNum))
 
 
         Catch fex As FormatException
@@ -848,7 +848,7 @@ Public Class DataGridTextEditColumn
     ''' DBNull shows as NullText and Nothing as an empty string. Commit maps NullText back to
     ''' DBNull.
     ''' </summary>
-    Private Function IfNullReturnDB(ByVal valueIn As Object) As String
+    Private Function ValueToString(ByVal valueIn As Object) As String
 
 
         If valueIn Is DBNull.Value Then
@@ -899,34 +899,34 @@ Public Class DataGridTextEditColumn
 
     End Sub
 
-    Private Sub OverrideCellMeasurement(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal txt As String, ByVal back As Brush, ByVal fore As Brush, ByVal horiz As Boolean)
+    Private Sub DrawText(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal txt As String, ByVal back As Brush, ByVal fore As Brush, ByVal alignToRight As Boolean)
 
-        Dim str As StringFormat
-        str = New StringFormat
-        If horiz Then str.FormatFlags = StringFormatFlags.DirectionRightToLeft
+        Dim format As StringFormat
+        format = New StringFormat
+        If alignToRight Then format.FormatFlags = StringFormatFlags.DirectionRightToLeft
         Select Case Alignment
 
             Case HorizontalAlignment.Left
 
-                str.Alignment = StringAlignment.Near
+                format.Alignment = StringAlignment.Near
 
             Case HorizontalAlignment.Right
 
-                str.Alignment = StringAlignment.Far
+                format.Alignment = StringAlignment.Far
 
             Case HorizontalAlignment.Center
 
-                str.Alignment = StringAlignment.Center
+                format.Alignment = StringAlignment.Center
 
         End Select
         ' Or keeps the right-to-left flag that may have been set above.
-        str.FormatFlags = str.FormatFlags Or StringFormatFlags.NoWrap
+        format.FormatFlags = format.FormatFlags Or StringFormatFlags.NoWrap
         g.FillRectangle(back, bounds)
         bounds.Offset(0, yMargin)
         bounds.Height -= yMargin
         Dim textRect As RectangleF = bounds
-        g.DrawString(txt, DataGridTableStyle.DataGrid.Font, fore, textRect, str)
-        str.Dispose()
+        g.DrawString(txt, DataGridTableStyle.DataGrid.Font, fore, textRect, format)
+        format.Dispose()
 
     End Sub
 #End Region
