@@ -58,7 +58,7 @@ Public Class DataGridTextEditColumn
     Public Event TextChanged(ByVal sender As Object, ByVal e As EventArgs)
 
 #End Region
-#Region "validateing"
+#Region "Validating"
     Public Event Validated(ByVal sender As Object, ByVal e As EventArgs)
     Public Event Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
 #End Region
@@ -423,10 +423,10 @@ Public Class DataGridTextEditColumn
 
         End If
 
-        Dim MaxLen As String
+        Dim columnName As String
         Dim UniqueCol As String
         Dim typeOfCol As Type
-        Dim DirectValue As Object
+        Dim defaultValue As Object
 
         Try
             ' This keeps the short name of a System.Data type, for example "System.Data.DataSet"
@@ -489,8 +489,8 @@ Public Class DataGridTextEditColumn
         End If
         With txtBox
             .Text = String.Empty
-            Dim realcellr As Rectangle
-            realcellr = Bounds
+            Dim cellBounds As Rectangle
+            cellBounds = Bounds
 
 
             ' The box is inset inside the cell: x moves by xMargin, y by yMargin, the width
@@ -509,7 +509,7 @@ Public Class DataGridTextEditColumn
 
             Else
                 .Visible = False
-                .Bounds = realcellr
+                .Bounds = cellBounds
 
 
             End If
@@ -519,7 +519,7 @@ Public Class DataGridTextEditColumn
             Try
 
 
-                .Text = ValueToString(GetColumnValueAtRow(Source, Rownum)).ToString
+                .Text = ValueToString(GetColumnValueAtRow(Source, Rownum))
                 If .Text = String.Empty Then
 
                     .Text = " "
@@ -546,7 +546,7 @@ Public Class DataGridTextEditColumn
             If .Visible Then
 
 
-                Me.DataGridTableStyle.DataGrid.Invalidate(realcellr)
+                Me.DataGridTableStyle.DataGrid.Invalidate(cellBounds)
             End If
 
             ' A detached row is a new row that is not yet in the table. EndCurrentEdit adds it,
@@ -563,22 +563,22 @@ Public Class DataGridTextEditColumn
                         Source.EndCurrentEdit()
                         Exit Do
 
-                    Catch nnch As Data.NoNullAllowedException
+                    Catch noNullEx As Data.NoNullAllowedException
 
                         ' The column name is the text between the first two single quotes. For
                         ' "Column 'Name' does not allow nulls." it gives "Name".
-                        MaxLen = nnch.Message.Substring(InStr(nnch.Message, "'"))
-                        MaxLen = Mid(MaxLen, 1, InStr(MaxLen, "'") - 1)
+                        columnName = noNullEx.Message.Substring(InStr(noNullEx.Message, "'"))
+                        columnName = Mid(columnName, 1, InStr(columnName, "'") - 1)
                         If dataSourceType = "DataSet" Then
-                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(MaxLen).DataType
+                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(columnName).DataType
                         ElseIf dataSourceType = "DataTable" Then
-                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Columns(MaxLen).DataType
+                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Columns(columnName).DataType
                         ElseIf dataSourceType = "DataView" Then
-                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Table.Columns(MaxLen).DataType
+                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Table.Columns(columnName).DataType
                         ElseIf dataSourceType = "DataViewManager" Then
 
 
-                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.DataSet.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(MaxLen).DataType
+                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.DataSet.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(columnName).DataType
 
                         End If
 
@@ -588,28 +588,28 @@ Public Class DataGridTextEditColumn
                             Case Is < 2
 
 
-                                DirectValue = " "
+                                defaultValue = " "
 
                             Case 2
 
 
-                                DirectValue = Now()
+                                defaultValue = Now()
 
 
                             Case 3
 
-                                DirectValue = 0
+                                defaultValue = 0
                             Case 4
 
 
-                                DirectValue = "Null"
+                                defaultValue = "Null"
                             Case 5
 
-                                DirectValue = False
+                                defaultValue = False
 
 
                             Case Is > 5
-                                DirectValue = "Null"
+                                defaultValue = "Null"
 
 
                         End Select
@@ -617,11 +617,11 @@ Public Class DataGridTextEditColumn
 
                         ' The default is written to the underlying row, then EndCurrentEdit is
                         ' tried again.
-                        CType(Source.Current, DataRowView).Row.Item(MaxLen) = DirectValue
+                        CType(Source.Current, DataRowView).Row.Item(columnName) = defaultValue
 
-                    Catch coner As Data.ConstraintException
+                    Catch constraintEx As Data.ConstraintException
 
-                        UniqueCol = coner.Message.Substring(InStr(coner.Message, "'"))
+                        UniqueCol = constraintEx.Message.Substring(InStr(constraintEx.Message, "'"))
                         UniqueCol = Mid(UniqueCol, 1, InStr(UniqueCol, "'") - 1)
 
                         MessageBox.Show("Column '" & UniqueCol & "' is constrained to be unique!", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
@@ -653,7 +653,7 @@ Public Class DataGridTextEditColumn
 
 
         ' This matches the vertical inset used in Edit.
-        Return CInt(Me.txtBox.Height + yMargin)
+        Return Me.txtBox.Height + yMargin
 
 
     End Function
@@ -664,22 +664,22 @@ Public Class DataGridTextEditColumn
     ''' </summary>
     Protected Overrides Function GetPreferredHeight(ByVal g As System.Drawing.Graphics, ByVal Value As Object) As Integer
         Dim curPos As Integer = -1
-        Dim currentHash As Integer = 0
-        Dim prefHSetxt As TextCellStyle = New TextCellStyle(ValueToString(Value))
-        prefHSetxt.BackColor = txtBox.BackColor
-        prefHSetxt.ForeColor = txtBox.ForeColor
-        prefHSetxt.IsVisible = True
-        prefHSetxt.Width = txtBox.Width
-        prefHSetxt.Height = txtBox.Height
-        prefHSetxt.IsEnabled = True
+        Dim lineCount As Integer = 0
+        Dim content As TextCellStyle = New TextCellStyle(ValueToString(Value))
+        content.BackColor = txtBox.BackColor
+        content.ForeColor = txtBox.ForeColor
+        content.IsVisible = True
+        content.Width = txtBox.Width
+        content.Height = txtBox.Height
+        content.IsEnabled = True
 
         Do
-            curPos = prefHSetxt.Text.IndexOf(Environment.NewLine, curPos + 1)
-            currentHash += 1
+            curPos = content.Text.IndexOf(Environment.NewLine, curPos + 1)
+            lineCount += 1
 
 
         Loop Until curPos = -1
-        Return currentHash * txtBox.Font.Height + yMargin
+        Return lineCount * txtBox.Font.Height + yMargin
 
     End Function
 
@@ -692,7 +692,7 @@ Public Class DataGridTextEditColumn
      Me.DataGridTableStyle.DataGrid.Font))
         ' Width gets the same horizontal inset on both sides as Edit, plus one pixel for solid
         ' grid lines.
-        Size.Width += CInt((xMargin * 2) + DataGridTableGridLineWidth)
+        Size.Width += (xMargin * 2) + DataGridTableGridLineWidth
         Size.Height += yMargin
         Return Size
 
@@ -718,13 +718,13 @@ Public Class DataGridTextEditColumn
         End Try
 
 
-        Dim WorkerDataGrid As System.Windows.Forms.DataGrid
-        WorkerDataGrid = txtBox.Parent
-        Dim CurrentIsAlternativeWithCurrentPosition As Boolean = False
+        Dim currentGrid As System.Windows.Forms.DataGrid
+        currentGrid = txtBox.Parent
+        Dim alternatingRow As Boolean = False
         Try
             ' This is true for odd rows. RowNum 3 gives 1.5 - CInt(1.5) = 1.5 - 2 = -0.5. RowNum 4
             ' gives 2 - 2 = 0.
-            CurrentIsAlternativeWithCurrentPosition = (RowNum / 2 - (CInt(RowNum / 2)) <> 0)
+            alternatingRow = (RowNum / 2 - (CInt(RowNum / 2)) <> 0)
 
 
         Catch gex As Exception
@@ -733,8 +733,8 @@ Public Class DataGridTextEditColumn
         ' Precedence: the selected current row takes the selection colour, then a column BackColor
         ' that is not Empty, then the alternating or normal table colour. Both sides of And are
         ' always evaluated.
-        Dim cellback As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionBackColor, IIf((GetCellStyle(SystemInformation.UserName).BackColor.Equals(System.Drawing.Color.Empty)), IIf(CurrentIsAlternativeWithCurrentPosition, Me.DataGridTableStyle.AlternatingBackColor, Me.DataGridTableStyle.BackColor), GetCellStyle(SystemInformation.UserName).BackColor)))
-        Dim cellfore As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionForeColor, IIf((GetCellStyle(SystemInformation.UserName).ForeColor.Equals(System.Drawing.Color.Empty)), Me.DataGridTableStyle.ForeColor, GetCellStyle(SystemInformation.UserName).ForeColor)))
+        Dim cellback As Brush = New SolidBrush(IIf((Source.Position = RowNum) And currentGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionBackColor, IIf((GetCellStyle(SystemInformation.UserName).BackColor.Equals(System.Drawing.Color.Empty)), IIf(alternatingRow, Me.DataGridTableStyle.AlternatingBackColor, Me.DataGridTableStyle.BackColor), GetCellStyle(SystemInformation.UserName).BackColor)))
+        Dim cellfore As Brush = New SolidBrush(IIf((Source.Position = RowNum) And currentGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionForeColor, IIf((GetCellStyle(SystemInformation.UserName).ForeColor.Equals(System.Drawing.Color.Empty)), Me.DataGridTableStyle.ForeColor, GetCellStyle(SystemInformation.UserName).ForeColor)))
 
         DrawText(g, Bounds, txt, cellback, cellfore, AlignToRight)
         cellback.Dispose()
