@@ -503,7 +503,6 @@ Public Class DataGridTextEditColumn
 
 
                 .Visible = True
-                .Visible = True
                 .Bounds = Bounds
 
 
@@ -888,7 +887,6 @@ Public Class DataGridTextEditColumn
         End If
 
 
-        txtBox.Visible = False
         txtBox.Visible = False
 
     End Sub
