@@ -61,9 +61,9 @@ Inherits DataGridColumnStyle
         End Set
     End Property
 
-    Private _firstLVal As LabelContent
+    Private _previousContent As LabelContent
     Private _LabelText As String
-    Private _iLedit As Boolean
+    Private _isEditing As Boolean
     Private _EnteredText As String
     Private _SizeFactor As Double
 
@@ -106,7 +106,7 @@ Inherits DataGridColumnStyle
     Protected Overrides Function Commit(ByVal DataSource As CurrencyManager, ByVal RowNum As Integer) As Boolean
         HideLabel()
 
-        If Not _iLedit Then Return True
+        If Not _isEditing Then Return True
         EndEdit()
         Return True
     End Function
@@ -120,17 +120,17 @@ Inherits DataGridColumnStyle
     ''' Paint reads only Background and Foreground from this. Color.Empty there means the table
     ''' style colours are used instead.
     ''' </summary>
-    Private Function DefaultGraphix(ByVal Col1 As String) As CellStyle
-    Dim DG As CellStyle
-    DG.Size = CInt((Date.DaysInMonth(Year(Now), Month(Now)) + _SizeFactor) * _SizeFactor)
+    Private Function GetCellStyle(ByVal userName As String) As CellStyle
+    Dim style As CellStyle
+    style.Size = CInt((Date.DaysInMonth(Year(Now), Month(Now)) + _SizeFactor) * _SizeFactor)
     Environment.GetFolderPath(Environment.SpecialFolder.Recent)
-    DG.Background = _BackColor
-    DG.Foreground = _ForeColor
-    DG.IsActive = True
-    DG.VerticalPadding = _TopMargin
-    DG.HorizontalPadding = _LeftMargin
-    DG.IsVisible = True
-    Return DG
+    style.Background = _BackColor
+    style.Foreground = _ForeColor
+    style.IsActive = True
+    style.VerticalPadding = _TopMargin
+    style.HorizontalPadding = _LeftMargin
+    style.IsVisible = True
+    Return style
     End Function
 
     'Called when a cell enters edit mode - Label is shown here. Respects Read-Only property
@@ -143,10 +143,9 @@ Inherits DataGridColumnStyle
         'Store the original bounds
         Dim rect As Rectangle
         Dim format_e As FormatException
-        Dim _Label As RSLabel = Me.Label
 
         'Set the Label value to empty
-        _Label.Text = String.Empty
+        Label.Text = String.Empty
 
         ' Bounds is a structure passed ByVal, so rect keeps the unshifted cell while Bounds is
         ' adjusted below.
@@ -160,37 +159,37 @@ Inherits DataGridColumnStyle
             ' and 3 becomes 96x17 at offset (2,3).
             Bounds.Width -= _LeftMargin * 2
             Bounds.Height -= _TopMargin
-            _Label.Visible = True
-            _Label.Bounds = Bounds
+            Label.Visible = True
+            Label.Bounds = Bounds
         Else
-            _Label.Visible = False
-            _Label.Bounds = rect
+            Label.Visible = False
+            Label.Bounds = rect
         End If
 
         'Set the correct value in the Label as text
-        _Label.Bounds = Bounds
+        Label.Bounds = Bounds
         ' Only a FormatException is swallowed, leaving the text empty. Other exceptions propagate.
         Try
-            _Label.Text = ValueToString(GetColumnValueAtRow(Source, Rownum))
+            Label.Text = ValueToString(GetColumnValueAtRow(Source, Rownum))
         Catch format_e
         End Try
 
         'Set the internal edited text to the Label.Text
-        _LabelText = _Label.Text
+        _LabelText = Label.Text
         'Remember the original text for RollBack
-        _firstLVal.Text = _Label.Text
+        _previousContent.Text = Label.Text
 
         'Add the InstantText to the Label.Text
-        If Not InstantText Is Nothing Then _Label.Text = InstantText
+        If Not InstantText Is Nothing Then Label.Text = InstantText
 
         ' Follows the grid's direction so the label matches the painted cells.
-        _Label.RightToLeft = Me.DataGridTableStyle.DataGrid.RightToLeft
+        Label.RightToLeft = Me.DataGridTableStyle.DataGrid.RightToLeft
 
-        _Label.Focus()
+        Label.Focus()
 
 
-        '_Label Edit Mode
-        _iLedit = True
+        'Label Edit Mode
+        _isEditing = True
     End Sub
 
     ''' <summary>
@@ -206,21 +205,21 @@ Inherits DataGridColumnStyle
     ''' </summary>
     Protected Overrides Function GetPreferredHeight(ByVal g As Graphics, ByVal Value As Object) As Integer
     Dim i As Integer = -1
-    Dim _counter_height As Integer = 0
+    Dim lineCount As Integer = 0
 
-        Dim _cellX As New LabelContent(ValueToString(Value))
-        _cellX.Background = Label.BackColor
-        _cellX.Foreground = Label.ForeColor
-        _cellX.IsActive = True
-        _cellX.Width = Label.Width
-        _cellX.Height = Label.Height
-        _cellX.IsVisible = True
+        Dim content As New LabelContent(ValueToString(Value))
+        content.Background = Label.BackColor
+        content.Foreground = Label.ForeColor
+        content.IsActive = True
+        content.Width = Label.Width
+        content.Height = Label.Height
+        content.IsVisible = True
         Do
-            i = _cellX.Text.IndexOf(Environment.NewLine, i + 1)
-            _counter_height += 1
+            i = content.Text.IndexOf(Environment.NewLine, i + 1)
+            lineCount += 1
         Loop Until i = -1
 
-        Return _counter_height * Label.Font.Height + _TopMargin
+        Return lineCount * Label.Font.Height + _TopMargin
     End Function
 
     Protected Overrides Function GetPreferredSize(ByVal g As Graphics, ByVal Value As Object) As Size
@@ -250,19 +249,19 @@ Inherits DataGridColumnStyle
         End Try
     ' Relies on SetDataGridInColumn having put the label into a DataGrid. Otherwise CType fails.
     Dim dg As Windows.Forms.DataGrid = CType(Label.Parent, DataGrid)
-        Dim _mod As Boolean = False
+        Dim alternatingRow As Boolean = False
         Try
             ' RowNum / 2 is a Double, so the difference is nonzero exactly for odd rows. For row
             ' 3: 1.5 - 2 = -0.5, which selects the alternating colour.
-            _mod = RowNum / 2 - CInt(RowNum / 2) <> 0
+            alternatingRow = RowNum / 2 - CInt(RowNum / 2) <> 0
         Catch ex As Exception
         End Try
 
         ' Selection colours apply only when the row is both the current position and selected.
         ' Otherwise a non-empty column colour wins over the table style. IIf evaluates every
-        ' branch, so DefaultGraphix runs on each call.
-        Using backBrush As New SolidBrush(CType(IIf(Source.Position = RowNum And dg.IsSelected(RowNum), DataGridTableStyle.SelectionBackColor, IIf(DefaultGraphix(SystemInformation.UserName).Background.Equals(Color.Empty), IIf(_mod, DataGridTableStyle.AlternatingBackColor, DataGridTableStyle.BackColor), DefaultGraphix(SystemInformation.UserName).Background)), Color)), _
-            foreBrush As New SolidBrush(CType(IIf(Source.Position = RowNum And dg.IsSelected(RowNum), DataGridTableStyle.SelectionForeColor, IIf(DefaultGraphix(SystemInformation.UserName).Foreground.Equals(Color.Empty), DataGridTableStyle.ForeColor, DefaultGraphix(SystemInformation.UserName).Foreground)), Color))
+        ' branch, so GetCellStyle runs on each call.
+        Using backBrush As New SolidBrush(CType(IIf(Source.Position = RowNum And dg.IsSelected(RowNum), DataGridTableStyle.SelectionBackColor, IIf(GetCellStyle(SystemInformation.UserName).Background.Equals(Color.Empty), IIf(alternatingRow, DataGridTableStyle.AlternatingBackColor, DataGridTableStyle.BackColor), GetCellStyle(SystemInformation.UserName).Background)), Color)), _
+            foreBrush As New SolidBrush(CType(IIf(Source.Position = RowNum And dg.IsSelected(RowNum), DataGridTableStyle.SelectionForeColor, IIf(GetCellStyle(SystemInformation.UserName).Foreground.Equals(Color.Empty), DataGridTableStyle.ForeColor, GetCellStyle(SystemInformation.UserName).Foreground)), Color))
             DrawText(g, Bounds, Val, backBrush, foreBrush, AlignToRight)
         End Using
     End Sub
@@ -329,7 +328,7 @@ Inherits DataGridColumnStyle
     ''' Invalidate repaints the column after editing ends.
     ''' </summary>
     Private Sub EndEdit()
-        _iLedit = False
+        _isEditing = False
         Invalidate()
     End Sub
 
@@ -362,15 +361,15 @@ Inherits DataGridColumnStyle
 
     'Called in Abort - to restore the Label contents
     Private Sub RollBack()
-        ' Restores the text Edit stored in _firstLVal.
-        Label.Text = _firstLVal.Text
+        ' Restores the text Edit stored in _previousContent.
+        Label.Text = _previousContent.Text
     End Sub
 
 
     Private Overloads Sub DrawText(ByVal g As Graphics, ByVal Bounds As Rectangle, _
         ByVal Text As String, ByVal RightToLeft As Boolean)
         ' Uses column or table colours only, with no selection or alternating-row colours.
-        DrawText(g, Bounds, Text, New SolidBrush(CType(IIf(DefaultGraphix(SystemInformation.UserName).Background.Equals(Color.Empty), DataGridTableStyle.BackColor, DefaultGraphix(SystemInformation.UserName).Background), Color)), New SolidBrush(CType(IIf(DefaultGraphix(SystemInformation.UserName).Foreground.Equals(Color.Empty), DataGridTableStyle.ForeColor, DefaultGraphix(SystemInformation.UserName).Foreground), Color)), RightToLeft)
+        DrawText(g, Bounds, Text, New SolidBrush(CType(IIf(GetCellStyle(SystemInformation.UserName).Background.Equals(Color.Empty), DataGridTableStyle.BackColor, GetCellStyle(SystemInformation.UserName).Background), Color)), New SolidBrush(CType(IIf(GetCellStyle(SystemInformation.UserName).Foreground.Equals(Color.Empty), DataGridTableStyle.ForeColor, GetCellStyle(SystemInformation.UserName).Foreground), Color)), RightToLeft)
     End Sub
 
     Private Overloads Sub DrawText(ByVal g As Graphics, ByVal bounds As Rectangle, _
@@ -474,7 +473,7 @@ Inherits DataGridColumnStyle
 #Region "Structures"
 
     ''' <summary>
-    ''' Colour and padding values returned by DefaultGraphix.
+    ''' Colour and padding values returned by GetCellStyle.
     ''' </summary>
     Private Structure CellStyle
         Public Size As Integer
@@ -488,8 +487,8 @@ Inherits DataGridColumnStyle
         ''' <summary>
         ''' Sets only Size. Other fields keep their defaults: Color.Empty, False and 0.
         ''' </summary>
-        Public Sub New(ByVal String1 As Integer)
-            Size = String1
+        Public Sub New(ByVal initialSize As Integer)
+            Size = initialSize
         End Sub
     End Structure
 
@@ -508,8 +507,8 @@ Inherits DataGridColumnStyle
         ''' <summary>
         ''' Sets only Text. Other fields keep their defaults.
         ''' </summary>
-        Public Sub New(ByVal String1 As String)
-            Text = String1
+        Public Sub New(ByVal initialText As String)
+            Text = initialText
         End Sub
     End Structure
 
