@@ -145,45 +145,44 @@ Namespace FenlaRen
           End Try
         End Try
       End If
-      Dim hTextBox As RSDateTimePicker = picker
-      hTextBox.Text = String.Empty
+      picker.Text = String.Empty
 
-      Dim Bounds1 As System.Drawing.Rectangle = Bounds
+      Dim cellBounds As System.Drawing.Rectangle = Bounds
       If CellIsVisible Then
         ' The picker is inset by the margins: a 100x20 cell with xMargin 2 and yMargin 1 gives a
         ' 96x19 picker placed at +2,+1.
         Bounds.Offset(xMargin, yMargin)
         Bounds.Width -= xMargin * 2
         Bounds.Height -= yMargin
-        hTextBox.Visible = True
-        hTextBox.Bounds = Bounds
+        picker.Visible = True
+        picker.Bounds = Bounds
       Else
-        hTextBox.Visible = False
-        hTextBox.Bounds = Bounds1
+        picker.Visible = False
+        picker.Bounds = cellBounds
       End If
 
-      hTextBox.Bounds = Bounds
+      picker.Bounds = Bounds
 
       Try
         ' If the value cannot be formatted, the picker keeps the empty text set above.
-        hTextBox.Text = FormatDate(GetColumnValueAtRow(Source, Rownum))
+        picker.Text = FormatDate(GetColumnValueAtRow(Source, Rownum))
       Catch x As FormatException
       End Try
-      currentText = hTextBox.Text
+      currentText = picker.Text
       ' RollBack restores the cell's own text, taken before any InstantText.
-      previousContent.Text = hTextBox.Text
+      previousContent.Text = picker.Text
 
       'Instant szöveg
-      If Not InstantText Is Nothing Then hTextBox.Text = InstantText
+      If Not InstantText Is Nothing Then picker.Text = InstantText
 
       'Felirat elhelyezkedése (bal/jobb)
-      hTextBox.RightToLeft = DataGridTableStyle.DataGrid.RightToLeft
+      picker.RightToLeft = DataGridTableStyle.DataGrid.RightToLeft
 
-      hTextBox.Focus()
-      If hTextBox.Visible Then
+      picker.Focus()
+      If picker.Visible Then
         ' The whole original cell is redrawn, including the margin strip the picker does not
         ' cover.
-        DataGridTableStyle.DataGrid.Invalidate(Bounds1)
+        DataGridTableStyle.DataGrid.Invalidate(cellBounds)
       End If
 
       ' A detached row is a new row not yet in its table. Ending its edit adds it, and each
@@ -242,7 +241,7 @@ Namespace FenlaRen
         Dim hDataGrid As DataGrid
         ' The picker's parent is the grid, because SetDataGridInColumn adds it to the grid's
         ' controls.
-        hDataGrid = hTextBox.Parent
+        hDataGrid = picker.Parent
         hDataGrid.Update()
 
         ' Adding the row can move the current position, so the current cell is set again to the
@@ -250,8 +249,6 @@ Namespace FenlaRen
         hDataGrid.CurrentCell = New DataGridCell(Source.Position, hDataGrid.CurrentCell.ColumnNumber)
       End If
 
-      ' Only the local reference is cleared; the picker field still holds the control.
-      hTextBox = Nothing
       isEditing = True
 
     End Sub
@@ -516,8 +513,8 @@ Namespace FenlaRen
       Dim Width As Integer
       Dim Height As Integer
       Dim AllowInput As Boolean
-      Public Sub New(ByVal String1 As Integer)
-        Days = String1
+      Public Sub New(ByVal initialDays As Integer)
+        Days = initialDays
       End Sub
     End Structure
 
@@ -529,8 +526,8 @@ Namespace FenlaRen
       Dim Width As Integer
       Dim Height As Integer
       Dim AllowInput As Boolean
-      Public Sub New(ByVal String1 As String)
-        Text = String1
+      Public Sub New(ByVal initialText As String)
+        Text = initialText
       End Sub
     End Structure
 
