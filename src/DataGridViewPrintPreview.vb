@@ -15,7 +15,7 @@ Namespace FenlaRen
         Inherits PrintPreviewDialog
 
         Shared formCollection As ArrayList = New ArrayList
-        Private dgPrint1 As DataGridViewPrint, dgPrint As DataGridViewPrint, dg As DataGridView
+        Private printSettings As DataGridViewPrint, dgPrint As DataGridViewPrint, dg As DataGridView
         Private WithEvents btnPrint As Button
         Private WithEvents btnSave As Button
         Private WithEvents printDocument1 As Drawing.Printing.PrintDocument
@@ -91,17 +91,17 @@ Namespace FenlaRen
                 pagenum = 0
 
                 ' Each run gets a new DataGridViewPrint carrying over the title, footer and colour
-                ' settings from dgPrint1.
-                dgPrint = New DataGridViewPrint(printDocument1, dg, dgPrint1.printBlackWhite)
-                dgPrint.printBlackWhite = dgPrint1.printBlackWhite
-                dgPrint.PrintTitle = dgPrint1.PrintTitle
-                dgPrint.Title = dgPrint1.Title
-                dgPrint.TitleFont = dgPrint1.TitleFont
-                dgPrint.TitleAlignment = dgPrint1.TitleAlignment
-                dgPrint.PrintFooter = dgPrint1.PrintFooter
-                dgPrint.Footer = dgPrint1.Footer
-                dgPrint.FooterFont = dgPrint1.FooterFont
-                dgPrint.FooterAlignment = dgPrint1.FooterAlignment
+                ' settings from printSettings.
+                dgPrint = New DataGridViewPrint(printDocument1, dg, printSettings.printBlackWhite)
+                dgPrint.printBlackWhite = printSettings.printBlackWhite
+                dgPrint.PrintTitle = printSettings.PrintTitle
+                dgPrint.Title = printSettings.Title
+                dgPrint.TitleFont = printSettings.TitleFont
+                dgPrint.TitleAlignment = printSettings.TitleAlignment
+                dgPrint.PrintFooter = printSettings.PrintFooter
+                dgPrint.Footer = printSettings.Footer
+                dgPrint.FooterFont = printSettings.FooterFont
+                dgPrint.FooterAlignment = printSettings.FooterAlignment
 
                 Document.Print()
             Catch ex As Exception
@@ -124,16 +124,16 @@ Namespace FenlaRen
             Try
                 If PagesCount = 0 Then FindPagesCount()
 
-                dgPrint = New DataGridViewPrint(Document, dg, dgPrint1.printBlackWhite)
-                dgPrint.printBlackWhite = dgPrint1.printBlackWhite
-                dgPrint.PrintTitle = dgPrint1.PrintTitle
-                dgPrint.Title = dgPrint1.Title
-                dgPrint.TitleFont = dgPrint1.TitleFont
-                dgPrint.TitleAlignment = dgPrint1.TitleAlignment
-                dgPrint.PrintFooter = dgPrint1.PrintFooter
-                dgPrint.Footer = dgPrint1.Footer
-                dgPrint.FooterFont = dgPrint1.FooterFont
-                dgPrint.FooterAlignment = dgPrint1.FooterAlignment
+                dgPrint = New DataGridViewPrint(Document, dg, printSettings.printBlackWhite)
+                dgPrint.printBlackWhite = printSettings.printBlackWhite
+                dgPrint.PrintTitle = printSettings.PrintTitle
+                dgPrint.Title = printSettings.Title
+                dgPrint.TitleFont = printSettings.TitleFont
+                dgPrint.TitleAlignment = printSettings.TitleAlignment
+                dgPrint.PrintFooter = printSettings.PrintFooter
+                dgPrint.Footer = printSettings.Footer
+                dgPrint.FooterFont = printSettings.FooterFont
+                dgPrint.FooterAlignment = printSettings.FooterAlignment
 
                 ' The 1x1 bitmap only supplies a default pixel format for the real bitmap.
                 Dim bmt As Bitmap = New Bitmap(1, 1)
@@ -225,12 +225,12 @@ Namespace FenlaRen
 
         Private Sub FindPagesCount()
             ' Counts pages by drawing onto a scratch page-sized bitmap until Print returns False,
-            ' with dgPrint1's title and footer, which take room on every page. The last call is
+            ' with printSettings' title and footer, which take room on every page. The last call is
             ' counted too, so the result is at least 1. The count adds to the current PagesCount,
             ' so callers only run this while it is 0.
             dgPrint = New DataGridViewPrint(Document, dg, True)
-            dgPrint.PrintTitle = dgPrint1.PrintTitle : dgPrint.Title = dgPrint1.Title : dgPrint.TitleFont = dgPrint1.TitleFont
-            dgPrint.PrintFooter = dgPrint1.PrintFooter : dgPrint.Footer = dgPrint1.Footer : dgPrint.FooterFont = dgPrint1.FooterFont
+            dgPrint.PrintTitle = printSettings.PrintTitle : dgPrint.Title = printSettings.Title : dgPrint.TitleFont = printSettings.TitleFont
+            dgPrint.PrintFooter = printSettings.PrintFooter : dgPrint.Footer = printSettings.Footer : dgPrint.FooterFont = printSettings.FooterFont
             Dim bmt As Bitmap = New Bitmap(1, 1)
             Dim bmp As Bitmap = New Bitmap(Document.DefaultPageSettings.PaperSize.Width, Document.DefaultPageSettings.PaperSize.Height, bmt.PixelFormat)
             Dim g As Graphics = Graphics.FromImage(bmp)
@@ -278,15 +278,15 @@ Namespace FenlaRen
         End Sub
 
         Private Function GetValidFileName(ByVal s As String) As String
-            Dim CleanName, temp As String
+            Dim CleanName, charCode As String
             CleanName = ""
             Try
                 For i As Integer = 1 To Len(s)
-                    temp = AscW(Mid(s, i, 1))
+                    charCode = AscW(Mid(s, i, 1))
                     ' Keeps only ASCII 0-9, A-Z and a-z. For example, "Q3 Report!" becomes
                     ' "Q3Report", and a title of only symbols gives "".
-                    If (temp > 47 And temp < 58 Or temp > 64 And temp < 91 Or temp > 96 And temp < 123) Then
-                        CleanName = CleanName & Chr(temp)
+                    If (charCode > 47 And charCode < 58 Or charCode > 64 And charCode < 91 Or charCode > 96 And charCode < 123) Then
+                        CleanName = CleanName & Chr(charCode)
                     End If
                 Next
             Catch ex As Exception
