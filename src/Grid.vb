@@ -42,7 +42,7 @@ Public Class Grid
     Public Headers() As Header
     Public BlackWhite As Boolean
 
-    Default Public Property DefltPrprt(ByVal RowNumber As Integer, ByVal ColumnNumber As Integer) As Cell
+    Default Public Property Item(ByVal RowNumber As Integer, ByVal ColumnNumber As Integer) As Cell
         'Cells() Property
         Get
             ' Out-of-range indices return Nothing instead of throwing, and the setter ignores
@@ -58,13 +58,13 @@ Public Class Grid
             End If
         End Set
     End Property
-    Default Public ReadOnly Property DefltPrprt(ByVal Column As Integer) As Header
+    Default Public ReadOnly Property Item(ByVal Column As Integer) As Header
         'Headers() Property
         Get
             Return Headers(Column)
         End Get
     End Property
-    Default Public WriteOnly Property DefltPrprt(ByVal cell As Cell) As Cell
+    Default Public WriteOnly Property Item(ByVal cell As Cell) As Cell
         'Cells() Property
         Set(ByVal Value As Cell)
             Cells(cell.RowNumber, cell.ColumnNumber) = Value
