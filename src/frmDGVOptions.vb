@@ -18,8 +18,8 @@ Public Class frmDGVOptions
             'Grid Edit Mode
             modeList = System.Enum.GetValues(GetType(DataGridViewEditMode))
 
-            For Each strMode As DataGridViewEditMode In modeList
-                cbx1.Items.Add(strMode.ToString)
+            For Each mode As DataGridViewEditMode In modeList
+                cbx1.Items.Add(mode.ToString)
             Next
             ' Drops the highest DataGridViewEditMode value so it is not offered here. Reset binds
             ' the full enum, so it is listed again after Reset.
@@ -38,8 +38,8 @@ Public Class frmDGVOptions
             'Grid Cell Border Style
             borderList = System.Enum.GetValues(GetType(DataGridViewCellBorderStyle))
 
-            For Each strBorder As DataGridViewCellBorderStyle In borderList
-                cbx3.Items.Add(strBorder.ToString)
+            For Each border As DataGridViewCellBorderStyle In borderList
+                cbx3.Items.Add(border.ToString)
             Next
             ' Drops the lowest DataGridViewCellBorderStyle value from the choices.
             cbx3.Items.RemoveAt(0)
