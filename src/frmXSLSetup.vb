@@ -16,7 +16,7 @@ Namespace FenlaRen
         Private GlobFunct As GlobFunctions
         Private ColumnNames(,) As String
         Private ColumnCounts() As Integer
-        Private MnCdInName As Integer
+        Private LeadingCells As Integer
 
         Private Const XslNamespace As String = "http://www.w3.org/1999/XSL/Transform"
 
@@ -144,7 +144,7 @@ Namespace FenlaRen
         ''' </summary>
         Private Function XSLtext() As String
             Try
-                Dim row As System.Data.DataColumn
+                Dim column As System.Data.DataColumn
 
                 Dim x As Integer
                 Dim i, id, m As Integer
@@ -200,17 +200,17 @@ Namespace FenlaRen
                         Outp = Outp & "	</xsl:choose>" & Environment.NewLine
                         ' Reset for each root table, because the padding count must start from
                         ' this table's own columns.
-                        Me.MnCdInName = 0
+                        Me.LeadingCells = 0
                         Outp = Outp & "	<xsl:choose>" & Environment.NewLine
                         For m = 1 To 2
                             Outp = Outp & "	<xsl:when test=""$RowPos = " & IIf(m = 1, "1", "0") & """>" & Environment.NewLine
 
-                            For Each row In table.Columns
-                                If row.ColumnMapping <> MappingType.Hidden Then
+                            For Each column In table.Columns
+                                If column.ColumnMapping <> MappingType.Hidden Then
                                     ' Attribute-mapped columns are selected with "@". EncodeName
                                     ' makes the name match how the DataSet writes element and
                                     ' attribute names that are not valid XML names.
-                                    strColumn = IIf(row.ColumnMapping = MappingType.Attribute, "@", "") & XmlConvert.EncodeName(row.ColumnName)
+                                    strColumn = IIf(column.ColumnMapping = MappingType.Attribute, "@", "") & XmlConvert.EncodeName(column.ColumnName)
                                     Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
                                     Outp = Outp & _
                                     IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
@@ -244,14 +244,14 @@ Namespace FenlaRen
                                     IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
                                     IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
                                     Outp = Outp & "		</td>" & Environment.NewLine
-                                    ' Only the second pass (m = 2) adds to MnCdInName, so after
+                                    ' Only the second pass (m = 2) adds to LeadingCells, so after
                                     ' both passes it equals the root table's visible column count.
                                     ' For example, 3 visible columns add 0+0+0 on the first pass
                                     ' and 1+1+1 on the second, giving 3. AppendChildTables writes
                                     ' that many empty cells before each child row.
-                                    Me.MnCdInName = Me.MnCdInName + (m - 1)
+                                    Me.LeadingCells = Me.LeadingCells + (m - 1)
                                 End If
-                            Next row
+                            Next column
                             Outp = Outp & "	</xsl:when>" & Environment.NewLine
                         Next m
                         Outp = Outp & "	</xsl:choose>" & Environment.NewLine
@@ -325,14 +325,14 @@ Namespace FenlaRen
         End Function
 
         ''' <summary>
-        ''' Writes one nested for-each per child relation, recursing into grandchildren. part is the
-        ''' root table's index in ColumnCounts. An exception goes on to XSLtext, which shows it. A
+        ''' Writes one nested for-each per child relation, recursing into grandchildren. rootIndex is
+        ''' the root table's index in ColumnCounts. An exception goes on to XSLtext, which shows it. A
         ''' table nested in itself is written once, as the header holds its columns once.
         ''' </summary>
-        Private Function AppendChildTables(ByVal parent As DataTable, ByVal Outp As String, ByVal part As Integer) As String
+        Private Function AppendChildTables(ByVal parent As DataTable, ByVal Outp As String, ByVal rootIndex As Integer) As String
             Try
                 Dim childRel As DataRelation
-                Dim row As DataColumn
+                Dim column As DataColumn
                 Dim strColumn As String
                 Dim j, m, n As Integer
                 For Each childRel In parent.ChildRelations
@@ -352,7 +352,7 @@ Namespace FenlaRen
                         Outp = Outp & _
                         "	<xsl:when test=""$RowPos" & childRel.RelationName & " = " & IIf(m = 1, "1", "0") & """>" & Environment.NewLine
 
-                        For n = 1 To Me.MnCdInName
+                        For n = 1 To Me.LeadingCells
                             Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
                             Outp = Outp & _
                             IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
@@ -364,9 +364,9 @@ Namespace FenlaRen
                         Next n
 
                         j = 0
-                        For Each row In childRel.ChildTable.Columns
-                            If row.ColumnMapping <> MappingType.Hidden Then
-                                strColumn = IIf(row.ColumnMapping = MappingType.Attribute, "@", "") & XmlConvert.EncodeName(row.ColumnName)
+                        For Each column In childRel.ChildTable.Columns
+                            If column.ColumnMapping <> MappingType.Hidden Then
+                                strColumn = IIf(column.ColumnMapping = MappingType.Attribute, "@", "") & XmlConvert.EncodeName(column.ColumnName)
                                 Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
                                 Outp = Outp & _
                                 IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
@@ -399,11 +399,11 @@ Namespace FenlaRen
                                 Outp = Outp & "		</td>" & Environment.NewLine
                                 j = j + 1
                             End If
-                        Next row
+                        Next column
                         ' Trailing empty cells keep every child row as wide as the header. For
                         ' example, with 7 header columns, 3 leading pads and 2 own columns, this
                         ' writes 2 cells. A zero or negative count writes none.
-                        For n = 1 To ColumnCounts(part) - Me.MnCdInName - j
+                        For n = 1 To ColumnCounts(rootIndex) - Me.LeadingCells - j
                             Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
                             Outp = Outp & _
                             IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
@@ -417,9 +417,9 @@ Namespace FenlaRen
                     ' Bumped after both passes so that deeper descendants, and the next sibling
                     ' relation, are padded past this child's columns. This follows the depth-first
                     ' order in which GetLvlNames laid out the header.
-                    Me.MnCdInName = Me.MnCdInName + j
+                    Me.LeadingCells = Me.LeadingCells + j
                     Outp = Outp & "</xsl:choose>" & Environment.NewLine
-                    Outp = AppendChildTables(childRel.ChildTable, Outp, part)
+                    Outp = AppendChildTables(childRel.ChildTable, Outp, rootIndex)
                     Outp = Outp & "</tr>" & Environment.NewLine
                     Outp = Outp & "</xsl:for-each>" & Environment.NewLine
                 Next childRel
@@ -437,30 +437,30 @@ Namespace FenlaRen
         ''' </summary>
         Private Sub PopulateNames()
             Try
-                Dim row As System.Data.DataColumn
+                Dim column As System.Data.DataColumn
                 Dim x As Integer
-                Dim Connect As DataTable
+                Dim table As DataTable
                 Dim strColumn As String
                 x = 0
-                For Each Connect In Me.DBDataSet.Tables
-                    x = x + Connect.Columns.Count
-                Next Connect
+                For Each table In Me.DBDataSet.Tables
+                    x = x + table.Columns.Count
+                Next table
                 ReDim ColumnNames(Me.DBDataSet.Tables.Count, x), ColumnCounts(Me.DBDataSet.Tables.Count)
                 x = 0
-                For Each Connect In Me.DBDataSet.Tables
-                    If Connect.ParentRelations.Count = 0 Then
+                For Each table In Me.DBDataSet.Tables
+                    If table.ParentRelations.Count = 0 Then
                         Dim c As Integer = 0
-                        For Each row In Connect.Columns
-                            If row.ColumnMapping <> MappingType.Hidden Then
-                                strColumn = row.ColumnName
+                        For Each column In table.Columns
+                            If column.ColumnMapping <> MappingType.Hidden Then
+                                strColumn = column.ColumnName
                                 ColumnNames(x, c) = strColumn
                                 c = c + 1
                             End If
-                        Next row
-                        ColumnCounts(x) = GetLvlNames(Connect, c, x)
+                        Next column
+                        ColumnCounts(x) = GetLvlNames(table, c, x)
                         x = x + 1
                     End If
-                Next Connect
+                Next table
             Catch ex As Exception
 
             End Try
@@ -468,27 +468,27 @@ Namespace FenlaRen
 
         ''' <summary>
         ''' Appends the visible column names of every descendant table, depth-first, starting at
-        ''' index l. It returns the next free index, which is the total header width. For example, a
+        ''' nextIndex. It returns the next free index, which is the total header width. For example, a
         ''' root with 3 columns, a child with 2 and a grandchild with 1 gives 6. An exception makes
         ''' it return 0.
         ''' </summary>
-        Private Function GetLvlNames(ByVal Parent As DataTable, ByVal l As Integer, ByVal ii As Integer) As Integer
+        Private Function GetLvlNames(ByVal Parent As DataTable, ByVal nextIndex As Integer, ByVal rootIndex As Integer) As Integer
             Try
-                Dim row As System.Data.DataColumn
+                Dim column As System.Data.DataColumn
                 Dim strColumn As String
                 Dim childRel As DataRelation
                 For Each childRel In Parent.ChildRelations
                     If childRel.ChildTable Is Parent Then Continue For
-                    For Each row In childRel.ChildTable.Columns
-                        If row.ColumnMapping <> MappingType.Hidden Then
-                            strColumn = row.ColumnName
-                            ColumnNames(ii, l) = strColumn
-                            l = l + 1
+                    For Each column In childRel.ChildTable.Columns
+                        If column.ColumnMapping <> MappingType.Hidden Then
+                            strColumn = column.ColumnName
+                            ColumnNames(rootIndex, nextIndex) = strColumn
+                            nextIndex = nextIndex + 1
                         End If
-                    Next row
-                    l = GetLvlNames(childRel.ChildTable, l, ii)
+                    Next column
+                    nextIndex = GetLvlNames(childRel.ChildTable, nextIndex, rootIndex)
                 Next childRel
-                Return l
+                Return nextIndex
             Catch ex As Exception
 
             End Try
