@@ -128,16 +128,16 @@ Public Class Grid
             End With
 
             For i As Integer = 0 To (tab.Columns.Count - 1)
-                Dim dgs As DataColumn = tab.Columns(i)
+                Dim column As DataColumn = tab.Columns(i)
 
                 ' Hidden columns get no style nor place in the grid: the shown column's place is
                 ' the number of styles added so far.
-                If (dgs.ColumnMapping <> MappingType.Hidden) Then
+                If (column.ColumnMapping <> MappingType.Hidden) Then
                     'Get new column
-                    Dim colAddEdit As New DataGridTextBoxColumn
-                    With colAddEdit
-                        .HeaderText = dgs.ColumnName
-                        .MappingName = dgs.ColumnName
+                    Dim columnStyle As New DataGridTextBoxColumn
+                    With columnStyle
+                        .HeaderText = column.ColumnName
+                        .MappingName = column.ColumnName
                         .TextBox.Width = grd.GetCellBounds(0, tbl.GridColumnStyles.Count).Width
                         ' Height is the header text height plus 10 pixels; for example, a measured
                         ' 13.6 rounds to 14 and gives 24.
@@ -145,7 +145,7 @@ Public Class Grid
                     End With
 
                     'Add column to style
-                    tbl.GridColumnStyles.Add(colAddEdit)
+                    tbl.GridColumnStyles.Add(columnStyle)
                 End If
             Next
 
