@@ -472,7 +472,7 @@ Public Class DataGridTextEditColumn
                                 typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(0).Columns(0).DataType
                                 dataSourceType = "DataSet"
                             Catch ex24 As Exception
-                                System.Windows.Forms.MessageBox.Show("You are using the not eligible DataSource '" & dataSourceType & "' DataType for your DataGrid control!" & Chr(10) & "You must use System.Data.DataSet or System.Data.DataTable or System.Data.DataView or System.Data.DataViewManager only as a DataSource.", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+                                System.Windows.Forms.MessageBox.Show("You are using the not eligible DataSource '" & dataSourceType & "' DataType for your DataGrid control!" & vbLf & "You must use System.Data.DataSet or System.Data.DataTable or System.Data.DataView or System.Data.DataViewManager only as a DataSource.", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                                 Exit Sub
                             End Try
 
