@@ -8,17 +8,17 @@ Public Class DataGridTextEditColumn
     Inherits DataGridColumnStyle
 
 #Region "Declarations and options"
-    Private pxHeight, pxWidth As Integer
+    Private xMargin, yMargin As Integer
     ''' <summary>
     ''' The box is a child control of the grid. Edit and Paint cast its Parent to DataGrid, so it
     ''' must be attached through SetDataGridInColumn before either runs.
     ''' </summary>
     Public WithEvents txtBox As TextEdit
 
-    Private oldStruc As TextCellStyle
+    Private previousContent As TextCellStyle
     Private currentValueStr As String
-    Private showText As Boolean
-    Private fullTypeNameOfDsource As String
+    Private isEditing As Boolean
+    Private dataSourceType As String
     Private GridBackColor As System.Drawing.Color
     Private GridForeColor As System.Drawing.Color
     Private marginScale As Double
@@ -58,7 +58,7 @@ Public Class DataGridTextEditColumn
     Public Event TextChanged(ByVal sender As Object, ByVal e As EventArgs)
 
 #End Region
-#Region "validateing"
+#Region "Validating"
     Public Event Validated(ByVal sender As Object, ByVal e As EventArgs)
     Public Event Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
 #End Region
@@ -89,14 +89,14 @@ Public Class DataGridTextEditColumn
 
     Private Structure SizedCellStyle
         Dim Extent As Integer
-        Dim BackColor3 As System.Drawing.Color
-        Dim ForeColor3 As System.Drawing.Color
+        Dim BackColor As System.Drawing.Color
+        Dim ForeColor As System.Drawing.Color
         Dim IsVisible As Boolean
         Dim Width As Integer
         Dim Height As Integer
         Dim IsEnabled As Boolean
-        Public Sub New(ByVal String1 As Integer)
-            Extent = String1
+        Public Sub New(ByVal initialExtent As Integer)
+            Extent = initialExtent
 
 
         End Sub
@@ -104,14 +104,14 @@ Public Class DataGridTextEditColumn
     End Structure
     Private Structure TextCellStyle
         Dim Text As String
-        Dim BackColor4 As System.Drawing.Color
-        Dim ForeColor4 As System.Drawing.Color
+        Dim BackColor As System.Drawing.Color
+        Dim ForeColor As System.Drawing.Color
         Dim IsVisible As Boolean
         Dim Width As Integer
         Dim Height As Integer
         Dim IsEnabled As Boolean
-        Public Sub New(ByVal String1 As String)
-            Text = String1
+        Public Sub New(ByVal initialText As String)
+            Text = initialText
 
 
         End Sub
@@ -337,7 +337,7 @@ Public Class DataGridTextEditColumn
         Conceal()
 
         ' With no active edit there is nothing to write, and success is reported anyway.
-        If (Not showText) Then
+        If (Not isEditing) Then
             Return True
         End If
 
@@ -362,7 +362,7 @@ Public Class DataGridTextEditColumn
 
 
         Catch ex As Exception
-            ' On failure showText stays set and False is returned, so the grid keeps the row in
+            ' On failure isEditing stays set and False is returned, so the grid keeps the row in
             ' edit.
             Undo()
             Return False
@@ -391,21 +391,21 @@ Public Class DataGridTextEditColumn
     ''' <summary>
     ''' Extent is derived from the current month's day count. With 31 days and marginScale 0.5,
     ''' CInt((31 + 0.5) * 0.5) = CInt(15.75) = 16. The colours are the column's own, and Paint reads
-    ''' only BackColor3 and ForeColor3.
+    ''' only BackColor and ForeColor.
     ''' </summary>
-    Private Function NumberEdit(ByVal useByDaysInMonth As String) As SizedCellStyle
-        Dim NumberTxt As SizedCellStyle
+    Private Function GetCellStyle(ByVal userName As String) As SizedCellStyle
+        Dim style As SizedCellStyle
 
-        NumberTxt.Extent = CInt((DateTime.DaysInMonth(Year(Now), Month(Now)) + marginScale) * marginScale)
-        NumberTxt.BackColor3 = GridBackColor
-        NumberTxt.ForeColor3 = GridForeColor
-        NumberTxt.IsVisible = True
-        NumberTxt.Width = pxWidth
-        NumberTxt.Height = pxHeight
-        NumberTxt.IsEnabled = True
+        style.Extent = CInt((DateTime.DaysInMonth(Year(Now), Month(Now)) + marginScale) * marginScale)
+        style.BackColor = GridBackColor
+        style.ForeColor = GridForeColor
+        style.IsVisible = True
+        style.Width = yMargin
+        style.Height = xMargin
+        style.IsEnabled = True
 
 
-        Return NumberTxt
+        Return style
 
 
     End Function
@@ -415,7 +415,7 @@ Public Class DataGridTextEditColumn
     Protected Overrides Sub Edit(ByVal Source As System.Windows.Forms.CurrencyManager, ByVal Rownum As Integer, ByVal Bounds As System.Drawing.Rectangle, ByVal [ReadOnly] As Boolean, ByVal InstantText As String, ByVal CellIsVisible As Boolean)
 
         ' A read-only column, or a read-only grid or table (the ReadOnly argument), never shows the
-        ' box and never sets showText.
+        ' box and never sets isEditing.
         If Me.ReadOnly OrElse [ReadOnly] Then
 
 
@@ -423,56 +423,56 @@ Public Class DataGridTextEditColumn
 
         End If
 
-        Dim MaxLen As String
+        Dim columnName As String
         Dim UniqueCol As String
         Dim typeOfCol As Type
-        Dim DirectValue As Object
+        Dim defaultValue As Object
 
         Try
             ' This keeps the short name of a System.Data type, for example "System.Data.DataSet"
             ' becomes "DataSet". The tag decides how column types are looked up further down.
-            fullTypeNameOfDsource = Replace(Me.DataGridTableStyle.DataGrid.DataSource.GetType.ToString, "System.Data.", "")
+            dataSourceType = Replace(Me.DataGridTableStyle.DataGrid.DataSource.GetType.ToString, "System.Data.", "")
         Catch fex As FormatException
 
         End Try
         ' Any other source type is probed through late binding in a fixed order, each probe
         ' reading the type of column 0. The first probe that succeeds sets the tag. If every probe
         ' fails, a message is shown and editing never starts.
-        If (fullTypeNameOfDsource <> "DataSet") And
-           (fullTypeNameOfDsource <> "DataTable") And
-           (fullTypeNameOfDsource <> "DataView") And
-           (fullTypeNameOfDsource <> "DataViewManager") Then
+        If (dataSourceType <> "DataSet") And
+           (dataSourceType <> "DataTable") And
+           (dataSourceType <> "DataView") And
+           (dataSourceType <> "DataViewManager") Then
 
 
             Try
                 typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(0).DataType
-                fullTypeNameOfDsource = "DataSet"
+                dataSourceType = "DataSet"
             Catch ex As Exception
                 Try
 
 
                     typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Columns(0).DataType
-                    fullTypeNameOfDsource = "DataTable"
+                    dataSourceType = "DataTable"
                 Catch ex1 As Exception
                     Try
 
 
                         typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Table.Columns(0).DataType
-                        fullTypeNameOfDsource = "DataView"
+                        dataSourceType = "DataView"
                     Catch ex22 As Exception
                         Try
 
 
                             typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.DataSet.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(0).DataType
-                            fullTypeNameOfDsource = "DataViewManager"
+                            dataSourceType = "DataViewManager"
                         Catch ex23 As Exception
                             Try
 
 
                                 typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(0).Columns(0).DataType
-                                fullTypeNameOfDsource = "DataSet"
+                                dataSourceType = "DataSet"
                             Catch ex24 As Exception
-                                System.Windows.Forms.MessageBox.Show("You are using the not eligible DataSource '" & fullTypeNameOfDsource & "' DataType for your DataGrid control!" & Chr(10) & "You must use System.Data.DataSet or System.Data.DataTable or System.Data.DataView or System.Data.DataViewManager only as a DataSource.", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+                                System.Windows.Forms.MessageBox.Show("You are using the not eligible DataSource '" & dataSourceType & "' DataType for your DataGrid control!" & vbLf & "You must use System.Data.DataSet or System.Data.DataTable or System.Data.DataView or System.Data.DataViewManager only as a DataSource.", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                                 Exit Sub
                             End Try
 
@@ -489,27 +489,26 @@ Public Class DataGridTextEditColumn
         End If
         With txtBox
             .Text = String.Empty
-            Dim realcellr As Rectangle
-            realcellr = Bounds
+            Dim cellBounds As Rectangle
+            cellBounds = Bounds
 
 
-            ' The box is inset inside the cell: x moves by pxHeight, y by pxWidth, the width
-            ' shrinks by 2*pxHeight and the height by pxWidth. Example: pxHeight 2 and pxWidth 1
+            ' The box is inset inside the cell: x moves by xMargin, y by yMargin, the width
+            ' shrinks by 2*xMargin and the height by yMargin. Example: xMargin 2 and yMargin 1
             ' turn a 100x20 cell at (0,0) into 96x19 at (2,1).
             If CellIsVisible Then
-                Bounds.Offset(pxHeight, pxWidth)
-                Bounds.Width -= pxHeight * 2
-                Bounds.Height -= pxWidth
+                Bounds.Offset(xMargin, yMargin)
+                Bounds.Width -= xMargin * 2
+                Bounds.Height -= yMargin
 
 
-                .Visible = True
                 .Visible = True
                 .Bounds = Bounds
 
 
             Else
                 .Visible = False
-                .Bounds = realcellr
+                .Bounds = cellBounds
 
 
             End If
@@ -519,7 +518,7 @@ Public Class DataGridTextEditColumn
             Try
 
 
-                .Text = IfNullReturnDB(GetColumnValueAtRow(Source, Rownum)).ToString
+                .Text = ValueToString(GetColumnValueAtRow(Source, Rownum))
                 If .Text = String.Empty Then
 
                     .Text = " "
@@ -532,7 +531,7 @@ Public Class DataGridTextEditColumn
             ' This is captured before InstantText replaces the text, so it holds the stored value,
             ' not the typed one. Undo restores the same snapshot.
             currentValueStr = .Text
-            oldStruc.Text = .Text
+            previousContent.Text = .Text
 
             If Not InstantText Is Nothing Then
 
@@ -546,7 +545,7 @@ Public Class DataGridTextEditColumn
             If .Visible Then
 
 
-                Me.DataGridTableStyle.DataGrid.Invalidate(realcellr)
+                Me.DataGridTableStyle.DataGrid.Invalidate(cellBounds)
             End If
 
             ' A detached row is a new row that is not yet in the table. EndCurrentEdit adds it,
@@ -563,22 +562,22 @@ Public Class DataGridTextEditColumn
                         Source.EndCurrentEdit()
                         Exit Do
 
-                    Catch nnch As Data.NoNullAllowedException
+                    Catch noNullEx As Data.NoNullAllowedException
 
                         ' The column name is the text between the first two single quotes. For
                         ' "Column 'Name' does not allow nulls." it gives "Name".
-                        MaxLen = nnch.Message.Substring(InStr(nnch.Message, "'"))
-                        MaxLen = Mid(MaxLen, 1, InStr(MaxLen, "'") - 1)
-                        If fullTypeNameOfDsource = "DataSet" Then
-                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(MaxLen).DataType
-                        ElseIf fullTypeNameOfDsource = "DataTable" Then
-                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Columns(MaxLen).DataType
-                        ElseIf fullTypeNameOfDsource = "DataView" Then
-                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Table.Columns(MaxLen).DataType
-                        ElseIf fullTypeNameOfDsource = "DataViewManager" Then
+                        columnName = noNullEx.Message.Substring(InStr(noNullEx.Message, "'"))
+                        columnName = Mid(columnName, 1, InStr(columnName, "'") - 1)
+                        If dataSourceType = "DataSet" Then
+                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(columnName).DataType
+                        ElseIf dataSourceType = "DataTable" Then
+                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Columns(columnName).DataType
+                        ElseIf dataSourceType = "DataView" Then
+                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.Table.Columns(columnName).DataType
+                        ElseIf dataSourceType = "DataViewManager" Then
 
 
-                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.DataSet.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(MaxLen).DataType
+                            typeOfCol = Me.DataGridTableStyle.DataGrid.DataSource.DataSet.Tables(Me.DataGridTableStyle.DataGrid.DataMember.ToString).Columns(columnName).DataType
 
                         End If
 
@@ -588,28 +587,28 @@ Public Class DataGridTextEditColumn
                             Case Is < 2
 
 
-                                DirectValue = " "
+                                defaultValue = " "
 
                             Case 2
 
 
-                                DirectValue = Now()
+                                defaultValue = Now()
 
 
                             Case 3
 
-                                DirectValue = 0
+                                defaultValue = 0
                             Case 4
 
 
-                                DirectValue = "Null"
+                                defaultValue = "Null"
                             Case 5
 
-                                DirectValue = False
+                                defaultValue = False
 
 
                             Case Is > 5
-                                DirectValue = "Null"
+                                defaultValue = "Null"
 
 
                         End Select
@@ -617,15 +616,15 @@ Public Class DataGridTextEditColumn
 
                         ' The default is written to the underlying row, then EndCurrentEdit is
                         ' tried again.
-                        CType(Source.Current, DataRowView).Row.Item(MaxLen) = DirectValue
+                        CType(Source.Current, DataRowView).Row.Item(columnName) = defaultValue
 
-                    Catch coner As Data.ConstraintException
+                    Catch constraintEx As Data.ConstraintException
 
-                        UniqueCol = coner.Message.Substring(InStr(coner.Message, "'"))
+                        UniqueCol = constraintEx.Message.Substring(InStr(constraintEx.Message, "'"))
                         UniqueCol = Mid(UniqueCol, 1, InStr(UniqueCol, "'") - 1)
 
                         MessageBox.Show("Column '" & UniqueCol & "' is constrained to be unique!", "DataGridColumns .NET assembly", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
-                        ' Leaving here skips re-positioning and leaves showText unchanged.
+                        ' Leaving here skips re-positioning and leaves isEditing unchanged.
                         Exit Sub
 
                     End Try
@@ -644,7 +643,7 @@ Public Class DataGridTextEditColumn
         End With
 
         ' From here on, Commit writes the box text back.
-        showText = True
+        isEditing = True
         Exit Sub
 
     End Sub
@@ -653,7 +652,7 @@ Public Class DataGridTextEditColumn
 
 
         ' This matches the vertical inset used in Edit.
-        Return CInt(Me.txtBox.Height + pxWidth)
+        Return Me.txtBox.Height + yMargin
 
 
     End Function
@@ -664,22 +663,22 @@ Public Class DataGridTextEditColumn
     ''' </summary>
     Protected Overrides Function GetPreferredHeight(ByVal g As System.Drawing.Graphics, ByVal Value As Object) As Integer
         Dim curPos As Integer = -1
-        Dim currentHash As Integer = 0
-        Dim prefHSetxt As TextCellStyle = New TextCellStyle(IfNullReturnDB(Value))
-        prefHSetxt.BackColor4 = txtBox.BackColor
-        prefHSetxt.ForeColor4 = txtBox.ForeColor
-        prefHSetxt.IsVisible = True
-        prefHSetxt.Width = txtBox.Width
-        prefHSetxt.Height = txtBox.Height
-        prefHSetxt.IsEnabled = True
+        Dim lineCount As Integer = 0
+        Dim content As TextCellStyle = New TextCellStyle(ValueToString(Value))
+        content.BackColor = txtBox.BackColor
+        content.ForeColor = txtBox.ForeColor
+        content.IsVisible = True
+        content.Width = txtBox.Width
+        content.Height = txtBox.Height
+        content.IsEnabled = True
 
         Do
-            curPos = prefHSetxt.Text.IndexOf(Environment.NewLine, curPos + 1)
-            currentHash += 1
+            curPos = content.Text.IndexOf(Environment.NewLine, curPos + 1)
+            lineCount += 1
 
 
         Loop Until curPos = -1
-        Return currentHash * txtBox.Font.Height + pxWidth
+        Return lineCount * txtBox.Font.Height + yMargin
 
     End Function
 
@@ -688,12 +687,12 @@ Public Class DataGridTextEditColumn
         Dim Size As Size
 
 
-        Size = System.Drawing.Size.Ceiling(g.MeasureString(IfNullReturnDB(Value), _
+        Size = System.Drawing.Size.Ceiling(g.MeasureString(ValueToString(Value), _
      Me.DataGridTableStyle.DataGrid.Font))
         ' Width gets the same horizontal inset on both sides as Edit, plus one pixel for solid
         ' grid lines.
-        Size.Width += CInt((pxHeight * 2) + DataGridTableGridLineWidth)
-        Size.Height += pxWidth
+        Size.Width += (xMargin * 2) + DataGridTableGridLineWidth
+        Size.Height += yMargin
         Return Size
 
 
@@ -709,7 +708,7 @@ Public Class DataGridTextEditColumn
         Try
 
 
-            txt = IfNullReturnDB(GetColumnValueAtRow(Source, RowNum))
+            txt = ValueToString(GetColumnValueAtRow(Source, RowNum))
 
 
         Catch fex As FormatException
@@ -718,13 +717,13 @@ Public Class DataGridTextEditColumn
         End Try
 
 
-        Dim WorkerDataGrid As System.Windows.Forms.DataGrid
-        WorkerDataGrid = txtBox.Parent
-        Dim CurrentIsAlternativeWithCurrentPosition As Boolean = False
+        Dim currentGrid As System.Windows.Forms.DataGrid
+        currentGrid = txtBox.Parent
+        Dim alternatingRow As Boolean = False
         Try
             ' This is true for odd rows. RowNum 3 gives 1.5 - CInt(1.5) = 1.5 - 2 = -0.5. RowNum 4
             ' gives 2 - 2 = 0.
-            CurrentIsAlternativeWithCurrentPosition = (RowNum / 2 - (CInt(RowNum / 2)) <> 0)
+            alternatingRow = (RowNum / 2 - (CInt(RowNum / 2)) <> 0)
 
 
         Catch gex As Exception
@@ -733,10 +732,10 @@ Public Class DataGridTextEditColumn
         ' Precedence: the selected current row takes the selection colour, then a column BackColor
         ' that is not Empty, then the alternating or normal table colour. Both sides of And are
         ' always evaluated.
-        Dim cellback As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionBackColor, IIf((NumberEdit(SystemInformation.UserName).BackColor3.Equals(System.Drawing.Color.Empty)), IIf(CurrentIsAlternativeWithCurrentPosition, Me.DataGridTableStyle.AlternatingBackColor, Me.DataGridTableStyle.BackColor), NumberEdit(SystemInformation.UserName).BackColor3)))
-        Dim cellfore As Brush = New SolidBrush(IIf((Source.Position = RowNum) And WorkerDataGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionForeColor, IIf((NumberEdit(SystemInformation.UserName).ForeColor3.Equals(System.Drawing.Color.Empty)), Me.DataGridTableStyle.ForeColor, NumberEdit(SystemInformation.UserName).ForeColor3)))
+        Dim cellback As Brush = New SolidBrush(IIf((Source.Position = RowNum) And currentGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionBackColor, IIf((GetCellStyle(SystemInformation.UserName).BackColor.Equals(System.Drawing.Color.Empty)), IIf(alternatingRow, Me.DataGridTableStyle.AlternatingBackColor, Me.DataGridTableStyle.BackColor), GetCellStyle(SystemInformation.UserName).BackColor)))
+        Dim cellfore As Brush = New SolidBrush(IIf((Source.Position = RowNum) And currentGrid.IsSelected(RowNum), Me.DataGridTableStyle.SelectionForeColor, IIf((GetCellStyle(SystemInformation.UserName).ForeColor.Equals(System.Drawing.Color.Empty)), Me.DataGridTableStyle.ForeColor, GetCellStyle(SystemInformation.UserName).ForeColor)))
 
-        OverrideCellMeasurement(g, Bounds, txt, cellback, cellfore, AlignToRight)
+        DrawText(g, Bounds, txt, cellback, cellfore, AlignToRight)
         cellback.Dispose()
         cellfore.Dispose()
 
@@ -751,14 +750,14 @@ Public Class DataGridTextEditColumn
         Try
 
 
-            txt = IfNullReturnDB(GetColumnValueAtRow(Source, RowNum))
+            txt = ValueToString(GetColumnValueAtRow(Source, RowNum))
 
 
         Catch fex As FormatException
 
 
         End Try
-        OverrideCellMeasurement(g, Bounds, txt, BackBrush, ForeBrush, AlignToRight)
+        DrawText(g, Bounds, txt, BackBrush, ForeBrush, AlignToRight)
 
 
     End Sub
@@ -794,7 +793,7 @@ Public Class DataGridTextEditColumn
 
 
         Try
-            txtBox.Text = IfNullReturnDB(GetColumnValueAtRow(Source, RowNum))
+            txtBox.Text = ValueToString(GetColumnValueAtRow(Source, RowNum))
 
 
         Catch fex As FormatException
@@ -838,7 +837,7 @@ Public Class DataGridTextEditColumn
 #Region "Functions"
 
     Private Sub StopEditing()
-        showText = False
+        isEditing = False
         Invalidate()
 
     End Sub
@@ -848,7 +847,7 @@ Public Class DataGridTextEditColumn
     ''' DBNull shows as NullText and Nothing as an empty string. Commit maps NullText back to
     ''' DBNull.
     ''' </summary>
-    Private Function IfNullReturnDB(ByVal valueIn As Object) As String
+    Private Function ValueToString(ByVal valueIn As Object) As String
 
 
         If valueIn Is DBNull.Value Then
@@ -889,44 +888,43 @@ Public Class DataGridTextEditColumn
 
 
         txtBox.Visible = False
-        txtBox.Visible = False
 
     End Sub
 
     Private Sub Undo()
 
-        txtBox.Text = oldStruc.Text
+        txtBox.Text = previousContent.Text
 
     End Sub
 
-    Private Sub OverrideCellMeasurement(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal txt As String, ByVal back As Brush, ByVal fore As Brush, ByVal horiz As Boolean)
+    Private Sub DrawText(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal txt As String, ByVal back As Brush, ByVal fore As Brush, ByVal alignToRight As Boolean)
 
-        Dim str As StringFormat
-        str = New StringFormat
-        If horiz Then str.FormatFlags = StringFormatFlags.DirectionRightToLeft
+        Dim format As StringFormat
+        format = New StringFormat
+        If alignToRight Then format.FormatFlags = StringFormatFlags.DirectionRightToLeft
         Select Case Alignment
 
             Case HorizontalAlignment.Left
 
-                str.Alignment = StringAlignment.Near
+                format.Alignment = StringAlignment.Near
 
             Case HorizontalAlignment.Right
 
-                str.Alignment = StringAlignment.Far
+                format.Alignment = StringAlignment.Far
 
             Case HorizontalAlignment.Center
 
-                str.Alignment = StringAlignment.Center
+                format.Alignment = StringAlignment.Center
 
         End Select
         ' Or keeps the right-to-left flag that may have been set above.
-        str.FormatFlags = str.FormatFlags Or StringFormatFlags.NoWrap
+        format.FormatFlags = format.FormatFlags Or StringFormatFlags.NoWrap
         g.FillRectangle(back, bounds)
-        bounds.Offset(0, pxWidth)
-        bounds.Height -= pxWidth
+        bounds.Offset(0, yMargin)
+        bounds.Height -= yMargin
         Dim textRect As RectangleF = bounds
-        g.DrawString(txt, DataGridTableStyle.DataGrid.Font, fore, textRect, str)
-        str.Dispose()
+        g.DrawString(txt, DataGridTableStyle.DataGrid.Font, fore, textRect, format)
+        format.Dispose()
 
     End Sub
 #End Region

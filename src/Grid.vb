@@ -42,7 +42,7 @@ Public Class Grid
     Public Headers() As Header
     Public BlackWhite As Boolean
 
-    Default Public Property DefltPrprt(ByVal RowNumber As Integer, ByVal ColumnNumber As Integer) As Cell
+    Default Public Property Item(ByVal RowNumber As Integer, ByVal ColumnNumber As Integer) As Cell
         'Cells() Property
         Get
             ' Out-of-range indices return Nothing instead of throwing, and the setter ignores
@@ -58,13 +58,13 @@ Public Class Grid
             End If
         End Set
     End Property
-    Default Public ReadOnly Property DefltPrprt(ByVal Column As Integer) As Header
+    Default Public ReadOnly Property Item(ByVal Column As Integer) As Header
         'Headers() Property
         Get
             Return Headers(Column)
         End Get
     End Property
-    Default Public WriteOnly Property DefltPrprt(ByVal cell As Cell) As Cell
+    Default Public WriteOnly Property Item(ByVal cell As Cell) As Cell
         'Cells() Property
         Set(ByVal Value As Cell)
             Cells(cell.RowNumber, cell.ColumnNumber) = Value
@@ -128,16 +128,16 @@ Public Class Grid
             End With
 
             For i As Integer = 0 To (tab.Columns.Count - 1)
-                Dim dgs As DataColumn = tab.Columns(i)
+                Dim column As DataColumn = tab.Columns(i)
 
                 ' Hidden columns get no style nor place in the grid: the shown column's place is
                 ' the number of styles added so far.
-                If (dgs.ColumnMapping <> MappingType.Hidden) Then
+                If (column.ColumnMapping <> MappingType.Hidden) Then
                     'Get new column
-                    Dim colAddEdit As New DataGridTextBoxColumn
-                    With colAddEdit
-                        .HeaderText = dgs.ColumnName
-                        .MappingName = dgs.ColumnName
+                    Dim columnStyle As New DataGridTextBoxColumn
+                    With columnStyle
+                        .HeaderText = column.ColumnName
+                        .MappingName = column.ColumnName
                         .TextBox.Width = grd.GetCellBounds(0, tbl.GridColumnStyles.Count).Width
                         ' Height is the header text height plus 10 pixels; for example, a measured
                         ' 13.6 rounds to 14 and gives 24.
@@ -145,7 +145,7 @@ Public Class Grid
                     End With
 
                     'Add column to style
-                    tbl.GridColumnStyles.Add(colAddEdit)
+                    tbl.GridColumnStyles.Add(columnStyle)
                 End If
             Next
 
