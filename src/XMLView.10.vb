@@ -153,7 +153,7 @@ Partial Public Class XMLView
     Private Sub SchemaCutHoverEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSchmCut.MouseEnter
         ' Moves focus to the tree on hover, so the menu actions and the ENTER key from these
         ' buttons apply to the tree's selected node.
-        If Not _focusSuppressed Then tvSchema.Focus()
+        If Not _schemaTreeFocused Then tvSchema.Focus()
         If editMode = 1 Then
             Try
                 ' Highlights only when a schema node is selected. Otherwise the cast throws and
@@ -185,7 +185,7 @@ Partial Public Class XMLView
         End If
     End Sub
     Private Sub SchemaCopyHoverEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSchmCopy.MouseEnter
-        If Not _focusSuppressed Then tvSchema.Focus()
+        If Not _schemaTreeFocused Then tvSchema.Focus()
         If editMode = 1 Then
             Try
                 Dim SchmObj As XmlSchemaObject = tvSchema.SelectedNode.Tag
@@ -217,7 +217,7 @@ Partial Public Class XMLView
         End If
     End Sub
     Private Sub SchemaPasteHoverEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSchmPaste.MouseEnter
-        If Not _focusSuppressed Then tvSchema.Focus()
+        If Not _schemaTreeFocused Then tvSchema.Focus()
         ' The paste image lights up only when the clipboard holds text, matching the check in the
         ' click handler.
         If editMode = 1 And clipboard.Length > 0 Then
@@ -251,7 +251,7 @@ Partial Public Class XMLView
         End If
     End Sub
     Private Sub SchemaPropertiesHoverEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSchmPrprt.MouseEnter
-        If Not _focusSuppressed Then tvSchema.Focus()
+        If Not _schemaTreeFocused Then tvSchema.Focus()
         If editMode = 1 Then
             Try
                 Dim SchmObj As XmlSchemaObject = tvSchema.SelectedNode.Tag

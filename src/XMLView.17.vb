@@ -5,14 +5,14 @@ Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
     ''' <summary>
-    ''' _focusSuppressed is True while the schema tree has focus; the schema menu and buttons act
+    ''' _schemaTreeFocused is True while the schema tree has focus; the schema menu and buttons act
     ''' only then.
     ''' </summary>
     Private Sub OnSchemaTreeGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.GotFocus
-        _focusSuppressed = True
+        _schemaTreeFocused = True
     End Sub
     Private Sub OnSchemaTreeLostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.LostFocus
-        _focusSuppressed = False
+        _schemaTreeFocused = False
     End Sub
 
     ''' <summary>
@@ -58,7 +58,7 @@ Partial Public Class XMLView
     ''' saves or prints.
     ''' </summary>
     Private Sub ShowSchemaProperties()
-        If Not _focusSuppressed Or editMode <> 1 Then Exit Sub
+        If Not _schemaTreeFocused Or editMode <> 1 Then Exit Sub
         Try
             _propertiesForm.prpView.SelectedObject = CType(tvSchema.SelectedNode.Tag, XmlSchemaObject)
         Catch ex As Exception

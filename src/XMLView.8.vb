@@ -20,7 +20,7 @@ Partial Public Class XMLView
         Try
 
 
-            If _focusSuppressed Then
+            If _schemaTreeFocused Then
 
                 tvs = tvSchema
 
@@ -116,7 +116,7 @@ Partial Public Class XMLView
 
         ' Cut needs focus suppression and editMode of 1 or less. The root item is refused, so it
         ' can never be cut.
-        If Not _focusSuppressed Or editMode > 1 Or tvSchema.Nodes.IndexOf(tvSchema.SelectedNode) = 0 Then Exit Sub
+        If Not _schemaTreeFocused Or editMode > 1 Or tvSchema.Nodes.IndexOf(tvSchema.SelectedNode) = 0 Then Exit Sub
 
         Dim schmItem As XmlSchemaObject
         Try
@@ -144,7 +144,7 @@ Partial Public Class XMLView
     ''' Copy leaves the text unchanged, so no revalidation follows.
     ''' </summary>
     Private Sub OnCopyClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmCopy.Click
-        If Not _focusSuppressed Or editMode > 1 Then Exit Sub
+        If Not _schemaTreeFocused Or editMode > 1 Then Exit Sub
 
 
         Dim schmItem As XmlSchemaObject
@@ -164,7 +164,7 @@ Partial Public Class XMLView
     ''' rebuild the tree.
     ''' </summary>
     Private Sub OnPasteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmPaste.Click
-        If Not _focusSuppressed Or editMode > 1 Then Exit Sub
+        If Not _schemaTreeFocused Or editMode > 1 Then Exit Sub
 
 
         Dim schmItem As XmlSchemaObject
@@ -216,260 +216,260 @@ Partial Public Class XMLView
     Private Sub OnAddElementClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd1.Click
         ' Template insertion requires editMode to be exactly 1, while cut, copy and paste also
         ' accept values below 1.
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:element name=""New_Element"" />")
         End If
     End Sub
 
     Private Sub OnAddAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd2.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:attribute name=""New_Attribute"" />")
         End If
     End Sub
 
     Private Sub OnAddComplexTypeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd3.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:complexType name=""New_ComplexType"" />")
         End If
     End Sub
 
     Private Sub OnAddSimpleTypeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd4.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:simpleType name=""New_SimpleType"" />")
         End If
     End Sub
 
     Private Sub OnAddGroupClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd5.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:group name=""New_Group"" />")
         End If
     End Sub
 
     Private Sub OnAddAttributeGroupClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd6.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:attributeGroup name=""New_AttributeGroup"" />")
         End If
     End Sub
 
     Private Sub OnAddEnumerationClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet1.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:enumeration />")
         End If
     End Sub
 
     Private Sub OnAddPatternClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet2.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:pattern />")
         End If
     End Sub
 
     Private Sub OnAddLengthClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet3.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:length />")
         End If
     End Sub
 
     Private Sub OnAddFractionDigitsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet4.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:fractionDigits />")
         End If
     End Sub
 
     Private Sub OnAddMaxExclusiveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet5.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:maxExclusive />")
         End If
     End Sub
 
     Private Sub OnAddMaxInclusiveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet6.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:maxInclusive />")
         End If
     End Sub
 
     Private Sub OnAddMaxLengthClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet7.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:maxLength />")
         End If
     End Sub
 
     Private Sub OnAddMinExclusiveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet8.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:minExclusive />")
         End If
     End Sub
 
     Private Sub OnAddMinInclusiveClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet9.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:minInclusive />")
         End If
     End Sub
 
     Private Sub OnAddMinLengthClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet10.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:minLength />")
         End If
     End Sub
 
     Private Sub OnAddTotalDigitsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet11.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:totalDigits />")
         End If
     End Sub
 
     Private Sub OnAddWhiteSpaceClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAddFacet12.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             ' This is the only facet template that carries a value, "collapse".
             InsertSchemaFragment("<!namespacename!:whiteSpace value=""collapse""/>")
         End If
     End Sub
 
     Private Sub OnAddSequenceClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd8.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:sequence />")
         End If
     End Sub
 
     Private Sub OnAddChoiceClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd9.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:choice />")
         End If
     End Sub
 
     Private Sub OnAddAllClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd10.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:all />")
         End If
     End Sub
 
     Private Sub OnAddRestrictionClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd11.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:restriction />")
         End If
     End Sub
 
     Private Sub OnAddUnionClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd12.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:union />")
         End If
     End Sub
 
     Private Sub OnAddListClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd13.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:list />")
         End If
     End Sub
 
     Private Sub OnAddAnnotationClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd14.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:annotation />")
         End If
     End Sub
 
     Private Sub OnAddDocumentationClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd15.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:documentation />")
         End If
     End Sub
 
     Private Sub OnAddAppInfoClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd16.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:appinfo />")
         End If
     End Sub
 
     Private Sub OnAddAnyClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd17.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:any />")
         End If
     End Sub
 
     Private Sub OnAddAnyAttributeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd18.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:anyAttribute />")
         End If
     End Sub
 
     Private Sub OnAddSimpleContentClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd19.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:simpleContent />")
         End If
     End Sub
 
     Private Sub OnAddComplexContentClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd20.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:complexContent />")
         End If
     End Sub
 
     Private Sub OnAddExtensionClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd21.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:extension />")
         End If
     End Sub
 
     Private Sub OnAddGroupRefClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd22.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:group ref=""SomeGroupName"" />")
         End If
     End Sub
 
     Private Sub OnAddAttributeGroupRefClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd23.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:attributeGroup ref=""SomeAttributeGroupName"" />")
         End If
     End Sub
 
     Private Sub OnAddImportClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd24.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:import namespace=""http://www.example.com/NameSpace"" />")
         End If
     End Sub
 
     Private Sub OnAddIncludeClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd25.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:include schemaLocation=""example.xsd"" />")
         End If
     End Sub
 
     Private Sub OnAddUniqueClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd26.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:unique name=""New_Unique"" />")
         End If
     End Sub
 
     Private Sub OnAddKeyClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd27.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:key name=""New_Key"" />")
         End If
     End Sub
 
     Private Sub OnAddKeyRefClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd28.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:keyref name=""New_KeyRef"" />")
         End If
     End Sub
 
     Private Sub OnAddFieldClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd29.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:field xpath=""@ID"" />")
         End If
     End Sub
 
     Private Sub OnAddSelectorClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd30.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:selector xpath="":"" />")
         End If
     End Sub
 
     Private Sub OnAddNotationClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd31.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:notation name=""New_Notation"" />")
         End If
     End Sub
 
     Private Sub OnAddRedefineClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuSchmAdd32.Click
-        If _focusSuppressed And editMode = 1 Then
+        If _schemaTreeFocused And editMode = 1 Then
             InsertSchemaFragment("<!namespacename!:redefine />")
         End If
     End Sub

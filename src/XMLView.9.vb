@@ -32,9 +32,9 @@ Partial Public Class XMLView
                         Catch ex As Exception
                             numChlNodes = -1
                         End Try
-                        ' When _focusSuppressed is False, every entry with text is disabled at the
+                        ' When _schemaTreeFocused is False, every entry with text is disabled at the
                         ' bottom of this block.
-                        If _focusSuppressed Then
+                        If _schemaTreeFocused Then
                             ' Entries are matched by their display text, so renaming an entry in
                             ' the designer stops it from being updated here.
                             Select Case itMain.Text
@@ -464,7 +464,7 @@ Partial Public Class XMLView
                                 Case Else
                             End Select
                         Else
-                            ' Reached for every entry with text while _focusSuppressed is False.
+                            ' Reached for every entry with text while _schemaTreeFocused is False.
                             itMain.Enabled = False
                         End If
                     End If

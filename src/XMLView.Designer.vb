@@ -26,7 +26,7 @@ Partial Public Class XMLView
     Private _bindingIndex As Integer
     Private lineCount As Integer
     Private _caretColumn As Integer
-    Private _focusSuppressed As Boolean
+    Private _schemaTreeFocused As Boolean
     Private _isReadOnly As Boolean
     Private _imageResources As ImagingVariables
     Private _propertiesForm As frmProperties

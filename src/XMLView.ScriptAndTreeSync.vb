@@ -53,7 +53,7 @@ Partial Public Class XMLView
             ValidateXML(False)
             EventHangerOFF(False)
         End If
-        If editMode = 1 And AppDefaults.ShowLineNumbers And _focusSuppressed And Not AppDefaults.AllowDragDrop Then
+        If editMode = 1 And AppDefaults.ShowLineNumbers And _schemaTreeFocused And Not AppDefaults.AllowDragDrop Then
             Try
                 Dim obj As System.Xml.Schema.XmlSchemaObject
                 Dim nList As XmlSchemaObjectAsString
