@@ -398,7 +398,7 @@ Partial Public Class XMLView
   ''' </summary>
   Private Sub OnListMembersButtonLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnListMbrs.MouseEnter
     If btnListMbrs.Tag = "1" Then btnListMbrs.Image = _imageResources.StringImage(_imageResources.IconVariantOneA)
-    If Not _isReadOnly Then rchTextBox.Focus()
+    If Not _scriptFocused Then rchTextBox.Focus()
   End Sub
   ''' <summary>
   ''' Restores the normal image on mouse leave, again only when Tag is "1".

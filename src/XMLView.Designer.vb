@@ -27,7 +27,7 @@ Partial Public Class XMLView
     Private lineCount As Integer
     Private _caretColumn As Integer
     Private _schemaTreeFocused As Boolean
-    Private _isReadOnly As Boolean
+    Private _scriptFocused As Boolean
     Private _imageResources As ImagingVariables
     Private _propertiesForm As frmProperties
     Public NameSpaceName As String

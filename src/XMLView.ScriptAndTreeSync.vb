@@ -75,18 +75,18 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub OnTreeEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.GotFocus
-        _isReadOnly = True
+        _scriptFocused = True
     End Sub
 
     Private Sub OnTreeLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.LostFocus
-        _isReadOnly = False
+        _scriptFocused = False
     End Sub
 
     Private Sub SyncTreeToCursorLine(ByVal sender As Object, ByVal e As System.EventArgs) Handles tvSchema.MouseEnter
         If rchTextBox.Modified And editMode = 1 Then
             RefreshValidation(True)
         End If
-        If editMode = 1 And AppDefaults.HighlightSyntax And _isReadOnly Then
+        If editMode = 1 And AppDefaults.HighlightSyntax And _scriptFocused Then
             Dim x As System.Windows.Forms.TreeView
             Dim xRow As Integer
             Dim StopAtRow As Integer
