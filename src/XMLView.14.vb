@@ -51,7 +51,7 @@ Partial Public Class XMLView
     ''' as when the mouse reaches the script.
     ''' </summary>
     Friend Sub ScriptFromData()
-        If editMode = 1 Then RecompileSchemaOnMouseUp(rchTextBox, Nothing)
+        If editMode = 1 Then RecompileSchemaOnMouseDown(rchTextBox, Nothing)
         If editMode <> 0 OrElse ds Is Nothing OrElse XMLTrVw.DataSet IsNot ds Then Exit Sub
         ' Leaving the grid, as a tab click does, takes its cell's edit box and drops an untouched
         ' new row.

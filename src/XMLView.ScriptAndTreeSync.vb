@@ -6,7 +6,7 @@ Namespace FenlaRen
 Partial Public Class XMLView
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub RecompileSchemaOnMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rchTextBox.MouseDown
+    Private Sub RecompileSchemaOnMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles rchTextBox.MouseDown
         lstbxHints.Visible = False
         If _propertiesForm.SchemaChanged And editMode = 1 Then
             Try
@@ -70,15 +70,15 @@ Partial Public Class XMLView
         End If
     End Sub
 
-    Private Sub OnFormModified(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.ModifiedChanged
+    Private Sub OnScriptModifiedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.ModifiedChanged
         AppDefaults.WordWrap = True
     End Sub
 
-    Private Sub OnTreeEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.GotFocus
+    Private Sub OnScriptGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.GotFocus
         _scriptFocused = True
     End Sub
 
-    Private Sub OnTreeLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.LostFocus
+    Private Sub OnScriptLostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.LostFocus
         _scriptFocused = False
     End Sub
 
