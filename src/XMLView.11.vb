@@ -274,7 +274,7 @@ Partial Public Class XMLView
                 rchTextBox.Text = newText
                 ' The byte order mark is added only for the UTF-16 save and is cut from the box
                 ' text again afterwards.
-                If Not isLoading And XMLfileName2.newEncoding = "UTF-16" Then
+                If Not isUtf16 And XMLfileName2.newEncoding = "UTF-16" Then
                     rchTextBox.Text = AppDefaults.ByteOrderMark & rchTextBox.Text
                     rchTextBox.SaveFile(tempText, RichTextBoxStreamType.UnicodePlainText)
                     rchTextBox.Text = Mid(rchTextBox.Text, 2)

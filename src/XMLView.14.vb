@@ -74,7 +74,7 @@ Partial Public Class XMLView
         ds.WriteXml(text, XmlWriteMode.IgnoreSchema)
         Dim tempFile As String = AppDefaults.UserDataFolder & "TempTree.xml"
         ' Written the way ReWriteXMLScript reads it: in the document's encoding, Unicode for UTF-16.
-        System.IO.File.WriteAllText(tempFile, text.ToString, IIf(isLoading, System.Text.Encoding.Unicode, RSRichTextBox.DeclaredEncoding))
+        System.IO.File.WriteAllText(tempFile, text.ToString, IIf(isUtf16, System.Text.Encoding.Unicode, RSRichTextBox.DeclaredEncoding))
         EventHangerOFF(True)
         ReWriteXMLScript(tempFile)
         EventHangerOFF(False)

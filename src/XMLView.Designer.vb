@@ -33,7 +33,7 @@ Partial Public Class XMLView
     Public NameSpaceName As String
     Public bFiltered As Boolean
     Private components As System.ComponentModel.Container
-    Private isLoading As Boolean
+    Private isUtf16 As Boolean
     Private globalFunctions As GlobFunctions
     Private pictureBox1 As System.Windows.Forms.PictureBox
     Private pictureBox2 As System.Windows.Forms.PictureBox

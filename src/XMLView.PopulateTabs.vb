@@ -191,10 +191,10 @@ Partial Public Class XMLView
                         AppDefaults.ErrorLogPath = StringConstants.strT2
                     End If
 
-                    ' isLoading selects Unicode loading and byte-order-mark stripping below. With
+                    ' isUtf16 selects Unicode loading and byte-order-mark stripping below. With
                     ' no XML declaration the document is UTF-8, and TemplateName keeps the value
                     ' from the previous file.
-                    isLoading = UCase(AppDefaults.ErrorLogPath) = StringConstants.strT9
+                    isUtf16 = UCase(AppDefaults.ErrorLogPath) = StringConstants.strT9
 
 
                     xmlReadr = New XmlTextReader(filename)
@@ -293,7 +293,7 @@ Partial Public Class XMLView
 
                 ' UnicodePlainText reads the file as Unicode text, and its first character is then
                 ' saved as the byte-order mark and removed.
-                If Not isLoading Then
+                If Not isUtf16 Then
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
@@ -605,7 +605,7 @@ Partial Public Class XMLView
                         tvSchema.Refresh()
                     End If
 
-                    If Not isLoading Then
+                    If Not isUtf16 Then
                         rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                     Else
                         rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)
@@ -623,7 +623,7 @@ Partial Public Class XMLView
                 ' Any other extension opens as plain UTF-8 text only, with validation and the
                 ' schema tree turned off.
                 AppDefaults.ErrorLogPath = StringConstants.strT2
-                isLoading = False
+                isUtf16 = False
                 btnAssignTo.Visible = False
                 editMode = 2
                 If TabXML.Controls.Contains(Tab1) Then
@@ -645,7 +645,7 @@ Partial Public Class XMLView
                 btnValidate.Enabled = False
                 tvSchema.Visible = False
 
-                If Not isLoading Then
+                If Not isUtf16 Then
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.PlainText)
                 Else
                     rchTextBox.LoadFile(filename, RichTextBoxStreamType.UnicodePlainText)

@@ -48,7 +48,7 @@ Partial Public Class XMLView
 
     Public Sub ReWriteXMLScript(ByVal tempXMLfileName As String)
         With rchTextBox
-            If isLoading = False Then
+            If isUtf16 = False Then
                 .LoadFile(tempXMLfileName, RichTextBoxStreamType.PlainText)
             Else
                 .LoadFile(tempXMLfileName, RichTextBoxStreamType.UnicodePlainText)
