@@ -14,12 +14,12 @@ Partial Public Class XMLView
                 ' throws, the exception is swallowed and the old text stays.
                 schema.Compile(New ValidationEventHandler(AddressOf ReportSchemaValidation))
 
-                Dim str As New System.IO.StringWriter
-                schema.Write(str)
+                Dim writer As New System.IO.StringWriter
+                schema.Write(writer)
 
                 ' The text is rebuilt from the schema object, so it shows the writer's layout
                 ' rather than the typed text.
-                rchTextBox.Text = InDeclaredEncoding(str.ToString)
+                rchTextBox.Text = InDeclaredEncoding(writer.ToString)
                 rchTextBox.Refresh()
             Catch ex As Exception
             End Try
@@ -34,16 +34,16 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub HighlightSelectedNode(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.MouseEnter
-        Dim str As System.IO.StringWriter
+        Dim writer As System.IO.StringWriter
 
         If _propertiesForm.SchemaChanged And editMode = 1 Then
             Try
                 schema.Compile(New ValidationEventHandler(AddressOf ReportSchemaValidation))
 
-                str = New System.IO.StringWriter
-                schema.Write(str)
+                writer = New System.IO.StringWriter
+                schema.Write(writer)
 
-                rchTextBox.Text = InDeclaredEncoding(str.ToString)
+                rchTextBox.Text = InDeclaredEncoding(writer.ToString)
                 rchTextBox.Refresh()
             Catch ex As Exception
             End Try
@@ -55,16 +55,16 @@ Partial Public Class XMLView
         End If
         If editMode = 1 And AppDefaults.ShowLineNumbers And _schemaTreeFocused And Not AppDefaults.AllowDragDrop Then
             Try
-                Dim obj As System.Xml.Schema.XmlSchemaObject
-                Dim nList As XmlSchemaObjectAsString
+                Dim schemaObject As System.Xml.Schema.XmlSchemaObject
+                Dim objectText As XmlSchemaObjectAsString
                 Try
                     ' With no selected node this throws, and nothing is highlighted.
-                    obj = tvSchema.SelectedNode.Tag
+                    schemaObject = tvSchema.SelectedNode.Tag
                 Catch
                     Exit Sub
                 End Try
-                nList = New XmlSchemaObjectAsString(obj, rchTextBox)
-                nList.Highlight(True)
+                objectText = New XmlSchemaObjectAsString(schemaObject, rchTextBox)
+                objectText.Highlight(True)
             Catch ex As Exception
             End Try
         End If
@@ -87,55 +87,52 @@ Partial Public Class XMLView
             RefreshValidation(True)
         End If
         If editMode = 1 And AppDefaults.HighlightSyntax And _scriptFocused Then
-            Dim x As System.Windows.Forms.TreeView
-            Dim xRow As Integer
-            Dim StopAtRow As Integer
-            Dim e1 As System.Windows.Forms.TreeNode
-            Dim line As String
+            Dim caretLine As Integer
+            Dim lastPassedLine As Integer
+            Dim startNode As System.Windows.Forms.TreeNode
+            Dim textBeforeCaret As String
             Try
-                x = tvSchema
-                StopAtRow = 0
-                e1 = x.SelectedNode
-                x.SelectedNode = x.Nodes.Item(0)
-                xRow = 1
-                line = Mid(rchTextBox.Text, 1, rchTextBox.SelectionStart)
+                lastPassedLine = 0
+                startNode = tvSchema.SelectedNode
+                tvSchema.SelectedNode = tvSchema.Nodes.Item(0)
+                caretLine = 1
+                textBeforeCaret = Mid(rchTextBox.Text, 1, rchTextBox.SelectionStart)
                 Do While True
-                    If InStr(line, vbLf) > 0 Then
-                        line = Mid(line, InStr(line, vbLf) + 1)
-                        xRow = xRow + 1
+                    If InStr(textBeforeCaret, vbLf) > 0 Then
+                        textBeforeCaret = Mid(textBeforeCaret, InStr(textBeforeCaret, vbLf) + 1)
+                        caretLine = caretLine + 1
                     Else
                         Exit Do
                     End If
                 Loop
                 ' Walks the visible nodes downward until one starts on the caret's line. If it
                 ' passes that line, it steps back one node, so the item that starts before the
-                ' caret stays selected. StopAtRow holds the line of the last node passed.
+                ' caret stays selected. lastPassedLine holds the line of the last node passed.
                 Do While True
                     Try
                         Dim nextNode As System.Windows.Forms.TreeNode
                         Dim schemaObj As System.Xml.Schema.XmlSchemaObject
-                        nextNode = x.SelectedNode.NextVisibleNode()
-                        x.SelectedNode = nextNode
+                        nextNode = tvSchema.SelectedNode.NextVisibleNode()
+                        tvSchema.SelectedNode = nextNode
                         Try
                             schemaObj = CType(nextNode.Tag, System.Xml.Schema.XmlSchemaObject)
                         Catch ex2 As Exception
                         End Try
-                        If schemaObj.LineNumber = xRow Then
+                        If schemaObj.LineNumber = caretLine Then
                             Exit Do
-                        ElseIf schemaObj.LineNumber > xRow And StopAtRow < xRow Then
-                            nextNode = x.SelectedNode.PrevVisibleNode
-                            x.SelectedNode = nextNode
+                        ElseIf schemaObj.LineNumber > caretLine And lastPassedLine < caretLine Then
+                            nextNode = tvSchema.SelectedNode.PrevVisibleNode
+                            tvSchema.SelectedNode = nextNode
                             Exit Do
                         Else
-                            StopAtRow = schemaObj.LineNumber
+                            lastPassedLine = schemaObj.LineNumber
                         End If
                     Catch ex1 As Exception
-                        x.SelectedNode = e1
+                        tvSchema.SelectedNode = startNode
                         Exit Do
                     End Try
                 Loop
-                x.Focus()
-                x = Nothing
+                tvSchema.Focus()
             Catch ex As Exception
             End Try
         End If
