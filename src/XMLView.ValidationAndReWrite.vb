@@ -34,11 +34,11 @@ Partial Public Class XMLView
 #Region "Schema for the xml file being edited"
     Private Sub LoadSchemaTree()
         tvSchema.Nodes.Clear()
-        Dim xmlnod As New TreeNode("Schema:")
+        Dim rootNode As New TreeNode("Schema:")
         schema.LineNumber = 0
         schema.LinePosition = 0
-        xmlnod.Tag = schema
-        tvSchema.Nodes.Add(xmlnod)
+        rootNode.Tag = schema
+        tvSchema.Nodes.Add(rootNode)
     End Sub
 #End Region
 
@@ -64,18 +64,18 @@ Partial Public Class XMLView
 
     End Sub
     Public Sub ReWriteXMLTree(ByVal tbl As String, ByVal row As Integer, ByVal col As Integer, ByVal val As String, ByVal fld As String)
-        Dim tempstr As String
-        Dim t As String
+        Dim cellTag As String
+        Dim tableMarker As String
         ' Keeps only the part after the last dot, e.g. "a.b.Items" gives "Items"; a name without a
         ' dot is used whole.
-        t = Mid(tbl, IIf(InStrRev(tbl, ".") > 0, InStrRev(tbl, ".") + 1, 1)) & StringConstants.FC_l1
-        tempstr = StringConstants.FC_l2 & row & StringConstants.FC_l3 & col & StringConstants.FC_l4 & fld
-        CheckNode(XMLTrVw.DBtrVw.Nodes, t, tempstr, val)
+        tableMarker = Mid(tbl, IIf(InStrRev(tbl, ".") > 0, InStrRev(tbl, ".") + 1, 1)) & StringConstants.FC_l1
+        cellTag = StringConstants.FC_l2 & row & StringConstants.FC_l3 & col & StringConstants.FC_l4 & fld
+        CheckNode(XMLTrVw.DBtrVw.Nodes, tableMarker, cellTag, val)
     End Sub
 
-    Public Function CheckNode(ByVal TestNode As TreeNodeCollection, ByVal findTbl As String, ByVal findTag As String, ByVal val As String) As Boolean
+    Public Function CheckNode(ByVal nodes As TreeNodeCollection, ByVal findTbl As String, ByVal findTag As String, ByVal val As String) As Boolean
         Try
-            For Each n As TreeNode In TestNode
+            For Each n As TreeNode In nodes
                 If n.Tag <> String.Empty Then
                     ' The table marker may appear anywhere in the tag, but the row, column and
                     ' field part must end it.
@@ -94,9 +94,9 @@ Partial Public Class XMLView
         Catch ex As Exception
         End Try
     End Function
-    Private Sub BuildSchemaTreeSafely(ByVal theSchema As XmlSchema, ByVal theParOb As TreeNode)
+    Private Sub BuildSchemaTreeSafely(ByVal theSchema As XmlSchema, ByVal parentNode As TreeNode)
         Try
-            AddSchemaNode(theSchema, theParOb, "")
+            AddSchemaNode(theSchema, parentNode, "")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "XSD Schema Validation Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         End Try
