@@ -13,7 +13,7 @@ Partial Public Class XMLView
         ' Starts as parentNode, so a schema object that matches no branch below (and a choice)
         ' gets no node of its own. Its annotation and collection items are hung directly under
         ' parentNode, and parentNode is what gets returned.
-        Dim node As TreeNode = CType(parentNode, TreeNode)
+        Dim node As TreeNode = parentNode
         Dim annotationItem As System.Xml.Schema.XmlSchemaAnnotation = Nothing
         Dim attributeItem As System.Xml.Schema.XmlSchemaAttribute = Nothing
         Dim facetItem As System.Xml.Schema.XmlSchemaFacet = Nothing
