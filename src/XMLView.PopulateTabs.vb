@@ -56,19 +56,17 @@ Partial Public Class XMLView
                 TabXML.SelectedTab = TabXML.TabPages(AppDefaults.DefaultTabName)
 
                 XMLTrVw.DBtrVw.Nodes.Clear()
-                Dim tmpString(0) As String
-                XMLTrVw.TopStrings = tmpString
+                XMLTrVw.TopStrings = New String(0) {}
 
-                Dim tmpStringsEdit(0, 3) As String
-                XMLTrVw.TopStringsEdit = tmpStringsEdit
+                XMLTrVw.TopStringsEdit = New String(0, 3) {}
 
                 ' CInt rounds half to even, so a saved size of 10.5 gives 10 and 11.5 gives 12.
                 Dim fnt As New Font(AppDefaults.DefaultFontFamily, CInt(AppDefaults.DefaultFontSize), XMLTrVw.FontValue(AppDefaults.DefaultFontStyle))
-                rchTextBox.Font = CType(fnt, Font)
+                rchTextBox.Font = fnt
 
                 fnt = New Font(AppDefaults.GridFontFamily, CInt(AppDefaults.GridFontSize), XMLTrVw.FontValue(AppDefaults.GridFontStyle))
 
-                XMLTrVw.DBtrVw.Font = CType(fnt, Font)
+                XMLTrVw.DBtrVw.Font = fnt
 
             End If
             lblLineNumber.Text = StringConstants.strLineNumber
@@ -214,7 +212,7 @@ Partial Public Class XMLView
                             Case Else
                                 ReDim Preserve myData(intCounter)
                                 myData(intCounter) = xmlReadr.NodeType.ToString & StringConstants.strT10 _
-                                        & xmlReadr.Name.ToString & StringConstants.strT11 _
+                                        & xmlReadr.Name & StringConstants.strT11 _
                                         & xmlReadr.Value & StringConstants.strT12
                                 ' GetAttribute returns Nothing for an absent attribute, so
                                 ' .ToString throws and the next form is tried. If the third form
@@ -465,10 +463,9 @@ Partial Public Class XMLView
                 Refresh()
                 ' This reader stays open until after the schema tree is built below.
                 ValidateThis = New StreamReader(OutSchema_, System.Text.Encoding.UTF8)
-                Dim h_ As New ValidationEventHandler(AddressOf ValidationCallbackOne)
 
 
-                schema = XmlSchema.Read(ValidateThis, h_)
+                schema = XmlSchema.Read(ValidateThis, New ValidationEventHandler(AddressOf ValidationCallbackOne))
 
 
                 CompileSchemaToText(False)
@@ -586,10 +583,9 @@ Partial Public Class XMLView
                     OpenProgress.Value = 75
                     Refresh()
 
-                    Dim h_ As New ValidationEventHandler(AddressOf ValidationCallbackOne)
 
 
-                    schema = XmlSchema.Read(ValidateThis, h_)
+                    schema = XmlSchema.Read(ValidateThis, New ValidationEventHandler(AddressOf ValidationCallbackOne))
 
 
                     ' Schema-file mode is switched on only for this validation pass.
