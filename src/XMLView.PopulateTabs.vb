@@ -11,7 +11,7 @@ Partial Public Class XMLView
 
         ' The schema reader opened in either branch below is closed when the load ends, however it
         ' ends.
-        Dim ValidateThis As StreamReader = Nothing
+        Dim schemaReader As StreamReader = Nothing
         Try
 
 
@@ -28,15 +28,15 @@ Partial Public Class XMLView
             Refresh()
 
 
-            Dim OldFile As String
+            Dim convertedFile As String
             ' With FileExtn given, filename carries the text itself. It is written to a conversion
             ' file in the user data folder, in the encoding the document declares, and that path
             ' replaces it for the rest of the load. If the write fails, filename is left unchanged.
             If FileExtn <> "" Then
-                OldFile = AppDefaults.UserDataFolder & StringConstants.strConvFile & FileExtn
+                convertedFile = AppDefaults.UserDataFolder & StringConstants.strConvFile & FileExtn
                 Try
-                    System.IO.File.WriteAllText(OldFile, filename, RSRichTextBox.DeclaredEncoding)
-                    filename = OldFile
+                    System.IO.File.WriteAllText(convertedFile, filename, RSRichTextBox.DeclaredEncoding)
+                    filename = convertedFile
                 Catch exFile As Exception
                     BottomPanelActivate(exFile.Message, 0, 0)
                 End Try
@@ -166,9 +166,9 @@ Partial Public Class XMLView
                 OpenProgress.Value = 40
                 Refresh()
 
-                ' myData starts with one slot, so a file with nothing before the root element
+                ' prologEntries starts with one slot, so a file with nothing before the root element
                 ' still yields a one-entry TopStrings whose entry is Nothing.
-                Dim myData(0) As Object
+                Dim prologEntries(0) As Object
                 Dim xmlReadr As XmlTextReader = Nothing
                 Try
                     Dim xmlDom As XmlDocument
@@ -202,7 +202,7 @@ Partial Public Class XMLView
                     While xmlReadr.Read()
                         ' Only the prolog is walked. The first element ends the scan and its local
                         ' name goes to StylesheetPath. Every non-whitespace node before it adds
-                        ' one entry to myData.
+                        ' one entry to prologEntries.
                         Select Case xmlReadr.NodeType
                             Case XmlNodeType.Element, XmlNodeType.Attribute, XmlNodeType.Entity
                                 AppDefaults.StylesheetPath = xmlReadr.LocalName
@@ -210,8 +210,8 @@ Partial Public Class XMLView
 
                             Case XmlNodeType.Whitespace
                             Case Else
-                                ReDim Preserve myData(intCounter)
-                                myData(intCounter) = xmlReadr.NodeType.ToString & StringConstants.strT10 _
+                                ReDim Preserve prologEntries(intCounter)
+                                prologEntries(intCounter) = xmlReadr.NodeType.ToString & StringConstants.strT10 _
                                         & xmlReadr.Name & StringConstants.strT11 _
                                         & xmlReadr.Value & StringConstants.strT12
                                 ' GetAttribute returns Nothing for an absent attribute, so
@@ -221,44 +221,45 @@ Partial Public Class XMLView
                                 If xmlReadr.NodeType = XmlNodeType.DocumentType And xmlReadr.HasAttributes Then
                                     Try
 
-                                        myData(intCounter) += StringConstants.strT13 _
+                                        prologEntries(intCounter) += StringConstants.strT13 _
                                                 & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT14).ToString & StringConstants.strT15 _
                                                             & xmlReadr.GetAttribute(StringConstants.strT16).ToString & """", StringConstants.strT17, "")
                                     Catch exEntity As Exception
                                         Try
 
-                                            myData(intCounter) += StringConstants.strT18 _
+                                            prologEntries(intCounter) += StringConstants.strT18 _
                                     & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT19).ToString & """", StringConstants.strT20, "")
                                         Catch exPublic As Exception
-                                            myData(intCounter) += StringConstants.strT21 _
+                                            prologEntries(intCounter) += StringConstants.strT21 _
                                     & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT22).ToString & """", StringConstants.strT23, "")
                                         End Try
                                     End Try
                                 ElseIf xmlReadr.NodeType = XmlNodeType.ProcessingInstruction Then
-                                    Dim x, y As Integer
-                                    Dim Temp_ As String
+                                    Dim hrefPos, xslPos As Integer
+                                    Dim stylesheetName As String
 
-                                    ' x and y are 1-based positions in the upper-cased value, 0
-                                    ' when absent. Mid starts four characters after x and takes y
-                                    ' - x characters: with x = 7 and y = 20 it reads 13 characters
+                                    ' hrefPos and xslPos are 1-based positions in the upper-cased
+                                    ' value, 0 when absent. Mid starts four characters after hrefPos
+                                    ' and takes xslPos - hrefPos characters: with hrefPos = 7 and
+                                    ' xslPos = 20 it reads 13 characters
                                     ' from position 11. Quotes, apostrophes, spaces and "=" are
                                     ' then stripped.
-                                    x = InStr(UCase(xmlReadr.Value), StringConstants.strT24)
-                                    If x > 0 Then
-                                        y = InStr(UCase(xmlReadr.Value), StringConstants.strT25)
-                                        If y > 0 Then
-                                            Temp_ = Replace(Replace(Replace(Replace(Mid(xmlReadr.Value, x + 4, y - x), "=", ""), """", ""), " ", ""), "'", "")
+                                    hrefPos = InStr(UCase(xmlReadr.Value), StringConstants.strT24)
+                                    If hrefPos > 0 Then
+                                        xslPos = InStr(UCase(xmlReadr.Value), StringConstants.strT25)
+                                        If xslPos > 0 Then
+                                            stylesheetName = Replace(Replace(Replace(Replace(Mid(xmlReadr.Value, hrefPos + 4, xslPos - hrefPos), "=", ""), """", ""), " ", ""), "'", "")
                                             ' The referenced name replaces the file name in the
                                             ' path, giving a file beside the source. It is copied
                                             ' into the user data folder only when that is a
                                             ' different path and both source and target stay
                                             ' inside their folders, so a value with ".." or a
                                             ' rooted path is skipped.
-                                            If Replace(filename, Dir(filename), Temp_) <> AppDefaults.UserDataFolder & Temp_ _
-                                                    AndAlso IsWithinFolder(Replace(filename, Dir(filename), ""), Replace(filename, Dir(filename), Temp_)) _
-                                                    AndAlso IsWithinFolder(AppDefaults.UserDataFolder, AppDefaults.UserDataFolder & Temp_) Then
+                                            If Replace(filename, Dir(filename), stylesheetName) <> AppDefaults.UserDataFolder & stylesheetName _
+                                                    AndAlso IsWithinFolder(Replace(filename, Dir(filename), ""), Replace(filename, Dir(filename), stylesheetName)) _
+                                                    AndAlso IsWithinFolder(AppDefaults.UserDataFolder, AppDefaults.UserDataFolder & stylesheetName) Then
                                                 Try
-                                                    FileCopy(Replace(filename, Dir(filename), Temp_), AppDefaults.UserDataFolder & Temp_)
+                                                    FileCopy(Replace(filename, Dir(filename), stylesheetName), AppDefaults.UserDataFolder & stylesheetName)
                                                 Catch exTransform As Exception
                                                     BottomPanelActivate(exTransform.Message, 0, 0)
                                                 End Try
@@ -272,8 +273,8 @@ Partial Public Class XMLView
                         End Select
 
                     End While
-                    ReDim XMLTrVw.TopStrings(myData.Length - 1)
-                    myData.CopyTo(XMLTrVw.TopStrings, 0)
+                    ReDim XMLTrVw.TopStrings(prologEntries.Length - 1)
+                    prologEntries.CopyTo(XMLTrVw.TopStrings, 0)
 
                 Catch ex As XmlException
                     BottomPanelActivate(ex.Message, ex.LineNumber, ex.LinePosition)
@@ -425,13 +426,13 @@ Partial Public Class XMLView
                 Refresh()
 
                 Dim dsForSchema As New DataSet
-                Dim OutSchema_ As String
+                Dim schemaFile As String
 
 
                 ' The schema is taken from the DataSet after ReadXmlSchema, written to a fixed
                 ' temp file and read back with XmlSchema.Read. If both reads fail, whatever the
                 ' DataSet then holds is written.
-                OutSchema_ = AppDefaults.UserDataFolder & StringConstants.strTempXMLSchema
+                schemaFile = AppDefaults.UserDataFolder & StringConstants.strTempXMLSchema
                 Dim fsIn1 As New FileStream(filename, FileMode.Open, FileAccess.Read)
                 Try
                     Try
@@ -450,22 +451,22 @@ Partial Public Class XMLView
 
                 Try
                     ' A failed delete when no earlier file exists is ignored.
-                    Kill(OutSchema_)
+                    Kill(schemaFile)
                 Catch exTempKill As Exception
                 End Try
 
 
-                dsForSchema.WriteXmlSchema(OutSchema_)
+                dsForSchema.WriteXmlSchema(schemaFile)
                 dsForSchema.Dispose()
 
 
                 OpenProgress.Value = 90
                 Refresh()
                 ' This reader stays open until after the schema tree is built below.
-                ValidateThis = New StreamReader(OutSchema_, System.Text.Encoding.UTF8)
+                schemaReader = New StreamReader(schemaFile, System.Text.Encoding.UTF8)
 
 
-                schema = XmlSchema.Read(ValidateThis, New ValidationEventHandler(AddressOf ValidationCallbackOne))
+                schema = XmlSchema.Read(schemaReader, New ValidationEventHandler(AddressOf ValidationCallbackOne))
 
 
                 CompileSchemaToText(False)
@@ -530,12 +531,12 @@ Partial Public Class XMLView
 
                     If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
 
-                    Dim OutSchema_ As String
+                    Dim schemaFile As String
 
 
                     ' Time of day with ":" and "." removed keeps the name distinct per load, e.g.
                     ' 13:05:27.1234567 gives 1305271234567.
-                    OutSchema_ = AppDefaults.UserDataFolder & StringConstants.strTempSchemaPrefix _
+                    schemaFile = AppDefaults.UserDataFolder & StringConstants.strTempSchemaPrefix _
                             & Replace(Replace(Now.TimeOfDay.ToString, ":", ""), ".", "") & StringConstants.strTempSchemaExtn
                     Try
                         Dim intFile As Integer = FreeFile()
@@ -566,26 +567,26 @@ Partial Public Class XMLView
                                         "<" & NameSpaceName & StringConstants.strOpenTagMid2 & NameSpaceName & StringConstants.strOpenTagEnd2), _
                                         StringConstants.strCloseTag2, _
                                         "</" & NameSpaceName & StringConstants.strCloseTagMid2 & NameSpaceName & StringConstants.strCloseTagEnd2)
-                                FileOpen(intFile, OutSchema_, OpenMode.Binary)
+                                FileOpen(intFile, schemaFile, OpenMode.Binary)
                                 FilePut(intFile, strContent)
                                 FileClose(intFile)
                             Else
-                                OutSchema_ = filename
+                                schemaFile = filename
                             End If
                         Else
-                            OutSchema_ = filename
+                            schemaFile = filename
                         End If
                     Catch exSchemaFile As Exception
-                        OutSchema_ = filename
+                        schemaFile = filename
                     End Try
-                    ValidateThis = New StreamReader(OutSchema_, RSRichTextBox.DeclaredEncoding)
+                    schemaReader = New StreamReader(schemaFile, RSRichTextBox.DeclaredEncoding)
 
                     OpenProgress.Value = 75
                     Refresh()
 
 
 
-                    schema = XmlSchema.Read(ValidateThis, New ValidationEventHandler(AddressOf ValidationCallbackOne))
+                    schema = XmlSchema.Read(schemaReader, New ValidationEventHandler(AddressOf ValidationCallbackOne))
 
 
                     ' Schema-file mode is switched on only for this validation pass.
@@ -770,7 +771,7 @@ Partial Public Class XMLView
             ' success and on error, but not on the Exit Sub paths, which call it themselves.
             BottomPanelActivate(ex.Message, 0, 0)
         Finally
-            If ValidateThis IsNot Nothing Then ValidateThis.Close()
+            If schemaReader IsNot Nothing Then schemaReader.Close()
         End Try
         EndCircularProgress()
     End Sub
