@@ -14,15 +14,15 @@ Partial Public Class XMLView
 #End Region
 #Region "SchemaFromXSD"
     ' Write XMLSChema to RichTextBox and validate
-    Private Sub CompileSchemaToText(ByVal new_rewrite As Boolean)
+    Private Sub CompileSchemaToText(ByVal rewriteText As Boolean)
         ' Passing a handler makes compile errors go to the bottom panel instead of being thrown,
         ' so the schema text is still written out.
         schema.Compile(AddressOf ReportSchemaValidation)
         Dim sw As New System.IO.StringWriter
         schema.Write(sw)
-        ' Without new_rewrite the schema is only compiled and checked, and the text box is left as
+        ' Without rewriteText the schema is only compiled and checked, and the text box is left as
         ' it is.
-        If new_rewrite Then
+        If rewriteText Then
             rchTextBox.Text = InDeclaredEncoding(sw.ToString)
             rchTextBox.Modified = False
         End If
