@@ -26,14 +26,14 @@ Partial Public Class XMLView
     Private _bindingIndex As Integer
     Private lineCount As Integer
     Private _caretColumn As Integer
-    Private _focusSuppressed As Boolean
-    Private _isReadOnly As Boolean
+    Private _schemaTreeFocused As Boolean
+    Private _scriptFocused As Boolean
     Private _imageResources As ImagingVariables
     Private _propertiesForm As frmProperties
     Public NameSpaceName As String
     Public bFiltered As Boolean
     Private components As System.ComponentModel.Container
-    Private isLoading As Boolean
+    Private isUtf16 As Boolean
     Private globalFunctions As GlobFunctions
     Private pictureBox1 As System.Windows.Forms.PictureBox
     Private pictureBox2 As System.Windows.Forms.PictureBox

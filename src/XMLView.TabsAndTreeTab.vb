@@ -51,7 +51,7 @@ Partial Public Class XMLView
     ''' as when the mouse reaches the script.
     ''' </summary>
     Friend Sub ScriptFromData()
-        If editMode = 1 Then RecompileSchemaOnMouseUp(rchTextBox, Nothing)
+        If editMode = 1 Then RecompileSchemaOnMouseDown(rchTextBox, Nothing)
         If editMode <> 0 OrElse ds Is Nothing OrElse XMLTrVw.DataSet IsNot ds Then Exit Sub
         ' Leaving the grid, as a tab click does, takes its cell's edit box and drops an untouched
         ' new row.
@@ -74,7 +74,7 @@ Partial Public Class XMLView
         ds.WriteXml(text, XmlWriteMode.IgnoreSchema)
         Dim tempFile As String = AppDefaults.UserDataFolder & "TempTree.xml"
         ' Written the way ReWriteXMLScript reads it: in the document's encoding, Unicode for UTF-16.
-        System.IO.File.WriteAllText(tempFile, text.ToString, IIf(isLoading, System.Text.Encoding.Unicode, RSRichTextBox.DeclaredEncoding))
+        System.IO.File.WriteAllText(tempFile, text.ToString, IIf(isUtf16, System.Text.Encoding.Unicode, RSRichTextBox.DeclaredEncoding))
         EventHandlerOFF(True)
         ReWriteXMLScript(tempFile)
         EventHandlerOFF(False)

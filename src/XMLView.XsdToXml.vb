@@ -273,7 +273,7 @@ Partial Public Class XMLView
                 rchTextBox.Text = newText
                 ' The byte order mark is added only for the UTF-16 save and is cut from the box
                 ' text again afterwards.
-                If Not isLoading And dialog.newEncoding = "UTF-16" Then
+                If Not isUtf16 And dialog.newEncoding = "UTF-16" Then
                     rchTextBox.Text = AppDefaults.ByteOrderMark & rchTextBox.Text
                     rchTextBox.SaveFile(tempFile, RichTextBoxStreamType.UnicodePlainText)
                     rchTextBox.Text = Mid(rchTextBox.Text, 2)
