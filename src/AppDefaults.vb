@@ -21,18 +21,18 @@ Friend Module AppDefaults
     ''' Ends with a backslash so that file names can be appended directly.
     ''' </summary>
     Public UserDataFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DrareRen\FenlaRen\"
-    Public ExportFolder As String
-    Public BackupFolder As String
-    Public MinWidth As Integer = 200
-    Public MinHeight As Integer = 300
-    Public ShowToolbar As Boolean = False
+    Public FindText As String
+    Public ReplaceText As String
+    Public FindDialogTop As Integer = 200
+    Public FindDialogLeft As Integer = 300
+    Public FindDialogUsed As Boolean = False
     Public ViewMode As Integer
-    Public ShowStatusBar As Boolean = False
-    Public AutoSave As Boolean = False
-    Public ConfirmExit As Boolean = False
-    Public RecentFileCount As Integer = 0
-    Public LastFilePath As String = ""
-    Public LastFolder As String = ""
+    Public FindMatchCase As Boolean = False
+    Public FindUpward As Boolean = False
+    Public FindHighlighted As Boolean = False
+    Public FindAction As Integer = 0
+    Public FindHistory As String = ""
+    Public ReplaceHistory As String = ""
     Public DefaultFontFamily As String = "Courier, sans-serif"
     Public DefaultFontStyle As String = "Regular"
     Public DefaultFontSize As String = "8"

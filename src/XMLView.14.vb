@@ -289,31 +289,31 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
-    ''' Asks frmFind for the text, then as its RecentFileCount says: 0 selects the next node whose
-    ''' text holds it (upwards when AutoSave), 1 first replaces it in the selected field, 2 replaces
-    ''' it in every field. ShowStatusBar is match case.
+    ''' Asks frmFind for the text, then as its FindAction says: 0 selects the next node whose
+    ''' text holds it (upwards when FindUpward), 1 first replaces it in the selected field, 2 replaces
+    ''' it in every field. FindMatchCase is match case.
     ''' </summary>
     Private Sub TreeFind(ByVal mode As String)
         Dim dialog As New frmFind
         dialog.Text = mode
         dialog.ShowDialog()
         If Not dialog.Result Then Exit Sub
-        Dim findText As String = AppDefaults.ExportFolder
-        Dim compare As CompareMethod = IIf(AppDefaults.ShowStatusBar, CompareMethod.Binary, CompareMethod.Text)
+        Dim findText As String = AppDefaults.FindText
+        Dim compare As CompareMethod = IIf(AppDefaults.FindMatchCase, CompareMethod.Binary, CompareMethod.Text)
         Dim nodes As New ArrayList
         ListTreeNodes(XMLTrVw.DBtrVw.Nodes, nodes)
         Dim selected As TreeNode = XMLTrVw.DBtrVw.SelectedNode
         For Each n As TreeNode In nodes
-            If (AppDefaults.RecentFileCount = 2 Or (AppDefaults.RecentFileCount = 1 And n Is selected)) _
+            If (AppDefaults.FindAction = 2 Or (AppDefaults.FindAction = 1 And n Is selected)) _
                     AndAlso InStr(n.Text, findText, compare) > 0 Then
-                XMLTrVw.SetField(n, Replace(n.Text, findText, AppDefaults.BackupFolder, 1, -1, compare))
+                XMLTrVw.SetField(n, Replace(n.Text, findText, AppDefaults.ReplaceText, 1, -1, compare))
             End If
         Next
-        If AppDefaults.RecentFileCount = 2 Then Exit Sub
-        Dim stepBy As Integer = IIf(AppDefaults.AutoSave, -1, 1)
+        If AppDefaults.FindAction = 2 Then Exit Sub
+        Dim stepBy As Integer = IIf(AppDefaults.FindUpward, -1, 1)
         Dim i As Integer = nodes.IndexOf(selected)
-        If i < 0 And AppDefaults.AutoSave Then i = nodes.Count
-        For i = i + stepBy To IIf(AppDefaults.AutoSave, 0, nodes.Count - 1) Step stepBy
+        If i < 0 And AppDefaults.FindUpward Then i = nodes.Count
+        For i = i + stepBy To IIf(AppDefaults.FindUpward, 0, nodes.Count - 1) Step stepBy
             If InStr(nodes(i).Text, findText, compare) > 0 Then
                 XMLTrVw.DBtrVw.SelectedNode = nodes(i)
                 Exit Sub

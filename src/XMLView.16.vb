@@ -127,7 +127,7 @@ Partial Public Class XMLView
     ''' Repeats the last search; with none made yet it asks for one.
     ''' </summary>
     Private Sub FindNextClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuEditFindNext.Click
-        If AppDefaults.ExportFolder = "" Then ShowFindDialog("Find") Else FindInScript()
+        If AppDefaults.FindText = "" Then ShowFindDialog("Find") Else FindInScript()
     End Sub
 
     ''' <summary>
@@ -139,7 +139,7 @@ Partial Public Class XMLView
         dlg.ShowDialog()
         rchTextBox.Focus()
         If dlg.Result Then
-            Select Case AppDefaults.RecentFileCount
+            Select Case AppDefaults.FindAction
                 Case 0 : FindInScript()
                 Case 1 : ReplaceInScript()
                 Case 2 : ReplaceAllInScript()
@@ -151,25 +151,25 @@ Partial Public Class XMLView
     ''' <summary>
     ''' Selects the next match of the search text after the selection, or the one before it when
     ''' searching up; says so when there is none. The matches of a new search text are highlighted
-    ''' once (frmFind clears ConfirmExit when the text changes).
+    ''' once (frmFind clears FindHighlighted when the text changes).
     ''' </summary>
     Private Function FindInScript() As Boolean
-        Dim term As String = AppDefaults.ExportFolder
-        Dim options As RichTextBoxFinds = IIf(AppDefaults.ShowStatusBar, RichTextBoxFinds.MatchCase, RichTextBoxFinds.None)
+        Dim term As String = AppDefaults.FindText
+        Dim options As RichTextBoxFinds = IIf(AppDefaults.FindMatchCase, RichTextBoxFinds.MatchCase, RichTextBoxFinds.None)
         Dim start As Integer = rchTextBox.SelectionStart
         Dim length As Integer = rchTextBox.SelectionLength
         Dim pos As Integer
-        If Not AppDefaults.ConfirmExit Then
+        If Not AppDefaults.FindHighlighted Then
             ' The highlight is the view's own change, not an edit of the document.
             Dim changed As Boolean = AppDefaults.WordWrap
             EventHangerOFF(True)
             rchTextBox.TextBackColorSet(rchTextBox.BackColor)
-            rchTextBox.FindHighlight(term, Color.Yellow, AppDefaults.ShowStatusBar, False)
+            rchTextBox.FindHighlight(term, Color.Yellow, AppDefaults.FindMatchCase, False)
             EventHangerOFF(False)
             AppDefaults.WordWrap = changed
-            AppDefaults.ConfirmExit = True
+            AppDefaults.FindHighlighted = True
         End If
-        If AppDefaults.AutoSave Then
+        If AppDefaults.FindUpward Then
             pos = rchTextBox.Find(term, 0, start, options Or RichTextBoxFinds.Reverse)
         Else
             pos = rchTextBox.Find(term, start + length, options)
@@ -188,19 +188,19 @@ Partial Public Class XMLView
     ''' Replaces the selected match, or else the next match found.
     ''' </summary>
     Private Sub ReplaceInScript()
-        If StrComp(rchTextBox.SelectedText, AppDefaults.ExportFolder, IIf(AppDefaults.ShowStatusBar, CompareMethod.Binary, CompareMethod.Text)) <> 0 Then
+        If StrComp(rchTextBox.SelectedText, AppDefaults.FindText, IIf(AppDefaults.FindMatchCase, CompareMethod.Binary, CompareMethod.Text)) <> 0 Then
             If Not FindInScript() Then Exit Sub
         End If
-        rchTextBox.SelectedText = AppDefaults.BackupFolder
+        rchTextBox.SelectedText = AppDefaults.ReplaceText
         EndMonoUndo()
     End Sub
 
     Private Sub ReplaceAllInScript()
-        Dim compare As CompareMethod = IIf(AppDefaults.ShowStatusBar, CompareMethod.Binary, CompareMethod.Text)
-        If InStr(rchTextBox.Text, AppDefaults.ExportFolder, compare) = 0 Then
-            MessageBox.Show("Cannot find """ & AppDefaults.ExportFolder & """.", "Replace", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Dim compare As CompareMethod = IIf(AppDefaults.FindMatchCase, CompareMethod.Binary, CompareMethod.Text)
+        If InStr(rchTextBox.Text, AppDefaults.FindText, compare) = 0 Then
+            MessageBox.Show("Cannot find """ & AppDefaults.FindText & """.", "Replace", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            rchTextBox.Text = Replace(rchTextBox.Text, AppDefaults.ExportFolder, AppDefaults.BackupFolder, 1, -1, compare)
+            rchTextBox.Text = Replace(rchTextBox.Text, AppDefaults.FindText, AppDefaults.ReplaceText, 1, -1, compare)
             ' Setting Text clears Modified; the replacement is an edit, for the tree and grid to read.
             rchTextBox.Modified = True
         End If

@@ -11,13 +11,13 @@ Public Class frmFind
             ClearFindList("")
             ClearReplList("")
 
-            cbxFind.Text = AppDefaults.ExportFolder
-            cbxReplace.Text = AppDefaults.BackupFolder
-            chbMatch.Checked = AppDefaults.ShowStatusBar
-            chbUp.Checked = AppDefaults.AutoSave
+            cbxFind.Text = AppDefaults.FindText
+            cbxReplace.Text = AppDefaults.ReplaceText
+            chbMatch.Checked = AppDefaults.FindMatchCase
+            chbUp.Checked = AppDefaults.FindUpward
 
-            Me.Top = AppDefaults.MinWidth
-            Me.Left = AppDefaults.MinHeight
+            Me.Top = AppDefaults.FindDialogTop
+            Me.Left = AppDefaults.FindDialogLeft
 
             ' In "Find" mode the replace row is hidden and the dialog is sized to end 7 pixels
             ' below the last visible button, plus the caption and both 3D borders. btnReplace gets
@@ -57,31 +57,31 @@ Public Class frmFind
                 btnReplaceAll.Top = btnReplace.Top + btnReplace.Height + 7
                 btnClose.Top = btnReplace.Top + (btnReplace.Height + 7) * 2
             Else
-                ' RecentFileCount records the chosen action: 0 for find, 1 for replace, 2 for
+                ' FindAction records the chosen action: 0 for find, 1 for replace, 2 for
                 ' replace all.
-                AppDefaults.RecentFileCount = 1
+                AppDefaults.FindAction = 1
                 ' The previous term goes into the history only when the user changed it, and
-                ' ConfirmExit is reset only then.
-                If AppDefaults.ExportFolder <> cbxFind.Text Then
-                    ClearFindList(AppDefaults.ExportFolder)
-                    AppDefaults.ConfirmExit = False
+                ' FindHighlighted is reset only then.
+                If AppDefaults.FindText <> cbxFind.Text Then
+                    ClearFindList(AppDefaults.FindText)
+                    AppDefaults.FindHighlighted = False
                 End If
-                AppDefaults.ExportFolder = cbxFind.Text
-                If AppDefaults.BackupFolder <> cbxReplace.Text Then ClearReplList(AppDefaults.BackupFolder)
-                AppDefaults.BackupFolder = cbxReplace.Text
-                ' Top is stored in MinWidth and Left in MinHeight; frmFind_Load reads them back
+                AppDefaults.FindText = cbxFind.Text
+                If AppDefaults.ReplaceText <> cbxReplace.Text Then ClearReplList(AppDefaults.ReplaceText)
+                AppDefaults.ReplaceText = cbxReplace.Text
+                ' Top is stored in FindDialogTop and Left in FindDialogLeft; frmFind_Load reads them back
                 ' the same way, so the two must stay paired.
-                AppDefaults.MinWidth = Me.Top
-                AppDefaults.MinHeight = Me.Left
+                AppDefaults.FindDialogTop = Me.Top
+                AppDefaults.FindDialogLeft = Me.Left
                 Result = False
                 ' An empty find term leaves the dialog open with Result False; the caller should
                 ' act only when Result is True.
-                If AppDefaults.ExportFolder <> String.Empty Then
+                If AppDefaults.FindText <> String.Empty Then
                     Result = True
                     Me.Close()
                 End If
                 ' This runs whether or not the dialog closed.
-                AppDefaults.ShowToolbar = True
+                AppDefaults.FindDialogUsed = True
             End If
         Catch e1 As Exception
         End Try
@@ -89,42 +89,42 @@ Public Class frmFind
     Private Sub btnReplaceAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
                 Handles btnReplaceAll.Click
         Try
-            AppDefaults.RecentFileCount = 2
-            If AppDefaults.ExportFolder <> cbxFind.Text Then
-                ClearFindList(AppDefaults.ExportFolder)
-                AppDefaults.ConfirmExit = False
+            AppDefaults.FindAction = 2
+            If AppDefaults.FindText <> cbxFind.Text Then
+                ClearFindList(AppDefaults.FindText)
+                AppDefaults.FindHighlighted = False
             End If
-            AppDefaults.ExportFolder = cbxFind.Text
-            If AppDefaults.BackupFolder <> cbxReplace.Text Then ClearReplList(AppDefaults.BackupFolder)
-            AppDefaults.BackupFolder = cbxReplace.Text
-            AppDefaults.MinWidth = Me.Top
-            AppDefaults.MinHeight = Me.Left
+            AppDefaults.FindText = cbxFind.Text
+            If AppDefaults.ReplaceText <> cbxReplace.Text Then ClearReplList(AppDefaults.ReplaceText)
+            AppDefaults.ReplaceText = cbxReplace.Text
+            AppDefaults.FindDialogTop = Me.Top
+            AppDefaults.FindDialogLeft = Me.Left
             Result = False
-            If AppDefaults.ExportFolder <> String.Empty Then
+            If AppDefaults.FindText <> String.Empty Then
                 Result = True
                 Me.Close()
             End If
-            AppDefaults.ShowToolbar = True
+            AppDefaults.FindDialogUsed = True
         Catch e1 As Exception
         End Try
     End Sub
     Public Sub btnFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
                Handles btnFind.Click
         Try
-            AppDefaults.RecentFileCount = 0
-            If AppDefaults.ExportFolder <> cbxFind.Text Then
-                ClearFindList(AppDefaults.ExportFolder)
-                AppDefaults.ConfirmExit = False
+            AppDefaults.FindAction = 0
+            If AppDefaults.FindText <> cbxFind.Text Then
+                ClearFindList(AppDefaults.FindText)
+                AppDefaults.FindHighlighted = False
             End If
-            AppDefaults.ExportFolder = cbxFind.Text
-            AppDefaults.MinWidth = Me.Top
-            AppDefaults.MinHeight = Me.Left
+            AppDefaults.FindText = cbxFind.Text
+            AppDefaults.FindDialogTop = Me.Top
+            AppDefaults.FindDialogLeft = Me.Left
             Result = False
-            If AppDefaults.ExportFolder <> String.Empty Then
+            If AppDefaults.FindText <> String.Empty Then
                 Result = True
                 Me.Close()
             End If
-            AppDefaults.ShowToolbar = True
+            AppDefaults.FindDialogUsed = True
         Catch e1 As Exception
         End Try
     End Sub
@@ -145,11 +145,11 @@ Public Class frmFind
         End Try
     End Sub
     Private Sub chbMatch_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbMatch.CheckStateChanged
-        AppDefaults.ShowStatusBar = chbMatch.Checked
+        AppDefaults.FindMatchCase = chbMatch.Checked
     End Sub
     Private Sub chbUp_CheckBoxCheckChanged(ByVal sender As Object, _
                ByVal e As System.EventArgs) Handles chbUp.CheckStateChanged
-        AppDefaults.AutoSave = chbUp.Checked
+        AppDefaults.FindUpward = chbUp.Checked
     End Sub
     ''' <summary>
     ''' The history is one string in which every entry is followed by the three-character separator
@@ -161,19 +161,19 @@ Public Class frmFind
             Dim IndexExist As Integer
             Dim c As Integer
             If Text <> String.Empty Then
-                Exist = InStr(" ^" & Chr(28) & AppDefaults.LastFilePath, " ^" & Chr(28) & Text & " ^" & Chr(28)) > 0
+                Exist = InStr(" ^" & Chr(28) & AppDefaults.FindHistory, " ^" & Chr(28) & Text & " ^" & Chr(28)) > 0
                 If Not Exist Then
-                    AppDefaults.LastFilePath = Text & " ^" & Chr(28) & AppDefaults.LastFilePath
+                    AppDefaults.FindHistory = Text & " ^" & Chr(28) & AppDefaults.FindHistory
                     IndexExist = -2
                     c = 1
                     ' Walks the separators, stopping after fifteen; if that many exist, the string
                     ' is cut there so the oldest terms drop off.
                     Do While True
-                        IndexExist = InStr(IndexExist + 3, AppDefaults.LastFilePath, " ^" & Chr(28))
+                        IndexExist = InStr(IndexExist + 3, AppDefaults.FindHistory, " ^" & Chr(28))
                         c += 1
                         If IndexExist = 0 Or c > 15 Then Exit Do
                     Loop
-                    If IndexExist > 0 And c = 16 Then AppDefaults.LastFilePath = Mid(AppDefaults.LastFilePath, 1, IndexExist + 2)
+                    If IndexExist > 0 And c = 16 Then AppDefaults.FindHistory = Mid(AppDefaults.FindHistory, 1, IndexExist + 2)
                 End If
             End If
             cbxFind.Items.Clear()
@@ -185,16 +185,16 @@ Public Class frmFind
             IndexExist = -2
             Do While True
                 c = IndexExist + 3
-                IndexExist = InStr(c, AppDefaults.LastFilePath, " ^" & Chr(28))
+                IndexExist = InStr(c, AppDefaults.FindHistory, " ^" & Chr(28))
                 If IndexExist = 0 Then Exit Do
-                cbxFind.Items.Add(Mid(AppDefaults.LastFilePath, c, IndexExist - c))
+                cbxFind.Items.Add(Mid(AppDefaults.FindHistory, c, IndexExist - c))
             Loop
             cbxFind.EndUpdate()
         Catch e1 As Exception
         End Try
     End Function
     ''' <summary>
-    ''' Same scheme as ClearFindList, applied to LastFolder and cbxReplace.
+    ''' Same scheme as ClearFindList, applied to ReplaceHistory and cbxReplace.
     ''' </summary>
     Private Function ClearReplList(Optional ByVal Text As String = "") As Object
         Try
@@ -202,17 +202,17 @@ Public Class frmFind
             Dim IndexExist As Integer
             Dim c As Integer
             If Text <> String.Empty Then
-                Exist = InStr(" ^" & Chr(28) & AppDefaults.LastFolder, " ^" & Chr(28) & Text & " ^" & Chr(28)) > 0
+                Exist = InStr(" ^" & Chr(28) & AppDefaults.ReplaceHistory, " ^" & Chr(28) & Text & " ^" & Chr(28)) > 0
                 If Not Exist Then
-                    AppDefaults.LastFolder = Text & " ^" & Chr(28) & AppDefaults.LastFolder
+                    AppDefaults.ReplaceHistory = Text & " ^" & Chr(28) & AppDefaults.ReplaceHistory
                     IndexExist = -2
                     c = 1
                     Do While True
-                        IndexExist = InStr(IndexExist + 3, AppDefaults.LastFolder, " ^" & Chr(28))
+                        IndexExist = InStr(IndexExist + 3, AppDefaults.ReplaceHistory, " ^" & Chr(28))
                         c += 1
                         If IndexExist = 0 Or c > 15 Then Exit Do
                     Loop
-                    If IndexExist > 0 And c = 16 Then AppDefaults.LastFolder = Mid(AppDefaults.LastFolder, 1, IndexExist + 2)
+                    If IndexExist > 0 And c = 16 Then AppDefaults.ReplaceHistory = Mid(AppDefaults.ReplaceHistory, 1, IndexExist + 2)
                 End If
             End If
             cbxReplace.Items.Clear()
@@ -220,9 +220,9 @@ Public Class frmFind
             IndexExist = -2
             Do While True
                 c = IndexExist + 3
-                IndexExist = InStr(c, AppDefaults.LastFolder, " ^" & Chr(28))
+                IndexExist = InStr(c, AppDefaults.ReplaceHistory, " ^" & Chr(28))
                 If IndexExist = 0 Then Exit Do
-                cbxReplace.Items.Add(Mid(AppDefaults.LastFolder, c, IndexExist - c))
+                cbxReplace.Items.Add(Mid(AppDefaults.ReplaceHistory, c, IndexExist - c))
             Loop
             cbxReplace.EndUpdate()
         Catch e1 As Exception

@@ -8,9 +8,9 @@ Public Class ScriptTabTests
         form.View.TabXML.SelectedTab = form.View.Tab2
         form.View.rchTextBox.Select(0, 0)
         AppDefaults.WordWrap = False
-        AppDefaults.ExportFolder = ""
-        AppDefaults.ShowStatusBar = False
-        AppDefaults.AutoSave = False
+        AppDefaults.FindText = ""
+        AppDefaults.FindMatchCase = False
+        AppDefaults.FindUpward = False
         Return form
     End Function
 
