@@ -40,9 +40,9 @@ Friend Module AppDefaults
     Public GridFontStyle As String = "Regular"
     Public GridFontSize As String = "8"
     Public DefaultTabName As String = "Tab1"
-    Public SearchText As String = ""
+    Public CommandLineFile As String = ""
     Public ZoomLevel As Integer = 1
-    Public WordWrap As Boolean = False
+    Public DocumentChanged As Boolean = False
     Public XmlNodePrefix As String = "xs"
     Public ShowLineNumbers As Boolean = True
     Public HighlightSyntax As Boolean = True
@@ -53,9 +53,9 @@ Friend Module AppDefaults
     Public SchemaPath As String
     Public OutputEncoding As String
     Public IndentString As String
-    Public StylesheetPath As String
-    Public ErrorLogPath As String
-    Public TemplateName As String
+    Public RootElementName As String
+    Public DocumentEncoding As String
+    Public DocumentVersion As String
     ''' <summary>
     ''' A single U+FEFF character, the Unicode byte order mark.
     ''' </summary>

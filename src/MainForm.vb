@@ -24,14 +24,14 @@ Public Class MainForm
 
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Directory.CreateDirectory(AppDefaults.UserDataFolder)
-        If AppDefaults.SearchText.Trim <> "" Then OpenPath(AppDefaults.SearchText.Trim, AppDefaults.SearchText.Trim)
+        If AppDefaults.CommandLineFile.Trim <> "" Then OpenPath(AppDefaults.CommandLineFile.Trim, AppDefaults.CommandLineFile.Trim)
     End Sub
 
     Private Sub OpenPath(ByVal path As String, ByVal saveTo As String)
         fileName = saveTo
         View.XMLfileName = Dir(path)
         View.PopulateTabs(path)
-        AppDefaults.WordWrap = False
+        AppDefaults.DocumentChanged = False
         Text = Dir(path) & " - FenlaRen"
     End Sub
 
@@ -102,7 +102,7 @@ Public Class MainForm
             Return False
         End Try
         View.rchTextBox.Modified = False
-        AppDefaults.WordWrap = False
+        AppDefaults.DocumentChanged = False
         View.XMLfileName = Dir(fileName)
         Text = Dir(fileName) & " - FenlaRen"
         Return True
@@ -119,8 +119,8 @@ Public Class MainForm
     ''' </summary>
     Public Function CheckFileModified() As Boolean
         View.ScriptFromData()
-        If AppDefaults.WordWrap AndAlso MessageBox.Show("Save the changes to " & Text & "?", "FenlaRen", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes AndAlso Not SaveFile() Then Return False
-        AppDefaults.WordWrap = False
+        If AppDefaults.DocumentChanged AndAlso MessageBox.Show("Save the changes to " & Text & "?", "FenlaRen", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes AndAlso Not SaveFile() Then Return False
+        AppDefaults.DocumentChanged = False
         fileName = ""
         Return True
     End Function

@@ -48,7 +48,7 @@ Public Class PropertyView
 				' Moving selection away lets each click on Value cycle again: preserve, collapse,
 				' replace, preserve.
 				e.OldSelection.Select()
-				AppDefaults.WordWrap = True
+				AppDefaults.DocumentChanged = True
 				C.Text = "By clicking on the ""Value"" property you can change the value. Acceptable values are:" & vbLf & " preserve, replace, collapse"
 			Else
 				node = e.NewSelection

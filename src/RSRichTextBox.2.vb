@@ -17,11 +17,11 @@ Partial Public Class RSRichTextBox
     End Sub
 
     ''' <summary>
-    ''' The encoding the open document declares, kept in AppDefaults.ErrorLogPath; UTF-8 when it
+    ''' The encoding the open document declares, kept in AppDefaults.DocumentEncoding; UTF-8 when it
     ''' declares none.
     ''' </summary>
     Friend Shared Function DeclaredEncoding() As System.Text.Encoding
-        Return System.Text.Encoding.GetEncoding(IIf(AppDefaults.ErrorLogPath = "", "UTF-8", AppDefaults.ErrorLogPath).ToString)
+        Return System.Text.Encoding.GetEncoding(IIf(AppDefaults.DocumentEncoding = "", "UTF-8", AppDefaults.DocumentEncoding).ToString)
     End Function
 
 End Class

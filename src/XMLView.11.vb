@@ -270,7 +270,7 @@ Partial Public Class XMLView
                 End Try
                 ' Same 200-character window as the schema export, so only the declaration area is
                 ' changed.
-                newText = Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), AppDefaults.ErrorLogPath, XMLfileName2.newEncoding, 1, -1, CompareMethod.Text) + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
+                newText = Replace(Mid(rchTextBox.Text, 1, IIf(Len(rchTextBox.Text) > 200, 200, Len(rchTextBox.Text))), AppDefaults.DocumentEncoding, XMLfileName2.newEncoding, 1, -1, CompareMethod.Text) + IIf(Len(rchTextBox.Text) > 200, Mid(rchTextBox.Text, 201), "")
                 rchTextBox.Text = newText
                 ' The byte order mark is added only for the UTF-16 save and is cut from the box
                 ' text again afterwards.
@@ -282,7 +282,7 @@ Partial Public Class XMLView
                     File.WriteAllText(tempText, rchTextBox.Text, System.Text.Encoding.GetEncoding(XMLfileName2.newEncoding))
                 End If
                 PopulateTabs(tempText, 0, "")
-                AppDefaults.WordWrap = False
+                AppDefaults.DocumentChanged = False
             End If
         Catch ex As Exception
         End Try

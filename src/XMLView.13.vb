@@ -94,7 +94,7 @@ Partial Public Class XMLView
                     eventsOff = True
                     rchTextBox.Text = InDeclaredEncoding(sw.ToString)
                     eventsOff = wasOff
-                    AppDefaults.WordWrap = True
+                    AppDefaults.DocumentChanged = True
                 End If
                 If Not schemaFileMode And Not AppDefaults.AllowDragDrop Then
                     LoadSchemaTree()

@@ -83,7 +83,7 @@ Partial Public Class XMLView
         If ds.HasChanges AndAlso TabXML.SelectedTab IsNot Tab3 Then XMLTrVw.DataSet = ds
         ds.AcceptChanges()
         XMLTrVw.Modified = False
-        AppDefaults.WordWrap = True
+        AppDefaults.DocumentChanged = True
     End Sub
 
     ''' <summary>

@@ -161,12 +161,12 @@ Partial Public Class XMLView
         Dim pos As Integer
         If Not AppDefaults.FindHighlighted Then
             ' The highlight is the view's own change, not an edit of the document.
-            Dim changed As Boolean = AppDefaults.WordWrap
+            Dim changed As Boolean = AppDefaults.DocumentChanged
             EventHangerOFF(True)
             rchTextBox.TextBackColorSet(rchTextBox.BackColor)
             rchTextBox.FindHighlight(term, Color.Yellow, AppDefaults.FindMatchCase, False)
             EventHangerOFF(False)
-            AppDefaults.WordWrap = changed
+            AppDefaults.DocumentChanged = changed
             AppDefaults.FindHighlighted = True
         End If
         If AppDefaults.FindUpward Then
@@ -292,7 +292,7 @@ Partial Public Class XMLView
     ''' </summary>
     Private Sub ScriptTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.TextChanged
         If eventsOff Then Exit Sub
-        AppDefaults.WordWrap = True
+        AppDefaults.DocumentChanged = True
         SetScriptButton(btnUndo, True, _imageResources.gifUndo, _imageResources.gifUndo0)
     End Sub
 

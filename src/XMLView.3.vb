@@ -182,19 +182,19 @@ Partial Public Class XMLView
 
                         ' The declaration properties are read late-bound by the names in
                         ' StringConstants, and an empty value falls back to a default constant.
-                        AppDefaults.ErrorLogPath = CallByName(decl, StringConstants.strDeclVersion, CallType.Get).ToString
-                        If AppDefaults.ErrorLogPath = String.Empty Then AppDefaults.ErrorLogPath = StringConstants.strT2
+                        AppDefaults.DocumentEncoding = CallByName(decl, StringConstants.strDeclVersion, CallType.Get).ToString
+                        If AppDefaults.DocumentEncoding = String.Empty Then AppDefaults.DocumentEncoding = StringConstants.strT2
 
-                        AppDefaults.TemplateName = CallByName(decl, StringConstants.strDeclEncoding, CallType.Get).ToString
-                        If AppDefaults.TemplateName = String.Empty Then AppDefaults.TemplateName = StringConstants.strT8
+                        AppDefaults.DocumentVersion = CallByName(decl, StringConstants.strDeclEncoding, CallType.Get).ToString
+                        If AppDefaults.DocumentVersion = String.Empty Then AppDefaults.DocumentVersion = StringConstants.strT8
                     Else
-                        AppDefaults.ErrorLogPath = StringConstants.strT2
+                        AppDefaults.DocumentEncoding = StringConstants.strT2
                     End If
 
                     ' isLoading selects Unicode loading and byte-order-mark stripping below. With
-                    ' no XML declaration the document is UTF-8, and TemplateName keeps the value
+                    ' no XML declaration the document is UTF-8, and DocumentVersion keeps the value
                     ' from the previous file.
-                    isLoading = UCase(AppDefaults.ErrorLogPath) = StringConstants.strT9
+                    isLoading = UCase(AppDefaults.DocumentEncoding) = StringConstants.strT9
 
 
                     xmlReadr = New XmlTextReader(filename)
@@ -203,11 +203,11 @@ Partial Public Class XMLView
                     Dim intCounter As Integer = 0
                     While xmlReadr.Read()
                         ' Only the prolog is walked. The first element ends the scan and its local
-                        ' name goes to StylesheetPath. Every non-whitespace node before it adds
+                        ' name goes to RootElementName. Every non-whitespace node before it adds
                         ' one entry to myData.
                         Select Case xmlReadr.NodeType
                             Case XmlNodeType.Element, XmlNodeType.Attribute, XmlNodeType.Entity
-                                AppDefaults.StylesheetPath = xmlReadr.LocalName
+                                AppDefaults.RootElementName = xmlReadr.LocalName
                                 Exit While
 
                             Case XmlNodeType.Whitespace
@@ -526,9 +526,9 @@ Partial Public Class XMLView
                     isDirty = True
 
                     ' A schema is kept in the encoding its declaration names, as a document is.
-                    AppDefaults.ErrorLogPath = StringConstants.strT2
+                    AppDefaults.DocumentEncoding = StringConstants.strT2
                     Using declReader As New XmlTextReader(filename)
-                        If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.ErrorLogPath = declReader.GetAttribute("encoding")
+                        If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.DocumentEncoding = declReader.GetAttribute("encoding")
                     End Using
 
                     If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
@@ -622,7 +622,7 @@ Partial Public Class XMLView
             Else
                 ' Any other extension opens as plain UTF-8 text only, with validation and the
                 ' schema tree turned off.
-                AppDefaults.ErrorLogPath = StringConstants.strT2
+                AppDefaults.DocumentEncoding = StringConstants.strT2
                 isLoading = False
                 btnAssignTo.Visible = False
                 editMode = 2

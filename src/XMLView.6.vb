@@ -71,7 +71,7 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub OnFormModified(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.ModifiedChanged
-        AppDefaults.WordWrap = True
+        AppDefaults.DocumentChanged = True
     End Sub
 
     Private Sub OnTreeEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.GotFocus

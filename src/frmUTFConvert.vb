@@ -27,10 +27,10 @@ Namespace FenlaRen
 
 		Private Sub frmUTFConvert_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 			' An empty setting counts as UTF-8 and is stored back into the shared value.
-			If AppDefaults.ErrorLogPath = String.Empty Then
-				AppDefaults.ErrorLogPath = "UTF-8"
+			If AppDefaults.DocumentEncoding = String.Empty Then
+				AppDefaults.DocumentEncoding = "UTF-8"
 			End If
-			lblEncoding.Text = UCase(AppDefaults.ErrorLogPath)
+			lblEncoding.Text = UCase(AppDefaults.DocumentEncoding)
 			Dim encArr() As String = _
 			New String() {"ABCD", "TTT", "ISO-8859-1", "KGB", _
 			"ISO-8859-2", "ISO-8859-3", "ISO-8859-4", "FBI", _
@@ -44,7 +44,7 @@ Namespace FenlaRen
 			For Loop1 = 0 To cntArr
 				' Both sides are upper case, so the current encoding is skipped whatever its
 				' stored case.
-				If UCase(AppDefaults.ErrorLogPath) <> encArr(Loop1) Then
+				If UCase(AppDefaults.DocumentEncoding) <> encArr(Loop1) Then
 					ComboBox1.Items.Add(encArr(Loop1))
 				End If
 			Next

@@ -167,11 +167,11 @@ Namespace FenlaRen
                 id = 0
                 For Each table In Me.DBDataSet.Tables
                     If table.ParentRelations.Count = 0 Then
-                        ' Only when id is 0 is the select path prefixed with StylesheetPath plus a
+                        ' Only when id is 0 is the select path prefixed with RootElementName plus a
                         ' slash. For example, "Root" and table "Item" give "Root/Item". id counts
                         ' the root tables only, as PopulateNames does for ColumnCounts and
                         ' ColumnNames.
-                        Outp = Outp & "<xsl:for-each select=""" & IIf(id = 0 And table.TableName <> AppDefaults.StylesheetPath, AppDefaults.StylesheetPath & "/", "") & table.TableName & """>" & Environment.NewLine
+                        Outp = Outp & "<xsl:for-each select=""" & IIf(id = 0 And table.TableName <> AppDefaults.RootElementName, AppDefaults.RootElementName & "/", "") & table.TableName & """>" & Environment.NewLine
                         Outp = Outp & "	<tr>" & Environment.NewLine
                         ' position() mod 2 gives 1 on odd records and 0 on even ones. m = 1 writes
                         ' the odd branch with the Cell* settings, and m = 2 writes the even branch

@@ -3,7 +3,7 @@ Public Class FileKindTests
 
     ' A later document without a declaration would keep the encoding a test leaves.
     Public Sub Dispose() Implements IDisposable.Dispose
-        AppDefaults.ErrorLogPath = "UTF-8"
+        AppDefaults.DocumentEncoding = "UTF-8"
     End Sub
 
     Private Shared Function Load(ByVal name As String, ByVal content As String, Optional ByVal encoding As System.Text.Encoding = Nothing) As XMLView
@@ -45,7 +45,7 @@ Public Class FileKindTests
     <Fact>
     Public Sub EncodingComesFromTheDeclaration()
         Dim view As XMLView = Load("wide.xml", "<?xml version=""1.0"" encoding=""UTF-16""?>" & vbLf & "<a>é</a>", System.Text.Encoding.Unicode)
-        Assert.Equal("UTF-16", AppDefaults.ErrorLogPath)
+        Assert.Equal("UTF-16", AppDefaults.DocumentEncoding)
         Assert.StartsWith("<?xml", view.rchTextBox.Text)
         Assert.Contains("<a>é</a>", view.rchTextBox.Text)
         view.FindForm.Close()

@@ -49,7 +49,7 @@ Public Class FormsTests
     <Fact>
     Public Sub XslSetupSavesTheStylesheetOfTheData()
         Dim file As String = TestFiles.Write("grid.xsl", "old stylesheet")
-        AppDefaults.StylesheetPath = "shop"
+        AppDefaults.RootElementName = "shop"
         Using xsl As New frmXSLSetup
             ' A second root table after a child table heads its rows with its own columns.
             Assert.Null(SaveStylesheet(xsl, "<shop><order><line><q>1</q></line></order><customer><name>Ann</name></customer></shop>", file))

@@ -207,7 +207,7 @@ Public Class GridTabTests
                     Assert.StartsWith(expected, File.ReadAllText(converted))
                 End If
                 Assert.StartsWith(expected, v.rchTextBox.Text)
-                Assert.Equal(enc, AppDefaults.ErrorLogPath)
+                Assert.Equal(enc, AppDefaults.DocumentEncoding)
             Next
         End Using
     End Sub

@@ -7,7 +7,7 @@ Public Class ScriptTabTests
         Dim form As MainForm = StartTests.Start(TestFiles.Write("script.xml", content))
         form.View.TabXML.SelectedTab = form.View.Tab2
         form.View.rchTextBox.Select(0, 0)
-        AppDefaults.WordWrap = False
+        AppDefaults.DocumentChanged = False
         AppDefaults.FindText = ""
         AppDefaults.FindMatchCase = False
         AppDefaults.FindUpward = False
@@ -63,7 +63,7 @@ Public Class ScriptTabTests
             AnswerFind("beta", "", False, True, "btnFind_Click")
             form.View.MenuEditFind.PerformClick()
             Assert.Equal({3, 4}, {box.SelectionStart, box.SelectionLength})
-            Assert.False(AppDefaults.WordWrap)
+            Assert.False(AppDefaults.DocumentChanged)
             ' A new term far into a long script is highlighted match by match, in well under the
             ' seconds a step of one term length at a time took.
             box.Text = "<r>" & String.Join(vbLf, Enumerable.Repeat("<a>alpha</a>", 4000)) & "gamma</r>"
@@ -85,7 +85,7 @@ Public Class ScriptTabTests
             AnswerFind("cat", "bird", False, False, "btnReplaceAll_Click")
             form.View.MenuEditReplace.PerformClick()
             Assert.Equal("<r>bird dog bird conbird</r>", box.Text)
-            Assert.True(AppDefaults.WordWrap)
+            Assert.True(AppDefaults.DocumentChanged)
             AnswerFind("cow", "x", False, False, "btnReplaceAll_Click")
             Dim told As Func(Of Boolean) = ExpectMessage()
             form.View.MenuEditReplace.PerformClick()
@@ -159,7 +159,7 @@ Public Class ScriptTabTests
             Assert.True(view.MenuEditCut.Enabled)
             Press(view.btnCut)
             Assert.Equal("<r></r>", box.Text)
-            Assert.True(AppDefaults.WordWrap)
+            Assert.True(AppDefaults.DocumentChanged)
             box.Select(7, 0)
             TestUi.Raise(menu, "Opened")
             view.MenuEditPaste.PerformClick()
@@ -167,11 +167,11 @@ Public Class ScriptTabTests
             view.MenuEditSelectAll.PerformClick()
             Assert.Equal(box.TextLength, box.SelectionLength)
             ' The view's own rewrites leave the document unchanged.
-            AppDefaults.WordWrap = False
+            AppDefaults.DocumentChanged = False
             TestUi.Invoke(view, "EventHangerOFF", True)
             box.Text = "<r/>"
             TestUi.Invoke(view, "EventHangerOFF", False)
-            Assert.False(AppDefaults.WordWrap)
+            Assert.False(AppDefaults.DocumentChanged)
         End Using
     End Sub
 

@@ -3,13 +3,13 @@
 Public Class StartTests
 
     Friend Shared Function Start(ByVal commandLine As String) As MainForm
-        AppDefaults.SearchText = commandLine
+        AppDefaults.CommandLineFile = commandLine
         ' A program starts with no changed document to ask about.
-        AppDefaults.WordWrap = False
+        AppDefaults.DocumentChanged = False
         Dim form As New MainForm
         form.Show()
         TestUi.Pump()
-        AppDefaults.SearchText = ""
+        AppDefaults.CommandLineFile = ""
         Return form
     End Function
 

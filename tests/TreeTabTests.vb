@@ -69,7 +69,7 @@ Public Class TreeTabTests
     Public Sub TreeEditReachesTheSavedFileAndTheScriptWithTheProlog()
         Dim path As String = TestFiles.Write("treeedit.xml", "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<!-- list -->" & vbLf _
                 & "<shelf><book><title>Alpha</title></book><book><title>Beta</title></book><author><name>Ann</name></author></shelf>")
-        AppDefaults.SearchText = path & " "
+        AppDefaults.CommandLineFile = path & " "
         Using form As New MainForm
             form.Show()
             Application.DoEvents()
@@ -87,7 +87,7 @@ Public Class TreeTabTests
             Assert.Contains("<name>Zed</name>", view.rchTextBox.Text)
             Assert.Contains("<!-- list -->", view.rchTextBox.Text)
         End Using
-        AppDefaults.SearchText = ""
+        AppDefaults.CommandLineFile = ""
         AppDefaults.DefaultTabName = "Tab1"
     End Sub
 
@@ -144,7 +144,7 @@ Public Class TreeTabTests
         End Using
         ' A cut row moves with its child rows.
         Dim path As String = TestFiles.Write("cutrows.xml", "<library><shelf id=""s1""><book>Alpha</book><book>Beta</book></shelf><shelf id=""s2""/></library>")
-        AppDefaults.SearchText = path & " "
+        AppDefaults.CommandLineFile = path & " "
         Using form As New MainForm
             form.Show()
             Dim view As XMLView = form.View
@@ -157,7 +157,7 @@ Public Class TreeTabTests
             form.SaveFile()
             Assert.Matches("(?s)""s2"".*""s1"">\s*<book>Alpha</book>\s*<book>Beta</book>", File.ReadAllText(path))
         End Using
-        AppDefaults.SearchText = ""
+        AppDefaults.CommandLineFile = ""
         AppDefaults.DefaultTabName = "Tab1"
     End Sub
 

@@ -20,9 +20,9 @@ Partial Friend Class MyApplication
                     Exit While
                 End Try
             End While
-            ' SearchText is left as it was when there are no arguments or when the first ten
+            ' CommandLineFile is left as it was when there are no arguments or when the first ten
             ' trimmed characters equal the marker.
-            If args <> String.Empty Then If Mid(args.Trim, 1, 10) <> "DrareRen" Then AppDefaults.SearchText = args
+            If args <> String.Empty Then If Mid(args.Trim, 1, 10) <> "DrareRen" Then AppDefaults.CommandLineFile = args
         Catch ex As Exception
             End
         End Try
@@ -38,7 +38,7 @@ Partial Friend Class MyApplication
 
         ' Dir reduces the path to its file name, so a path to notes.xml gives "notes.xml -
         ' FenlaRen"; with no path the title is just "FenlaRen".
-        My.Forms.MainForm.Text = CType(IIf(AppDefaults.SearchText.Length > 0, Dir(AppDefaults.SearchText) & " - ", "") + "FenlaRen", String)
+        My.Forms.MainForm.Text = CType(IIf(AppDefaults.CommandLineFile.Length > 0, Dir(AppDefaults.CommandLineFile) & " - ", "") + "FenlaRen", String)
     End Sub
 
     ''' <summary>
