@@ -36,16 +36,16 @@ Friend Module AppDefaults
     Public DefaultFontFamily As String = "Courier, sans-serif"
     Public DefaultFontStyle As String = "Regular"
     Public DefaultFontSize As String = "8"
-    Public GridFontFamily As String = "Courier, sans-serif"
-    Public GridFontStyle As String = "Regular"
-    Public GridFontSize As String = "8"
+    Public TreeFontFamily As String = "Courier, sans-serif"
+    Public TreeFontStyle As String = "Regular"
+    Public TreeFontSize As String = "8"
     Public DefaultTabName As String = "Tab1"
     Public CommandLineFile As String = ""
     Public ZoomLevel As Integer = 1
     Public DocumentChanged As Boolean = False
     Public XmlNodePrefix As String = "xs"
-    Public ShowLineNumbers As Boolean = True
-    Public HighlightSyntax As Boolean = True
+    Public ScriptFollowsTree As Boolean = True
+    Public TreeFollowsScript As Boolean = True
     Public XsltPath As String
     Public XmlDeclaration As String
     Public NamespacePrefix As String
@@ -88,12 +88,12 @@ Friend Module AppDefaults
     Public ShowHints As Boolean = False
     Public ShowScrollBars As Boolean = False
     Public ShowTabIcons As Boolean = True
-    Public AllowDragDrop As Boolean = False
+    Public HideSchemaTree As Boolean = False
     Public ReadOnlyMode As Boolean = False
-    Public IsModified As Boolean = False
-    Public ShowFormulaBar As Boolean = False
-    Public AutoCompleteEnabled As Boolean = False
-    Public IsFirstRun As Boolean = False
+    Public HideViewPage As Boolean = False
+    Public HideScriptPage As Boolean = False
+    Public HideTreePage As Boolean = False
+    Public HideGridPage As Boolean = False
     Public DecimalPlaces As Integer = 3
     Public UseCustomLocale As Boolean = False
     Public PathSeparator As String = "/"

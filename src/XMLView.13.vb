@@ -96,7 +96,7 @@ Partial Public Class XMLView
                     eventsOff = wasOff
                     AppDefaults.DocumentChanged = True
                 End If
-                If Not schemaFileMode And Not AppDefaults.AllowDragDrop Then
+                If Not schemaFileMode And Not AppDefaults.HideSchemaTree Then
                     LoadSchemaTree()
                     BuildSchemaTreeSafely(schema, tvSchema.Nodes(0))
                     tvSchema.ExpandAll()

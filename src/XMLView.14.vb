@@ -330,16 +330,16 @@ Partial Public Class XMLView
     End Sub
 
     ''' <summary>
-    ''' The tree's font, kept in the GridFont settings that PopulateTabs gives the tree.
+    ''' The tree's font, kept in the TreeFont settings that PopulateTabs gives the tree.
     ''' </summary>
     Private Sub TreeFontClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTreeFont.Click
         If CStr(btnTreeFont.Tag) <> "1" Then Exit Sub
         dialogFont1.Font = XMLTrVw.DBtrVw.Font
         If dialogFont1.ShowDialog() <> DialogResult.OK Then Exit Sub
         XMLTrVw.DBtrVw.Font = dialogFont1.Font
-        AppDefaults.GridFontFamily = dialogFont1.Font.Name
-        AppDefaults.GridFontStyle = dialogFont1.Font.Style.ToString
-        AppDefaults.GridFontSize = CStr(CInt(dialogFont1.Font.Size))
+        AppDefaults.TreeFontFamily = dialogFont1.Font.Name
+        AppDefaults.TreeFontStyle = dialogFont1.Font.Style.ToString
+        AppDefaults.TreeFontSize = CStr(CInt(dialogFont1.Font.Size))
     End Sub
 
 #End Region

@@ -66,7 +66,7 @@ Partial Public Class XMLView
                 Dim fnt As New Font(AppDefaults.DefaultFontFamily, CInt(AppDefaults.DefaultFontSize), XMLTrVw.FontValue(AppDefaults.DefaultFontStyle))
                 rchTextBox.Font = CType(fnt, Font)
 
-                fnt = New Font(AppDefaults.GridFontFamily, CInt(AppDefaults.GridFontSize), XMLTrVw.FontValue(AppDefaults.GridFontStyle))
+                fnt = New Font(AppDefaults.TreeFontFamily, CInt(AppDefaults.TreeFontSize), XMLTrVw.FontValue(AppDefaults.TreeFontStyle))
 
                 XMLTrVw.DBtrVw.Font = CType(fnt, Font)
 
@@ -97,7 +97,7 @@ Partial Public Class XMLView
                     ' Each tab is removed or re-added according to a setting. Contains prevents a
                     ' duplicate, and a re-added tab goes to the end of the tab strip. Errors are
                     ' ignored so one tab cannot stop the rest.
-                    If AppDefaults.IsModified Then
+                    If AppDefaults.HideViewPage Then
                         TabXML.Controls.Remove(Tab1)
                     Else
                         If Not TabXML.Controls.Contains(Tab1) Then
@@ -108,7 +108,7 @@ Partial Public Class XMLView
                 Catch exEdit As Exception
                 End Try
                 Try
-                    If AppDefaults.ShowFormulaBar Then
+                    If AppDefaults.HideScriptPage Then
                         TabXML.Controls.Remove(Tab2)
                     Else
                         If Not TabXML.Controls.Contains(Tab2) Then
@@ -119,7 +119,7 @@ Partial Public Class XMLView
                 Catch exXML As Exception
                 End Try
                 Try
-                    If AppDefaults.AutoCompleteEnabled Then
+                    If AppDefaults.HideTreePage Then
                         TabXML.Controls.Remove(Tab3)
                     Else
                         If Not TabXML.Controls.Contains(Tab3) Then
@@ -130,7 +130,7 @@ Partial Public Class XMLView
                 Catch exDB As Exception
                 End Try
                 Try
-                    If AppDefaults.IsFirstRun Then
+                    If AppDefaults.HideGridPage Then
                         TabXML.Controls.Remove(Tab4)
                     Else
                         If Not TabXML.Controls.Contains(Tab4) Then
@@ -142,7 +142,7 @@ Partial Public Class XMLView
                 End Try
 
                 Try
-                    If Not AppDefaults.IsModified Then
+                    If Not AppDefaults.HideViewPage Then
                         Try
                             ' Controls(key) returns Nothing for an unknown name, so the
                             ' NullReferenceException skips the browser preview and is reported.
@@ -160,7 +160,7 @@ Partial Public Class XMLView
                     ' panel size.
                     Panel1.Controls.Add(XMLTrVw)
                     XMLTrVw.cSize = Panel1.Size
-                    If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
+                    If Not AppDefaults.HideSchemaTree Then tvSchema.Visible = True
                 Catch ex As Exception
                     BottomPanelActivate(ex.Message, 0, 0)
                 End Try
@@ -337,7 +337,7 @@ Partial Public Class XMLView
                 OpenProgress.Value = 70
                 Refresh()
 
-                If Not AppDefaults.IsFirstRun Then
+                If Not AppDefaults.HideGridPage Then
 
                     With DGXM_
                         .Visible = False
@@ -479,7 +479,7 @@ Partial Public Class XMLView
                 btnOpenTo.Visible = True
                 editMode = 1
                 Try
-                    If AppDefaults.IsModified Then
+                    If AppDefaults.HideViewPage Then
                         TabXML.Controls.Remove(Tab1)
                     Else
                         If Not TabXML.Controls.Contains(Tab1) Then
@@ -490,7 +490,7 @@ Partial Public Class XMLView
                 Catch exEdit As Exception
                 End Try
                 Try
-                    If AppDefaults.ShowFormulaBar Then
+                    If AppDefaults.HideScriptPage Then
                         TabXML.Controls.Remove(Tab2)
                     Else
                         If Not TabXML.Controls.Contains(Tab2) Then
@@ -509,7 +509,7 @@ Partial Public Class XMLView
                 Refresh()
 
 
-                If Not AppDefaults.IsModified Then
+                If Not AppDefaults.HideViewPage Then
 
                     Try
                         TabXML.Controls(StringConstants.strTab3Key).Enabled = True
@@ -531,7 +531,7 @@ Partial Public Class XMLView
                         If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.DocumentEncoding = declReader.GetAttribute("encoding")
                     End Using
 
-                    If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
+                    If Not AppDefaults.HideSchemaTree Then tvSchema.Visible = True
 
                     Dim OutSchema_ As String
 
@@ -600,7 +600,7 @@ Partial Public Class XMLView
                 Catch ex As Exception
                     EndCircularProgress()
 
-                    If Not AppDefaults.AllowDragDrop Then
+                    If Not AppDefaults.HideSchemaTree Then
                         tvSchema.Nodes.Clear()
                         tvSchema.Refresh()
                     End If
@@ -684,7 +684,7 @@ Partial Public Class XMLView
             LoadSchemaTree()
 
             OpenProgress.Value = 97
-            If Not AppDefaults.AllowDragDrop Then
+            If Not AppDefaults.HideSchemaTree Then
                 ' tvSchema.Nodes(0) must exist. An empty node collection throws, and the outer
                 ' handler then skips the toolbar reset below.
                 BuildSchemaTreeSafely(schema, tvSchema.Nodes(0))

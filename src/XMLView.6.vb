@@ -53,7 +53,7 @@ Partial Public Class XMLView
             ValidateXML(False)
             EventHangerOFF(False)
         End If
-        If editMode = 1 And AppDefaults.ShowLineNumbers And _focusSuppressed And Not AppDefaults.AllowDragDrop Then
+        If editMode = 1 And AppDefaults.ScriptFollowsTree And _focusSuppressed And Not AppDefaults.HideSchemaTree Then
             Try
                 Dim obj As System.Xml.Schema.XmlSchemaObject
                 Dim nList As XmlSchemaObjectAsString
@@ -86,7 +86,7 @@ Partial Public Class XMLView
         If rchTextBox.Modified And editMode = 1 Then
             RefreshValidation(True)
         End If
-        If editMode = 1 And AppDefaults.HighlightSyntax And _isReadOnly Then
+        If editMode = 1 And AppDefaults.TreeFollowsScript And _isReadOnly Then
             Dim x As System.Windows.Forms.TreeView
             Dim xRow As Integer
             Dim StopAtRow As Integer

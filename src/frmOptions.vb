@@ -29,15 +29,15 @@ Public Class frmOptions
 
     Private Sub frmOptions_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        ' The schema tree box is stored in AllowDragDrop. The page boxes are stored in IsModified,
-        ' ShowFormulaBar, AutoCompleteEnabled and IsFirstRun.
-        Me.cbxNeverShow.Checked = AppDefaults.AllowDragDrop
-        Me.ShowSchemaTree = AppDefaults.AllowDragDrop
+        ' The schema tree box is stored in HideSchemaTree. The page boxes are stored in HideViewPage,
+        ' HideScriptPage, HideTreePage and HideGridPage.
+        Me.cbxNeverShow.Checked = AppDefaults.HideSchemaTree
+        Me.ShowSchemaTree = AppDefaults.HideSchemaTree
 
-        Me.cbxHideView.Checked = AppDefaults.IsModified
-        Me.cbxHideScript.Checked = AppDefaults.ShowFormulaBar
-        Me.cbxHideTree.Checked = AppDefaults.AutoCompleteEnabled
-        Me.cbxHideGrid.Checked = AppDefaults.IsFirstRun
+        Me.cbxHideView.Checked = AppDefaults.HideViewPage
+        Me.cbxHideScript.Checked = AppDefaults.HideScriptPage
+        Me.cbxHideTree.Checked = AppDefaults.HideTreePage
+        Me.cbxHideGrid.Checked = AppDefaults.HideGridPage
 
         ' Setting Checked raises CheckedChanged only when the value changes, so the enable rule is
         ' applied explicitly here.
@@ -45,8 +45,8 @@ Public Class frmOptions
 
         ' If all four pages are stored as hidden, View is unhidden and locked. This writes the
         ' setting at once, even if the dialog is cancelled.
-        If AppDefaults.IsModified = True And AppDefaults.ShowFormulaBar = True And AppDefaults.AutoCompleteEnabled = True And AppDefaults.IsFirstRun = True Then
-            AppDefaults.IsModified = False
+        If AppDefaults.HideViewPage = True And AppDefaults.HideScriptPage = True And AppDefaults.HideTreePage = True And AppDefaults.HideGridPage = True Then
+            AppDefaults.HideViewPage = False
             Me.cbxHideView.Checked = False
             Me.cbxHideView.Enabled = False
         End If
@@ -67,19 +67,19 @@ Public Class frmOptions
 
     Private Sub btnOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOk.Click
 
-        AppDefaults.AllowDragDrop = cbxNeverShow.Checked
+        AppDefaults.HideSchemaTree = cbxNeverShow.Checked
 
         ' This comparison must run before the assignments below overwrite the stored values.
-        If AppDefaults.IsModified = cbxHideView.Checked And AppDefaults.ShowFormulaBar = cbxHideScript.Checked And _
-        AppDefaults.AutoCompleteEnabled = cbxHideTree.Checked And AppDefaults.IsFirstRun = cbxHideGrid.Checked Then
+        If AppDefaults.HideViewPage = cbxHideView.Checked And AppDefaults.HideScriptPage = cbxHideScript.Checked And _
+        AppDefaults.HideTreePage = cbxHideTree.Checked And AppDefaults.HideGridPage = cbxHideGrid.Checked Then
         Else
             Me.PagesChanged = True
         End If
 
-        AppDefaults.IsModified = cbxHideView.Checked
-        AppDefaults.ShowFormulaBar = cbxHideScript.Checked
-        AppDefaults.AutoCompleteEnabled = cbxHideTree.Checked
-        AppDefaults.IsFirstRun = cbxHideGrid.Checked
+        AppDefaults.HideViewPage = cbxHideView.Checked
+        AppDefaults.HideScriptPage = cbxHideScript.Checked
+        AppDefaults.HideTreePage = cbxHideTree.Checked
+        AppDefaults.HideGridPage = cbxHideGrid.Checked
 
         Me.Close()
 

@@ -188,7 +188,7 @@ Public Class TreeTabTests
 
     <Fact>
     Public Sub FontButtonSetsTheTreeFontAndKeepsIt()
-        Dim style As String = AppDefaults.GridFontStyle
+        Dim style As String = AppDefaults.TreeFontStyle
         Using form As New Form
             Dim view As XMLView = ShelfView(form)
             view.btnTreeFont.Tag = "1"
@@ -202,9 +202,9 @@ Public Class TreeTabTests
                                               End Sub)
             TestUi.Raise(view.btnTreeFont, "Click")
             Assert.Equal(FontStyle.Bold Or FontStyle.Italic, view.XMLTrVw.DBtrVw.Font.Style)
-            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, view.XMLTrVw.FontValue(AppDefaults.GridFontStyle))
+            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, view.XMLTrVw.FontValue(AppDefaults.TreeFontStyle))
         End Using
-        AppDefaults.GridFontStyle = style
+        AppDefaults.TreeFontStyle = style
     End Sub
 
 End Class
