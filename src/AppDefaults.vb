@@ -62,25 +62,25 @@ Friend Module AppDefaults
     Public ByteOrderMark As String = ChrW(&HFEFF)
     Public EnableUndo As Boolean = True
     Public EnableRedo As Boolean = True
-    Public ShowGridLines As Boolean = True
+    Public UseAlternatingRowColor As Boolean = True
     ''' <summary>
     ''' These colours are signed integers held as text. For example, -1 is FFFFFFFF in 32-bit two's
     ''' complement.
     ''' </summary>
-    Public SelectionBackColor As String = "-1"
-    Public HeaderBackColor As String = "-2894893"
-    Public AlternateRowColor As String = "-8689426"
-    Public ErrorColor As String = "-12042869"
-    Public GridLineColor As String = "-1644806"
+    Public GridBackColor As String = "-1"
+    Public GridAlternatingBackColor As String = "-2894893"
+    Public GridHeaderForeColor As String = "-8689426"
+    Public GridForeColor As String = "-12042869"
+    Public GridHeaderBackColor As String = "-1644806"
     Public CellEditMode As Integer = 0
     Public CellEditTrigger As String = "EditOnEnter"
-    Public AutoSizeColumnsMode As String = "DisplayedCellsExceptHeaders"
+    Public AutoSizeRowsMode As String = "DisplayedCellsExceptHeaders"
     Public BorderStyle As String = "SunkenVertical"
-    Public ShowRowHeaders As Boolean = True
+    Public AllowUserToResizeRows As Boolean = True
     Public RowSelectionStyle As String = "FullRowSelect"
-    Public AllowUserSorting As Boolean = True
-    Public AutoSizeRowsMode As String = "AllCellsExceptHeader"
-    Public AllowUserResize As Boolean = True
+    Public WrapCellText As Boolean = True
+    Public AutoSizeColumnsMode As String = "AllCellsExceptHeader"
+    Public AllowUserToResizeColumns As Boolean = True
     Public TooltipFontFamily As String = "Tahoma"
     Public TooltipFontStyle As String = "Regular"
     Public TooltipFontSize As String = "8"

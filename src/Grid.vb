@@ -113,15 +113,15 @@ Public Class Grid
                 ' The mapping name must equal the table name, because the grid applies the style
                 ' by that name and GetGridHeaders looks it up the same way.
                 .MappingName = tab.TableName
-                .BackColor = gl.StringToColor(AppDefaults.SelectionBackColor, False)
-                .ForeColor = gl.StringToColor(AppDefaults.ErrorColor, False)
+                .BackColor = gl.StringToColor(AppDefaults.GridBackColor, False)
+                .ForeColor = gl.StringToColor(AppDefaults.GridForeColor, False)
                 .GridLineColor = Color.MediumSlateBlue
-                .HeaderBackColor = gl.StringToColor(AppDefaults.GridLineColor, False)
-                .HeaderForeColor = gl.StringToColor(AppDefaults.AlternateRowColor, False)
+                .HeaderBackColor = gl.StringToColor(AppDefaults.GridHeaderBackColor, False)
+                .HeaderForeColor = gl.StringToColor(AppDefaults.GridHeaderForeColor, False)
                 ' When grid lines are off, alternating rows take the back colour, and GetDefaults
                 ' relies on that equality.
-                If (AppDefaults.ShowGridLines = True) Then
-                    .AlternatingBackColor = gl.StringToColor(AppDefaults.HeaderBackColor, False)
+                If (AppDefaults.UseAlternatingRowColor = True) Then
+                    .AlternatingBackColor = gl.StringToColor(AppDefaults.GridAlternatingBackColor, False)
                 Else : .AlternatingBackColor = .BackColor
                 End If
                 .RowHeaderWidth = 10

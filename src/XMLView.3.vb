@@ -348,22 +348,22 @@ Partial Public Class XMLView
                         .ParentRowsBackColor = Color.Lavender
                         .ParentRowsForeColor = Color.SlateBlue
 
-                        ' Setting names and grid properties do not line up. SelectionBackColor
-                        ' drives BackColor, ErrorColor drives ForeColor, GridLineColor drives
-                        ' HeaderBackColor, AlternateRowColor drives HeaderForeColor, and
-                        ' HeaderBackColor drives AlternatingBackColor. DGXM_ and DGXML must be
+                        ' Setting names and grid properties do not line up. GridBackColor
+                        ' drives BackColor, GridForeColor drives ForeColor, GridHeaderBackColor drives
+                        ' HeaderBackColor, GridHeaderForeColor drives HeaderForeColor, and
+                        ' GridAlternatingBackColor drives AlternatingBackColor. DGXM_ and DGXML must be
                         ' kept in step by hand.
-                        .BackColor = globalFunctions.StringToColor(AppDefaults.SelectionBackColor, False)
-                        .ForeColor = globalFunctions.StringToColor(AppDefaults.ErrorColor, False)
+                        .BackColor = globalFunctions.StringToColor(AppDefaults.GridBackColor, False)
+                        .ForeColor = globalFunctions.StringToColor(AppDefaults.GridForeColor, False)
                         .GridLineColor = Color.MediumSlateBlue
 
-                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridLineColor, False)
-                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.AlternateRowColor, False)
+                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridHeaderBackColor, False)
+                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.GridHeaderForeColor, False)
 
-                        ' With ShowGridLines off, alternating rows take the normal back colour, so
+                        ' With UseAlternatingRowColor off, alternating rows take the normal back colour, so
                         ' no banding shows.
-                        If AppDefaults.ShowGridLines Then
-                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
+                        If AppDefaults.UseAlternatingRowColor Then
+                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.GridAlternatingBackColor, False)
                         Else
                             .AlternatingBackColor = .BackColor
                         End If
@@ -386,15 +386,15 @@ Partial Public Class XMLView
                         .ParentRowsBackColor = Color.Lavender
                         .ParentRowsForeColor = Color.SlateBlue
 
-                        .BackColor = globalFunctions.StringToColor(AppDefaults.SelectionBackColor, False)
-                        .ForeColor = globalFunctions.StringToColor(AppDefaults.ErrorColor, False)
+                        .BackColor = globalFunctions.StringToColor(AppDefaults.GridBackColor, False)
+                        .ForeColor = globalFunctions.StringToColor(AppDefaults.GridForeColor, False)
                         .GridLineColor = Color.MediumSlateBlue
 
-                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridLineColor, False)
-                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.AlternateRowColor, False)
+                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridHeaderBackColor, False)
+                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.GridHeaderForeColor, False)
 
-                        If AppDefaults.ShowGridLines Then
-                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
+                        If AppDefaults.UseAlternatingRowColor Then
+                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.GridAlternatingBackColor, False)
                         Else
                             .AlternatingBackColor = .BackColor
                         End If

@@ -11,9 +11,9 @@ Public Class frmDGVOptions
 
         ' Any exception leaves the remaining controls unset, and is shown.
         Try
-            btnAltBackColor.BackColor = pri_VariousFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
-            chbAlter.Checked = AppDefaults.ShowGridLines
-            btnAltBackColor.Enabled = AppDefaults.ShowGridLines
+            btnAltBackColor.BackColor = pri_VariousFunctions.StringToColor(AppDefaults.GridAlternatingBackColor, False)
+            chbAlter.Checked = AppDefaults.UseAlternatingRowColor
+            btnAltBackColor.Enabled = AppDefaults.UseAlternatingRowColor
 
             'Grid Edit Mode
             modeList = System.Enum.GetValues(GetType(DataGridViewEditMode))
@@ -31,9 +31,9 @@ Public Class frmDGVOptions
             'Grid Auto Size Rows Mode
             cbx2.DataSource = System.Enum.GetValues(GetType(DataGridViewAutoSizeRowsMode))
             ' Setting Text fires AutosizeRowsMode_Changed, which may clear
-            ' AppDefaults.ShowRowHeaders. chb3 is loaded from it further down, so this must come
+            ' AppDefaults.AllowUserToResizeRows. chb3 is loaded from it further down, so this must come
             ' first.
-            cbx2.Text = AppDefaults.AutoSizeColumnsMode
+            cbx2.Text = AppDefaults.AutoSizeRowsMode
 
             'Grid Cell Border Style
             borderList = System.Enum.GetValues(GetType(DataGridViewCellBorderStyle))
@@ -51,18 +51,18 @@ Public Class frmDGVOptions
 
             'Grid Auto Size Columns Mode
             cbx6.DataSource = System.Enum.GetValues(GetType(DataGridViewAutoSizeColumnsMode))
-            ' Same ordering as cbx2: cbx6_SelectedIndexChanged may clear AllowUserResize before
+            ' Same ordering as cbx2: cbx6_SelectedIndexChanged may clear AllowUserToResizeColumns before
             ' chb2 reads it.
-            cbx6.Text = AppDefaults.AutoSizeRowsMode
+            cbx6.Text = AppDefaults.AutoSizeColumnsMode
 
             'Wrap Text in Row Cells
-            chb1.Checked = AppDefaults.AllowUserSorting
+            chb1.Checked = AppDefaults.WrapCellText
 
             'Allow To Resize Columns
-            chb2.Checked = AppDefaults.AllowUserResize
+            chb2.Checked = AppDefaults.AllowUserToResizeColumns
 
             'Allow To Resize Rows
-            chb3.Checked = AppDefaults.ShowRowHeaders
+            chb3.Checked = AppDefaults.AllowUserToResizeRows
         Catch ex As Exception
             MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -76,19 +76,19 @@ Public Class frmDGVOptions
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
     Handles btnOk.Click
         Try
-            AppDefaults.HeaderBackColor = pri_VariousFunctions.ColorToString(btnAltBackColor.BackColor)
-            AppDefaults.ShowGridLines = chbAlter.Checked
-            btnAltBackColor.Enabled = AppDefaults.ShowGridLines
+            AppDefaults.GridAlternatingBackColor = pri_VariousFunctions.ColorToString(btnAltBackColor.BackColor)
+            AppDefaults.UseAlternatingRowColor = chbAlter.Checked
+            btnAltBackColor.Enabled = AppDefaults.UseAlternatingRowColor
 
             AppDefaults.CellEditTrigger = cbx1.Text
-            AppDefaults.AutoSizeColumnsMode = cbx2.Text
+            AppDefaults.AutoSizeRowsMode = cbx2.Text
             AppDefaults.BorderStyle = cbx3.Text
             AppDefaults.RowSelectionStyle = cbx5.Text
-            AppDefaults.AutoSizeRowsMode = cbx6.Text
+            AppDefaults.AutoSizeColumnsMode = cbx6.Text
 
-            AppDefaults.AllowUserSorting = chb1.Checked
-            AppDefaults.AllowUserResize = chb2.Checked
-            AppDefaults.ShowRowHeaders = chb3.Checked
+            AppDefaults.WrapCellText = chb1.Checked
+            AppDefaults.AllowUserToResizeColumns = chb2.Checked
+            AppDefaults.AllowUserToResizeRows = chb3.Checked
 
             ' Reached only if every write above succeeded. The form closes either way.
             Me.Changed = True
@@ -119,37 +119,37 @@ Public Class frmDGVOptions
             chbAlter.Checked = True
 
             ' Reset writes AppDefaults immediately, so a later Cancel keeps these values.
-            AppDefaults.HeaderBackColor = "-2894893"
-            AppDefaults.ShowGridLines = True
+            AppDefaults.GridAlternatingBackColor = "-2894893"
+            AppDefaults.UseAlternatingRowColor = True
             AppDefaults.TooltipFontFamily = "Tahoma"
             AppDefaults.TooltipFontStyle = "Regular"
             AppDefaults.TooltipFontSize = "8"
             AppDefaults.CellEditTrigger = "EditOnEnter"
-            AppDefaults.AutoSizeColumnsMode = "DisplayedCellsExceptHeaders"
+            AppDefaults.AutoSizeRowsMode = "DisplayedCellsExceptHeaders"
             AppDefaults.BorderStyle = "SunkenVertical"
-            AppDefaults.ShowRowHeaders = True
+            AppDefaults.AllowUserToResizeRows = True
             AppDefaults.RowSelectionStyle = "FullRowSelect"
-            AppDefaults.AllowUserSorting = True
-            AppDefaults.AutoSizeRowsMode = "AllCellsExceptHeader"
-            AppDefaults.AllowUserResize = True
+            AppDefaults.WrapCellText = True
+            AppDefaults.AutoSizeColumnsMode = "AllCellsExceptHeader"
+            AppDefaults.AllowUserToResizeColumns = True
 
-            btnAltBackColor.BackColor = pri_VariousFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
-            chbAlter.Checked = AppDefaults.ShowGridLines
-            btnAltBackColor.Enabled = AppDefaults.ShowGridLines
+            btnAltBackColor.BackColor = pri_VariousFunctions.StringToColor(AppDefaults.GridAlternatingBackColor, False)
+            chbAlter.Checked = AppDefaults.UseAlternatingRowColor
+            btnAltBackColor.Enabled = AppDefaults.UseAlternatingRowColor
             cbx1.DataSource = System.Enum.GetValues(GetType(DataGridViewEditMode))
             cbx1.Text = AppDefaults.CellEditTrigger
             cbx2.DataSource = System.Enum.GetValues(GetType(DataGridViewAutoSizeRowsMode))
-            cbx2.Text = AppDefaults.AutoSizeColumnsMode
+            cbx2.Text = AppDefaults.AutoSizeRowsMode
             cbx3.DataSource = System.Enum.GetValues(GetType(DataGridViewCellBorderStyle))
             cbx3.Text = AppDefaults.BorderStyle
             cbx5.DataSource = System.Enum.GetValues(GetType(DataGridViewSelectionMode))
             cbx5.Text = AppDefaults.RowSelectionStyle
             cbx6.DataSource = System.Enum.GetValues(GetType(DataGridViewAutoSizeColumnsMode))
-            cbx6.Text = AppDefaults.AutoSizeRowsMode
+            cbx6.Text = AppDefaults.AutoSizeColumnsMode
 
-            chb1.Checked = AppDefaults.AllowUserSorting
-            chb2.Checked = AppDefaults.AllowUserResize
-            chb3.Checked = AppDefaults.ShowRowHeaders
+            chb1.Checked = AppDefaults.WrapCellText
+            chb2.Checked = AppDefaults.AllowUserToResizeColumns
+            chb3.Checked = AppDefaults.AllowUserToResizeRows
         Catch ex As Exception
 
         End Try
@@ -194,12 +194,12 @@ Public Class frmDGVOptions
     Handles cbx2.SelectedIndexChanged
         Try
             ' Index 0 is None, the lowest DataGridViewAutoSizeRowsMode value. Any other mode locks
-            ' row resizing off and writes ShowRowHeaders straight to AppDefaults, so Cancel does
+            ' row resizing off and writes AllowUserToResizeRows straight to AppDefaults, so Cancel does
             ' not undo it. No selection (-1) re-enables the box.
             If cbx2.SelectedIndex > 0 Then
                 chb3.Checked = False
                 chb3.Enabled = False
-                AppDefaults.ShowRowHeaders = False
+                AppDefaults.AllowUserToResizeRows = False
             Else
                 chb3.Enabled = True
             End If
@@ -213,11 +213,11 @@ Public Class frmDGVOptions
         Try
             ' In GetValues order, DataGridViewAutoSizeColumnsMode runs from None (0) to Fill (6).
             ' Indices 1 to 5 are the sizing modes, and they lock column resizing off and write
-            ' AllowUserResize at once.
+            ' AllowUserToResizeColumns at once.
             If (cbx6.SelectedIndex > 0) And (cbx6.SelectedIndex < 6) Then
                 chb2.Checked = False
                 chb2.Enabled = False
-                AppDefaults.AllowUserResize = False
+                AppDefaults.AllowUserToResizeColumns = False
             Else
                 chb2.Enabled = True
             End If

@@ -74,8 +74,8 @@ Public Class FormsTests
 
     <Fact>
     Public Sub GridOptionsResetRestoresTheAlternateRowColour()
-        AppDefaults.HeaderBackColor = CStr(Color.Red.ToArgb)
-        AppDefaults.ShowGridLines = False
+        AppDefaults.GridAlternatingBackColor = CStr(Color.Red.ToArgb)
+        AppDefaults.UseAlternatingRowColor = False
         Using grid As New frmDGVOptions
             grid.Show()
             TestUi.Pump()
@@ -83,8 +83,8 @@ Public Class FormsTests
             TestUi.Raise(grid.btnReset, "Click")
             Assert.Equal(-2894893, grid.btnAltBackColor.BackColor.ToArgb)
             Assert.True(grid.chbAlter.Checked AndAlso grid.btnAltBackColor.Enabled)
-            Assert.Equal("-2894893", AppDefaults.HeaderBackColor)
-            Assert.True(AppDefaults.ShowGridLines)
+            Assert.Equal("-2894893", AppDefaults.GridAlternatingBackColor)
+            Assert.True(AppDefaults.UseAlternatingRowColor)
         End Using
     End Sub
 
