@@ -100,34 +100,34 @@ Friend Module AppDefaults
     Public ShowPrintPreview As Boolean = False
     Public HeaderFontFamily As String = "Courier, sans-serif"
     ''' <summary>
-    ''' From here on, colours are held as names, except CellBackColor, which is six hex digits
+    ''' From here on, colours are held as names, except OddRowBackColor, which is six hex digits
     ''' without a prefix.
     ''' </summary>
     Public HeaderForeColor As String = "black"
-    Public SelectedRowBackColor As String = "lightblue"
+    Public HeaderRowBackColor As String = "lightblue"
     Public HeaderFontStyle As String = "Regular"
     Public HeaderFontSize As String = "8"
-    Public CellFontFamily As String = "Courier, sans-serif"
-    Public CellForeColor As String = "darkblue"
-    Public CellBackColor As String = "E9E9E9"
-    Public CellFontStyle As String = "Regular"
-    Public CellFontSize As String = "8"
-    Public EditorFontFamily As String = "Courier, sans-serif"
+    Public OddRowFontFamily As String = "Courier, sans-serif"
+    Public OddRowForeColor As String = "darkblue"
+    Public OddRowBackColor As String = "E9E9E9"
+    Public OddRowFontStyle As String = "Regular"
+    Public OddRowFontSize As String = "8"
+    Public EvenRowFontFamily As String = "Courier, sans-serif"
     ''' <summary>
     ''' Typed Object rather than String, unlike the other colour fields.
     ''' </summary>
-    Public EditorForeColor As Object = "black"
-    Public EditorBackColor As Object = "white"
-    Public EditorFontStyle As String = "Regular"
-    Public EditorFontSize As String = "8"
-    Public ButtonBackColor As String = "white"
-    Public ButtonForeColor As String = "black"
-    Public MenuBackColor As String = "white"
-    Public MenuForeColor As String = "white"
-    Public Palette0 As String = "0"
-    Public Palette1 As String = "1"
-    Public Palette2 As String = "2"
-    Public ShowRuler As Boolean = False
+    Public EvenRowForeColor As Object = "black"
+    Public EvenRowBackColor As Object = "white"
+    Public EvenRowFontStyle As String = "Regular"
+    Public EvenRowFontSize As String = "8"
+    Public TableBackColor As String = "white"
+    Public TableBorderColor As String = "black"
+    Public TableBorderColorLight As String = "white"
+    Public TableBorderColorDark As String = "white"
+    Public TableBorderWidth As String = "0"
+    Public TableCellPadding As String = "1"
+    Public TableCellSpacing As String = "2"
+    Public TransformMnemonicCodes As Boolean = False
     Public IsLocked As Boolean = False
     Public ConfirmOverwrite As Boolean = False
 

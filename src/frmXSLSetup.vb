@@ -38,76 +38,76 @@ Namespace FenlaRen
 
             End Try
             Try
-                Me.pnlTitleBClr.BackColor = GlobFunct.StringToColor(AppDefaults.SelectedRowBackColor, True)
+                Me.pnlTitleBClr.BackColor = GlobFunct.StringToColor(AppDefaults.HeaderRowBackColor, True)
             Catch ex As Exception
 
             End Try
             Try
-                Me.pnlOddFClr.BackColor = GlobFunct.StringToColor(AppDefaults.CellForeColor, True)
+                Me.pnlOddFClr.BackColor = GlobFunct.StringToColor(AppDefaults.OddRowForeColor, True)
             Catch ex As Exception
 
             End Try
             Try
-                Me.pnlOddBClr.BackColor = GlobFunct.StringToColor(AppDefaults.CellBackColor, True)
+                Me.pnlOddBClr.BackColor = GlobFunct.StringToColor(AppDefaults.OddRowBackColor, True)
             Catch ex As Exception
 
             End Try
             Try
-                Me.pnlEvenFClr.BackColor = GlobFunct.StringToColor(CStr(AppDefaults.EditorForeColor), True)
+                Me.pnlEvenFClr.BackColor = GlobFunct.StringToColor(CStr(AppDefaults.EvenRowForeColor), True)
             Catch ex As Exception
 
             End Try
             Try
-                Me.pnlEvenBClr.BackColor = GlobFunct.StringToColor(CStr(AppDefaults.EditorBackColor), True)
+                Me.pnlEvenBClr.BackColor = GlobFunct.StringToColor(CStr(AppDefaults.EvenRowBackColor), True)
             Catch ex As Exception
 
             End Try
             Try
-                Me.pnlBorderClr.BackColor = GlobFunct.StringToColor(AppDefaults.ButtonForeColor, True)
+                Me.pnlBorderClr.BackColor = GlobFunct.StringToColor(AppDefaults.TableBorderColor, True)
             Catch ex As Exception
 
             End Try
             Try
-                Me.pnlBgClr.BackColor = GlobFunct.StringToColor(AppDefaults.ButtonBackColor, True)
+                Me.pnlBgClr.BackColor = GlobFunct.StringToColor(AppDefaults.TableBackColor, True)
             Catch ex As Exception
 
             End Try
             Try
-                Me.pnlBorderClrLgt.BackColor = GlobFunct.StringToColor(AppDefaults.MenuBackColor, True)
+                Me.pnlBorderClrLgt.BackColor = GlobFunct.StringToColor(AppDefaults.TableBorderColorLight, True)
             Catch ex As Exception
 
             End Try
             Try
-                Me.pnlBorderClrDrk.BackColor = GlobFunct.StringToColor(AppDefaults.MenuForeColor, True)
+                Me.pnlBorderClrDrk.BackColor = GlobFunct.StringToColor(AppDefaults.TableBorderColorDark, True)
             Catch ex As Exception
 
             End Try
 
             Me.txtbxTitleFont.Text = AppDefaults.HeaderFontFamily
             Me.txtbxTitleFClr.Text = AppDefaults.HeaderForeColor
-            Me.txtbxTitleBClr.Text = AppDefaults.SelectedRowBackColor
+            Me.txtbxTitleBClr.Text = AppDefaults.HeaderRowBackColor
             Me.txtbxTitleStyle.Text = AppDefaults.HeaderFontStyle
             Me.txtbxTitleSize.Text = AppDefaults.HeaderFontSize
-            Me.txtbxOddFont.Text = AppDefaults.CellFontFamily
-            Me.txtbxOddFClr.Text = AppDefaults.CellForeColor
-            Me.txtbxOddBClr.Text = AppDefaults.CellBackColor
-            Me.txtbxOddStyle.Text = AppDefaults.CellFontStyle
-            Me.txtbxOddSize.Text = AppDefaults.CellFontSize
+            Me.txtbxOddFont.Text = AppDefaults.OddRowFontFamily
+            Me.txtbxOddFClr.Text = AppDefaults.OddRowForeColor
+            Me.txtbxOddBClr.Text = AppDefaults.OddRowBackColor
+            Me.txtbxOddStyle.Text = AppDefaults.OddRowFontStyle
+            Me.txtbxOddSize.Text = AppDefaults.OddRowFontSize
 
-            Me.txtbxEvenFont.Text = AppDefaults.EditorFontFamily
-            Me.txtbxEvenFClr.Text = CStr(AppDefaults.EditorForeColor)
-            Me.txtbxEvenBClr.Text = CStr(AppDefaults.EditorBackColor)
-            Me.txtbxEvenStyle.Text = AppDefaults.EditorFontStyle
-            Me.txtbxEvenSize.Text = AppDefaults.EditorFontSize
+            Me.txtbxEvenFont.Text = AppDefaults.EvenRowFontFamily
+            Me.txtbxEvenFClr.Text = CStr(AppDefaults.EvenRowForeColor)
+            Me.txtbxEvenBClr.Text = CStr(AppDefaults.EvenRowBackColor)
+            Me.txtbxEvenStyle.Text = AppDefaults.EvenRowFontStyle
+            Me.txtbxEvenSize.Text = AppDefaults.EvenRowFontSize
 
-            Me.txtbxBgClr.Text = AppDefaults.ButtonBackColor
-            Me.txtbxBorderClr.Text = AppDefaults.ButtonForeColor
-            Me.txtbxBorderClrLgt.Text = AppDefaults.MenuBackColor
-            Me.txtbxBorderClrDrk.Text = AppDefaults.MenuForeColor
-            Me.txtbxBorder.Text = AppDefaults.Palette0
-            Me.txtbxCellP.Text = AppDefaults.Palette1
-            Me.txtbxCellS.Text = AppDefaults.Palette2
-            Me.chbx.Checked = AppDefaults.ShowRuler
+            Me.txtbxBgClr.Text = AppDefaults.TableBackColor
+            Me.txtbxBorderClr.Text = AppDefaults.TableBorderColor
+            Me.txtbxBorderClrLgt.Text = AppDefaults.TableBorderColorLight
+            Me.txtbxBorderClrDrk.Text = AppDefaults.TableBorderColorDark
+            Me.txtbxBorder.Text = AppDefaults.TableBorderWidth
+            Me.txtbxCellP.Text = AppDefaults.TableCellPadding
+            Me.txtbxCellS.Text = AppDefaults.TableCellSpacing
+            Me.chbx.Checked = AppDefaults.TransformMnemonicCodes
         End Sub
 
         Private Sub SaveFile(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles dlgSave.FileOk
@@ -160,9 +160,9 @@ Namespace FenlaRen
                 Outp = Outp & "<xsl:template match=""/"">" & Environment.NewLine
                 Outp = Outp & "<center>" & Environment.NewLine
                 ' These table attributes read the same AppDefaults entries that the Load handler
-                ' shows in the border and spacing boxes: Palette0 is border width, Palette1 is
-                ' padding and Palette2 is spacing. The two mappings must change together.
-                Outp = Outp & "<table " & " bgcolor=""" & AppDefaults.ButtonBackColor & """" & " border=""" & AppDefaults.Palette0 & """" & " bordercolor=""" & AppDefaults.ButtonForeColor & """" & " bordercolorlight=""" & AppDefaults.MenuBackColor & """" & " bordercolordark=""" & AppDefaults.MenuForeColor & """" & " cellpadding=""" & AppDefaults.Palette1 & """" & " cellspacing=""" & AppDefaults.Palette2 & """" & ">" & Environment.NewLine
+                ' shows in the border and spacing boxes: TableBorderWidth is border width, TableCellPadding is
+                ' padding and TableCellSpacing is spacing. The two mappings must change together.
+                Outp = Outp & "<table " & " bgcolor=""" & AppDefaults.TableBackColor & """" & " border=""" & AppDefaults.TableBorderWidth & """" & " bordercolor=""" & AppDefaults.TableBorderColor & """" & " bordercolorlight=""" & AppDefaults.TableBorderColorLight & """" & " bordercolordark=""" & AppDefaults.TableBorderColorDark & """" & " cellpadding=""" & AppDefaults.TableCellPadding & """" & " cellspacing=""" & AppDefaults.TableCellSpacing & """" & ">" & Environment.NewLine
 
                 id = 0
                 For Each table In Me.DBDataSet.Tables
@@ -183,7 +183,7 @@ Namespace FenlaRen
                         Outp = Outp & "		<xsl:when test=""position() = " & id + 1 & """>" & Environment.NewLine
                         Outp = Outp & "	<tr>" & Environment.NewLine
                         For x = 0 To ColumnCounts(id) - 1
-                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & AppDefaults.HeaderFontFamily & "; font-size: " & AppDefaults.HeaderFontSize & "pt; background-color: " & AppDefaults.SelectedRowBackColor & "; color: " & AppDefaults.HeaderForeColor & """>" & Environment.NewLine
+                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & AppDefaults.HeaderFontFamily & "; font-size: " & AppDefaults.HeaderFontSize & "pt; background-color: " & AppDefaults.HeaderRowBackColor & "; color: " & AppDefaults.HeaderForeColor & """>" & Environment.NewLine
                             ' Bold opens before italic and closes after it, so the tags nest
                             ' properly. The data cells use the reverse order, which is also
                             ' properly nested.
@@ -211,15 +211,15 @@ Namespace FenlaRen
                                     ' makes the name match how the DataSet writes element and
                                     ' attribute names that are not valid XML names.
                                     strColumn = IIf(row.ColumnMapping = MappingType.Attribute, "@", "") & XmlConvert.EncodeName(row.ColumnName)
-                                    Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
+                                    Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.OddRowFontFamily, AppDefaults.EvenRowFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.OddRowFontSize, AppDefaults.EvenRowFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.OddRowBackColor & "; color: " & AppDefaults.OddRowForeColor, AppDefaults.EvenRowBackColor + "; color: " + AppDefaults.EvenRowForeColor) & """>" & Environment.NewLine
                                     Outp = Outp & _
-                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
-                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "<B>", "")
+                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "ITALIC") > 0, "<I>", "") & _
+                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "BOLD") > 0, "<B>", "")
 
                                     ' When the checkbox flag is set, any value containing '_x0'
                                     ' goes through ReplaceChrMnemCode. Other values are copied as
                                     ' they are.
-                                    If AppDefaults.ShowRuler Then
+                                    If AppDefaults.TransformMnemonicCodes Then
                                         Outp = Outp & _
                                         "		<xsl:choose>" & Environment.NewLine & _
                                         "		<xsl:when test=""contains(" & strColumn & ",'_x0')"">" & Environment.NewLine & _
@@ -234,15 +234,15 @@ Namespace FenlaRen
                                     Outp = Outp & _
                                     "		<xsl:value-of select=""" & strColumn & """/>" & Environment.NewLine
 
-                                    If AppDefaults.ShowRuler Then
+                                    If AppDefaults.TransformMnemonicCodes Then
                                         Outp = Outp & _
                                         "		</xsl:otherwise>" & Environment.NewLine & _
                                         "		</xsl:choose>" & Environment.NewLine
                                     End If
 
                                     Outp = Outp & _
-                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
-                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
+                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "BOLD") > 0, "</B>", "") & _
+                                    IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "ITALIC") > 0, "</I>", "")
                                     Outp = Outp & "		</td>" & Environment.NewLine
                                     ' Only the second pass (m = 2) adds to MnCdInName, so after
                                     ' both passes it equals the root table's visible column count.
@@ -268,7 +268,7 @@ Namespace FenlaRen
                 Outp = Outp & "</xsl:template>" & Environment.NewLine & Environment.NewLine
                 ' Written under the same flag as the call-template blocks, so the named template
                 ' exists exactly when it is called.
-                If AppDefaults.ShowRuler Then
+                If AppDefaults.TransformMnemonicCodes Then
                     ' Walks the value one character at a time, and the recursion depth grows with
                     ' the value's length. Str-1 holds the character taken in the previous step and
                     ' writes it before going on. A 7-character code that starts with _x0 is
@@ -353,13 +353,13 @@ Namespace FenlaRen
                         "	<xsl:when test=""$RowPos" & childRel.RelationName & " = " & IIf(m = 1, "1", "0") & """>" & Environment.NewLine
 
                         For n = 1 To Me.MnCdInName
-                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
+                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.OddRowFontFamily, AppDefaults.EvenRowFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.OddRowFontSize, AppDefaults.EvenRowFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.OddRowBackColor & "; color: " & AppDefaults.OddRowForeColor, AppDefaults.EvenRowBackColor + "; color: " + AppDefaults.EvenRowForeColor) & """>" & Environment.NewLine
                             Outp = Outp & _
-                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
-                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "<B>", "")
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "ITALIC") > 0, "<I>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "BOLD") > 0, "<B>", "")
                             Outp = Outp & _
-                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
-                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "BOLD") > 0, "</B>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "ITALIC") > 0, "</I>", "")
                             Outp = Outp & "		</td>" & Environment.NewLine
                         Next n
 
@@ -367,12 +367,12 @@ Namespace FenlaRen
                         For Each row In childRel.ChildTable.Columns
                             If row.ColumnMapping <> MappingType.Hidden Then
                                 strColumn = IIf(row.ColumnMapping = MappingType.Attribute, "@", "") & XmlConvert.EncodeName(row.ColumnName)
-                                Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
+                                Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.OddRowFontFamily, AppDefaults.EvenRowFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.OddRowFontSize, AppDefaults.EvenRowFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.OddRowBackColor & "; color: " & AppDefaults.OddRowForeColor, AppDefaults.EvenRowBackColor + "; color: " + AppDefaults.EvenRowForeColor) & """>" & Environment.NewLine
                                 Outp = Outp & _
-                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
-                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "<B>", "")
+                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "ITALIC") > 0, "<I>", "") & _
+                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "BOLD") > 0, "<B>", "")
 
-                                If AppDefaults.ShowRuler Then
+                                If AppDefaults.TransformMnemonicCodes Then
                                     Outp = Outp & _
                                     "		<xsl:choose>" & Environment.NewLine & _
                                     "		<xsl:when test=""contains(" & strColumn & ",'_x0')"">" & Environment.NewLine & _
@@ -387,15 +387,15 @@ Namespace FenlaRen
                                 Outp = Outp & _
                                 "		<xsl:value-of select=""" & strColumn & """/>" & Environment.NewLine
 
-                                If AppDefaults.ShowRuler Then
+                                If AppDefaults.TransformMnemonicCodes Then
                                     Outp = Outp & _
                                     "		</xsl:otherwise>" & Environment.NewLine & _
                                     "		</xsl:choose>" & Environment.NewLine
                                 End If
 
                                 Outp = Outp & _
-                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
-                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
+                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "BOLD") > 0, "</B>", "") & _
+                                IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "ITALIC") > 0, "</I>", "")
                                 Outp = Outp & "		</td>" & Environment.NewLine
                                 j = j + 1
                             End If
@@ -404,12 +404,12 @@ Namespace FenlaRen
                         ' example, with 7 header columns, 3 leading pads and 2 own columns, this
                         ' writes 2 cells. A zero or negative count writes none.
                         For n = 1 To ColumnCounts(part) - Me.MnCdInName - j
-                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.CellFontFamily, AppDefaults.EditorFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.CellFontSize, AppDefaults.EditorFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.CellBackColor & "; color: " & AppDefaults.CellForeColor, AppDefaults.EditorBackColor + "; color: " + AppDefaults.EditorForeColor) & """>" & Environment.NewLine
+                            Outp = Outp & "		<td vAlign=""top"" align=""left"" STYLE=""font-family: " & IIf(m = 1, AppDefaults.OddRowFontFamily, AppDefaults.EvenRowFontFamily) & "; font-size: " & IIf(m = 1, AppDefaults.OddRowFontSize, AppDefaults.EvenRowFontSize) & "pt; background-color: " & IIf(m = 1, AppDefaults.OddRowBackColor & "; color: " & AppDefaults.OddRowForeColor, AppDefaults.EvenRowBackColor + "; color: " + AppDefaults.EvenRowForeColor) & """>" & Environment.NewLine
                             Outp = Outp & _
-                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "<I>", "") & _
-                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "<B>", "") & _
-                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "BOLD") > 0, "</B>", "") & _
-                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.CellFontStyle, AppDefaults.EditorFontStyle)), "ITALIC") > 0, "</I>", "")
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "ITALIC") > 0, "<I>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "BOLD") > 0, "<B>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "BOLD") > 0, "</B>", "") & _
+                            IIf(InStr(UCase(IIf(m = 1, AppDefaults.OddRowFontStyle, AppDefaults.EvenRowFontStyle)), "ITALIC") > 0, "</I>", "")
                             Outp = Outp & "		</td>" & Environment.NewLine
                         Next n
                         Outp = Outp & "	</xsl:when>" & Environment.NewLine
