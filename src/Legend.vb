@@ -24,7 +24,7 @@ Partial Public Class Legend
     ''' open the same topic in local help. The entries are Buttons, so each handler hooks Click
     ''' rather than LinkClicked.
     ''' </summary>
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.Click
+    Private Sub LinkLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel1.Click
         Try
             ' A URL passed to Process.Start goes through the shell to the default browser. It
             ' throws when no handler is registered, which sends control to the local help.
@@ -40,7 +40,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel2.Click
+    Private Sub LinkLabel2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel2.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_attribute.htm")
         Catch ex As Exception
@@ -51,7 +51,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel3_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel3.Click
+    Private Sub LinkLabel3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel3.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_element.htm")
         Catch ex As Exception
@@ -62,11 +62,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    ''' <summary>
-    ''' Wiring follows the Handles clause, not the method name. This one serves LinkLabel10, the
-    ''' Complex Type entry.
-    ''' </summary>
-    Private Sub LinkLabel9_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel10.Click
+    Private Sub LinkLabel10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel10.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_complextype.htm")
         Catch ex As Exception
@@ -77,10 +73,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    ''' <summary>
-    ''' Serves LinkLabel5, the Simple Type entry.
-    ''' </summary>
-    Private Sub LinkLabel10_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel5.Click
+    Private Sub LinkLabel5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel5.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_simpletype.htm")
         Catch ex As Exception
@@ -91,7 +84,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel11_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel11.Click
+    Private Sub LinkLabel11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel11.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_sequence.htm")
         Catch ex As Exception
@@ -102,7 +95,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel13_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel13.Click
+    Private Sub LinkLabel13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel13.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_choice.htm")
         Catch ex As Exception
@@ -113,7 +106,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel14_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel14.Click
+    Private Sub LinkLabel14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel14.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_all.htm")
         Catch ex As Exception
@@ -124,7 +117,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel6_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel6.Click
+    Private Sub LinkLabel6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel6.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_restriction.htm")
         Catch ex As Exception
@@ -135,7 +128,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel8_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel8.Click
+    Private Sub LinkLabel8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel8.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_union.htm")
         Catch ex As Exception
@@ -146,11 +139,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    ''' <summary>
-    ''' Serves LinkLabel9, the List entry. The suffix 1 keeps this name distinct from
-    ''' LinkLabel9_LinkClicked above, which has the same signature.
-    ''' </summary>
-    Private Sub LinkLabel9_LinkClicked1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel9.Click
+    Private Sub LinkLabel9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel9.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_list.htm")
         Catch ex As Exception
@@ -161,7 +150,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel7_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel7.Click
+    Private Sub LinkLabel7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel7.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_facet.htm")
         Catch ex As Exception
@@ -172,7 +161,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel12_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel12.Click
+    Private Sub LinkLabel12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel12.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_any.htm")
         Catch ex As Exception
@@ -183,7 +172,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel15_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel15.Click
+    Private Sub LinkLabel15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel15.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_anyattribute.htm")
         Catch ex As Exception
@@ -194,7 +183,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel16_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel16.Click
+    Private Sub LinkLabel16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel16.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_group.htm")
         Catch ex As Exception
@@ -205,7 +194,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    Private Sub LinkLabel17_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel17.Click
+    Private Sub LinkLabel17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel17.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_attributegroup.htm")
         Catch ex As Exception
@@ -216,10 +205,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    ''' <summary>
-    ''' Serves LinkLabel4, the Annotation entry.
-    ''' </summary>
-    Private Sub LinkLabel18_LinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel4.Click
+    Private Sub LinkLabel4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel4.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_annotation.htm")
         Catch ex As Exception
@@ -231,10 +217,7 @@ Partial Public Class Legend
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Serves LinkLabel18, the Documentation entry.
-    ''' </summary>
-    Private Sub LinkLabel19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel18.Click
+    Private Sub LinkLabel18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel18.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_documentation.htm")
         Catch ex As Exception
@@ -245,10 +228,7 @@ Partial Public Class Legend
             End Try
         End Try
     End Sub
-    ''' <summary>
-    ''' Serves LinkLabel19, the AppInfo entry.
-    ''' </summary>
-    Private Sub LinkLabel20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel19.Click
+    Private Sub LinkLabel19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LinkLabel19.Click
         Try
             Process.Start("http://www.xsd-help.example/hxf_appinfo.htm")
         Catch ex As Exception
