@@ -5,14 +5,14 @@ Imports System.Xml.Serialization
 Namespace FenlaRen
 Public Class HelpSystem
 	' The Windows help viewer and the help file beside the program.
-	Private HSystem As String = "hh.exe"
+	Private helpViewer As String = "hh.exe"
 	Private sHelpFile As String = "FenlaRen.chm"
 
 	Public Sub Activate(Optional ByVal htm As String = "")
 		Try
 			' Close open help windows first so only one viewer shows the topic.
 			Close()
-			System.Diagnostics.Process.Start(HSystem, AppDefaults.ApplicationFolder + sHelpFile + IIf(htm = "", "", "::" + htm + ".htm"))
+			System.Diagnostics.Process.Start(helpViewer, AppDefaults.ApplicationFolder + sHelpFile + IIf(htm = "", "", "::" + htm + ".htm"))
 		Catch ex As Exception
 			MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 		End Try

@@ -8,9 +8,9 @@ Public Class PropertyView
 #Region "Fields"
 
 	Private Shared ObjArray As New ArrayList
-	Dim C As Control
+	Dim helpControl As Control
 	Dim updating As Boolean
-	Dim node As Object
+	Dim lastAllowedItem As Object
 #End Region
 
 	''' <summary>
@@ -18,7 +18,7 @@ Public Class PropertyView
 	''' </summary>
 	Public Sub New(ByVal helpText As Control)
 		MyBase.New()
-		C = helpText
+		helpControl = helpText
 	End Sub
 
 	'Handle PropertyGrid selected grid item changed event to display help text
@@ -32,11 +32,11 @@ Public Class PropertyView
 				 Or s = "BaseTypes" Or s = "MemberTypes" Or s = "Markup" Or s = "Fields" Then
 				' Collection properties cannot be selected; selection returns to the last allowed
 				' item, or to the previous one if none is stored.
-				C.Text = "You do not have an access to the """ & s & """ Property"
+				helpControl.Text = "You do not have an access to the """ & s & """ Property"
 				' Reset so the reselection this triggers keeps the warning instead of clearing it.
 				updating = False
 				Try
-					node.Select()
+					lastAllowedItem.Select()
 				Catch ex As Exception
 					e.OldSelection.Select()
 				End Try
@@ -49,10 +49,10 @@ Public Class PropertyView
 				' replace, preserve.
 				e.OldSelection.Select()
 				AppDefaults.DocumentChanged = True
-				C.Text = "By clicking on the ""Value"" property you can change the value. Acceptable values are:" & vbLf & " preserve, replace, collapse"
+				helpControl.Text = "By clicking on the ""Value"" property you can change the value. Acceptable values are:" & vbLf & " preserve, replace, collapse"
 			Else
-				node = e.NewSelection
-				If updating Then C.Text = ""
+				lastAllowedItem = e.NewSelection
+				If updating Then helpControl.Text = ""
 				updating = True
 			End If
 		Catch ex As Exception

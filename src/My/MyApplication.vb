@@ -27,8 +27,8 @@ Partial Friend Class MyApplication
         ''' <summary>
         ''' Sets only Value; the colors stay Color.Empty, the flags False and the lengths 0.
         ''' </summary>
-        Public Sub New(ByVal String1 As Double)
-            Value = String1
+        Public Sub New(ByVal initialValue As Double)
+            Value = initialValue
         End Sub
     End Structure
 
@@ -45,8 +45,8 @@ Partial Friend Class MyApplication
         ''' <summary>
         ''' Sets only Size; the other fields keep their defaults.
         ''' </summary>
-        Public Sub New(ByVal String1 As Integer)
-            Size = String1
+        Public Sub New(ByVal initialSize As Integer)
+            Size = initialSize
         End Sub
     End Structure
 
@@ -60,8 +60,8 @@ Partial Friend Class MyApplication
         Public TextLength As Integer
         Public IsResizable As Boolean
 
-        Public Sub New(ByVal String1 As String)
-            Path = String1
+        Public Sub New(ByVal initialPath As String)
+            Path = initialPath
         End Sub
     End Structure
 
