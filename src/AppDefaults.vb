@@ -21,31 +21,31 @@ Friend Module AppDefaults
     ''' Ends with a backslash so that file names can be appended directly.
     ''' </summary>
     Public UserDataFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\DrareRen\FenlaRen\"
-    Public ExportFolder As String
-    Public BackupFolder As String
-    Public MinWidth As Integer = 200
-    Public MinHeight As Integer = 300
-    Public ShowToolbar As Boolean = False
+    Public FindText As String
+    Public ReplaceText As String
+    Public FindDialogTop As Integer = 200
+    Public FindDialogLeft As Integer = 300
+    Public FindDialogUsed As Boolean = False
     Public ViewMode As Integer
-    Public ShowStatusBar As Boolean = False
-    Public AutoSave As Boolean = False
-    Public ConfirmExit As Boolean = False
-    Public RecentFileCount As Integer = 0
-    Public LastFilePath As String = ""
-    Public LastFolder As String = ""
+    Public FindMatchCase As Boolean = False
+    Public FindUpward As Boolean = False
+    Public FindHighlighted As Boolean = False
+    Public FindAction As Integer = 0
+    Public FindHistory As String = ""
+    Public ReplaceHistory As String = ""
     Public DefaultFontFamily As String = "Courier, sans-serif"
     Public DefaultFontStyle As String = "Regular"
     Public DefaultFontSize As String = "8"
-    Public GridFontFamily As String = "Courier, sans-serif"
-    Public GridFontStyle As String = "Regular"
-    Public GridFontSize As String = "8"
+    Public TreeFontFamily As String = "Courier, sans-serif"
+    Public TreeFontStyle As String = "Regular"
+    Public TreeFontSize As String = "8"
     Public DefaultTabName As String = "Tab1"
-    Public SearchText As String = ""
+    Public CommandLineFile As String = ""
     Public ZoomLevel As Integer = 1
-    Public WordWrap As Boolean = False
+    Public DocumentChanged As Boolean = False
     Public XmlNodePrefix As String = "xs"
-    Public ShowLineNumbers As Boolean = True
-    Public HighlightSyntax As Boolean = True
+    Public ScriptFollowsTree As Boolean = True
+    Public TreeFollowsScript As Boolean = True
     Public XsltPath As String
     Public XmlDeclaration As String
     Public NamespacePrefix As String
@@ -53,34 +53,34 @@ Friend Module AppDefaults
     Public SchemaPath As String
     Public OutputEncoding As String
     Public IndentString As String
-    Public StylesheetPath As String
-    Public ErrorLogPath As String
-    Public TemplateName As String
+    Public RootElementName As String
+    Public DocumentEncoding As String
+    Public DocumentVersion As String
     ''' <summary>
     ''' A single U+FEFF character, the Unicode byte order mark.
     ''' </summary>
     Public ByteOrderMark As String = ChrW(&HFEFF)
     Public EnableUndo As Boolean = True
     Public EnableRedo As Boolean = True
-    Public ShowGridLines As Boolean = True
+    Public UseAlternatingRowColor As Boolean = True
     ''' <summary>
     ''' These colours are signed integers held as text. For example, -1 is FFFFFFFF in 32-bit two's
     ''' complement.
     ''' </summary>
-    Public SelectionBackColor As String = "-1"
-    Public HeaderBackColor As String = "-2894893"
-    Public AlternateRowColor As String = "-8689426"
-    Public ErrorColor As String = "-12042869"
-    Public GridLineColor As String = "-1644806"
+    Public GridBackColor As String = "-1"
+    Public GridAlternatingBackColor As String = "-2894893"
+    Public GridHeaderForeColor As String = "-8689426"
+    Public GridForeColor As String = "-12042869"
+    Public GridHeaderBackColor As String = "-1644806"
     Public CellEditMode As Integer = 0
     Public CellEditTrigger As String = "EditOnEnter"
-    Public AutoSizeColumnsMode As String = "DisplayedCellsExceptHeaders"
+    Public AutoSizeRowsMode As String = "DisplayedCellsExceptHeaders"
     Public BorderStyle As String = "SunkenVertical"
-    Public ShowRowHeaders As Boolean = True
+    Public AllowUserToResizeRows As Boolean = True
     Public RowSelectionStyle As String = "FullRowSelect"
-    Public AllowUserSorting As Boolean = True
-    Public AutoSizeRowsMode As String = "AllCellsExceptHeader"
-    Public AllowUserResize As Boolean = True
+    Public WrapCellText As Boolean = True
+    Public AutoSizeColumnsMode As String = "AllCellsExceptHeader"
+    Public AllowUserToResizeColumns As Boolean = True
     Public TooltipFontFamily As String = "Tahoma"
     Public TooltipFontStyle As String = "Regular"
     Public TooltipFontSize As String = "8"
@@ -88,46 +88,46 @@ Friend Module AppDefaults
     Public ShowHints As Boolean = False
     Public ShowScrollBars As Boolean = False
     Public ShowTabIcons As Boolean = True
-    Public AllowDragDrop As Boolean = False
+    Public HideSchemaTree As Boolean = False
     Public ReadOnlyMode As Boolean = False
-    Public IsModified As Boolean = False
-    Public ShowFormulaBar As Boolean = False
-    Public AutoCompleteEnabled As Boolean = False
-    Public IsFirstRun As Boolean = False
+    Public HideViewPage As Boolean = False
+    Public HideScriptPage As Boolean = False
+    Public HideTreePage As Boolean = False
+    Public HideGridPage As Boolean = False
     Public DecimalPlaces As Integer = 3
     Public UseCustomLocale As Boolean = False
     Public PathSeparator As String = "/"
     Public ShowPrintPreview As Boolean = False
     Public HeaderFontFamily As String = "Courier, sans-serif"
     ''' <summary>
-    ''' From here on, colours are held as names, except CellBackColor, which is six hex digits
+    ''' From here on, colours are held as names, except OddRowBackColor, which is six hex digits
     ''' without a prefix.
     ''' </summary>
     Public HeaderForeColor As String = "black"
-    Public SelectedRowBackColor As String = "lightblue"
+    Public HeaderRowBackColor As String = "lightblue"
     Public HeaderFontStyle As String = "Regular"
     Public HeaderFontSize As String = "8"
-    Public CellFontFamily As String = "Courier, sans-serif"
-    Public CellForeColor As String = "darkblue"
-    Public CellBackColor As String = "E9E9E9"
-    Public CellFontStyle As String = "Regular"
-    Public CellFontSize As String = "8"
-    Public EditorFontFamily As String = "Courier, sans-serif"
+    Public OddRowFontFamily As String = "Courier, sans-serif"
+    Public OddRowForeColor As String = "darkblue"
+    Public OddRowBackColor As String = "E9E9E9"
+    Public OddRowFontStyle As String = "Regular"
+    Public OddRowFontSize As String = "8"
+    Public EvenRowFontFamily As String = "Courier, sans-serif"
     ''' <summary>
     ''' Typed Object rather than String, unlike the other colour fields.
     ''' </summary>
-    Public EditorForeColor As Object = "black"
-    Public EditorBackColor As Object = "white"
-    Public EditorFontStyle As String = "Regular"
-    Public EditorFontSize As String = "8"
-    Public ButtonBackColor As String = "white"
-    Public ButtonForeColor As String = "black"
-    Public MenuBackColor As String = "white"
-    Public MenuForeColor As String = "white"
-    Public Palette0 As String = "0"
-    Public Palette1 As String = "1"
-    Public Palette2 As String = "2"
-    Public ShowRuler As Boolean = False
+    Public EvenRowForeColor As Object = "black"
+    Public EvenRowBackColor As Object = "white"
+    Public EvenRowFontStyle As String = "Regular"
+    Public EvenRowFontSize As String = "8"
+    Public TableBackColor As String = "white"
+    Public TableBorderColor As String = "black"
+    Public TableBorderColorLight As String = "white"
+    Public TableBorderColorDark As String = "white"
+    Public TableBorderWidth As String = "0"
+    Public TableCellPadding As String = "1"
+    Public TableCellSpacing As String = "2"
+    Public TransformMnemonicCodes As Boolean = False
     Public IsLocked As Boolean = False
     Public ConfirmOverwrite As Boolean = False
 

@@ -64,7 +64,7 @@ Partial Public Class XMLView
                 Dim fnt As New Font(AppDefaults.DefaultFontFamily, CInt(AppDefaults.DefaultFontSize), XMLTrVw.FontValue(AppDefaults.DefaultFontStyle))
                 rchTextBox.Font = fnt
 
-                fnt = New Font(AppDefaults.GridFontFamily, CInt(AppDefaults.GridFontSize), XMLTrVw.FontValue(AppDefaults.GridFontStyle))
+                fnt = New Font(AppDefaults.TreeFontFamily, CInt(AppDefaults.TreeFontSize), XMLTrVw.FontValue(AppDefaults.TreeFontStyle))
 
                 XMLTrVw.DBtrVw.Font = fnt
 
@@ -95,7 +95,7 @@ Partial Public Class XMLView
                     ' Each tab is removed or re-added according to a setting. Contains prevents a
                     ' duplicate, and a re-added tab goes to the end of the tab strip. Errors are
                     ' ignored so one tab cannot stop the rest.
-                    If AppDefaults.IsModified Then
+                    If AppDefaults.HideViewPage Then
                         TabXML.Controls.Remove(Tab1)
                     Else
                         If Not TabXML.Controls.Contains(Tab1) Then
@@ -106,7 +106,7 @@ Partial Public Class XMLView
                 Catch exEdit As Exception
                 End Try
                 Try
-                    If AppDefaults.ShowFormulaBar Then
+                    If AppDefaults.HideScriptPage Then
                         TabXML.Controls.Remove(Tab2)
                     Else
                         If Not TabXML.Controls.Contains(Tab2) Then
@@ -117,7 +117,7 @@ Partial Public Class XMLView
                 Catch exXML As Exception
                 End Try
                 Try
-                    If AppDefaults.AutoCompleteEnabled Then
+                    If AppDefaults.HideTreePage Then
                         TabXML.Controls.Remove(Tab3)
                     Else
                         If Not TabXML.Controls.Contains(Tab3) Then
@@ -128,7 +128,7 @@ Partial Public Class XMLView
                 Catch exDB As Exception
                 End Try
                 Try
-                    If AppDefaults.IsFirstRun Then
+                    If AppDefaults.HideGridPage Then
                         TabXML.Controls.Remove(Tab4)
                     Else
                         If Not TabXML.Controls.Contains(Tab4) Then
@@ -140,7 +140,7 @@ Partial Public Class XMLView
                 End Try
 
                 Try
-                    If Not AppDefaults.IsModified Then
+                    If Not AppDefaults.HideViewPage Then
                         Try
                             ' Controls(key) returns Nothing for an unknown name, so the
                             ' NullReferenceException skips the browser preview and is reported.
@@ -158,7 +158,7 @@ Partial Public Class XMLView
                     ' panel size.
                     Panel1.Controls.Add(XMLTrVw)
                     XMLTrVw.cSize = Panel1.Size
-                    If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
+                    If Not AppDefaults.HideSchemaTree Then tvSchema.Visible = True
                 Catch ex As Exception
                     BottomPanelActivate(ex.Message, 0, 0)
                 End Try
@@ -180,19 +180,19 @@ Partial Public Class XMLView
 
                         ' The declaration properties are read late-bound by the names in
                         ' StringConstants, and an empty value falls back to a default constant.
-                        AppDefaults.ErrorLogPath = CallByName(decl, StringConstants.strDeclVersion, CallType.Get).ToString
-                        If AppDefaults.ErrorLogPath = String.Empty Then AppDefaults.ErrorLogPath = StringConstants.strT2
+                        AppDefaults.DocumentEncoding = CallByName(decl, StringConstants.strDeclVersion, CallType.Get).ToString
+                        If AppDefaults.DocumentEncoding = String.Empty Then AppDefaults.DocumentEncoding = StringConstants.strT2
 
-                        AppDefaults.TemplateName = CallByName(decl, StringConstants.strDeclEncoding, CallType.Get).ToString
-                        If AppDefaults.TemplateName = String.Empty Then AppDefaults.TemplateName = StringConstants.strT8
+                        AppDefaults.DocumentVersion = CallByName(decl, StringConstants.strDeclEncoding, CallType.Get).ToString
+                        If AppDefaults.DocumentVersion = String.Empty Then AppDefaults.DocumentVersion = StringConstants.strT8
                     Else
-                        AppDefaults.ErrorLogPath = StringConstants.strT2
+                        AppDefaults.DocumentEncoding = StringConstants.strT2
                     End If
 
                     ' isUtf16 selects Unicode loading and byte-order-mark stripping below. With
-                    ' no XML declaration the document is UTF-8, and TemplateName keeps the value
+                    ' no XML declaration the document is UTF-8, and DocumentVersion keeps the value
                     ' from the previous file.
-                    isUtf16 = UCase(AppDefaults.ErrorLogPath) = StringConstants.strT9
+                    isUtf16 = UCase(AppDefaults.DocumentEncoding) = StringConstants.strT9
 
 
                     xmlReadr = New XmlTextReader(filename)
@@ -201,11 +201,11 @@ Partial Public Class XMLView
                     Dim intCounter As Integer = 0
                     While xmlReadr.Read()
                         ' Only the prolog is walked. The first element ends the scan and its local
-                        ' name goes to StylesheetPath. Every non-whitespace node before it adds
+                        ' name goes to RootElementName. Every non-whitespace node before it adds
                         ' one entry to prologEntries.
                         Select Case xmlReadr.NodeType
                             Case XmlNodeType.Element, XmlNodeType.Attribute, XmlNodeType.Entity
-                                AppDefaults.StylesheetPath = xmlReadr.LocalName
+                                AppDefaults.RootElementName = xmlReadr.LocalName
                                 Exit While
 
                             Case XmlNodeType.Whitespace
@@ -336,7 +336,7 @@ Partial Public Class XMLView
                 OpenProgress.Value = 70
                 Refresh()
 
-                If Not AppDefaults.IsFirstRun Then
+                If Not AppDefaults.HideGridPage Then
 
                     With DGXM_
                         .Visible = False
@@ -347,22 +347,18 @@ Partial Public Class XMLView
                         .ParentRowsBackColor = Color.Lavender
                         .ParentRowsForeColor = Color.SlateBlue
 
-                        ' Setting names and grid properties do not line up. SelectionBackColor
-                        ' drives BackColor, ErrorColor drives ForeColor, GridLineColor drives
-                        ' HeaderBackColor, AlternateRowColor drives HeaderForeColor, and
-                        ' HeaderBackColor drives AlternatingBackColor. DGXM_ and DGXML must be
-                        ' kept in step by hand.
-                        .BackColor = globalFunctions.StringToColor(AppDefaults.SelectionBackColor, False)
-                        .ForeColor = globalFunctions.StringToColor(AppDefaults.ErrorColor, False)
+                        ' DGXM_ and DGXML must be kept in step by hand.
+                        .BackColor = globalFunctions.StringToColor(AppDefaults.GridBackColor, False)
+                        .ForeColor = globalFunctions.StringToColor(AppDefaults.GridForeColor, False)
                         .GridLineColor = Color.MediumSlateBlue
 
-                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridLineColor, False)
-                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.AlternateRowColor, False)
+                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridHeaderBackColor, False)
+                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.GridHeaderForeColor, False)
 
-                        ' With ShowGridLines off, alternating rows take the normal back colour, so
+                        ' With UseAlternatingRowColor off, alternating rows take the normal back colour, so
                         ' no banding shows.
-                        If AppDefaults.ShowGridLines Then
-                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
+                        If AppDefaults.UseAlternatingRowColor Then
+                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.GridAlternatingBackColor, False)
                         Else
                             .AlternatingBackColor = .BackColor
                         End If
@@ -385,15 +381,15 @@ Partial Public Class XMLView
                         .ParentRowsBackColor = Color.Lavender
                         .ParentRowsForeColor = Color.SlateBlue
 
-                        .BackColor = globalFunctions.StringToColor(AppDefaults.SelectionBackColor, False)
-                        .ForeColor = globalFunctions.StringToColor(AppDefaults.ErrorColor, False)
+                        .BackColor = globalFunctions.StringToColor(AppDefaults.GridBackColor, False)
+                        .ForeColor = globalFunctions.StringToColor(AppDefaults.GridForeColor, False)
                         .GridLineColor = Color.MediumSlateBlue
 
-                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridLineColor, False)
-                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.AlternateRowColor, False)
+                        .HeaderBackColor = globalFunctions.StringToColor(AppDefaults.GridHeaderBackColor, False)
+                        .HeaderForeColor = globalFunctions.StringToColor(AppDefaults.GridHeaderForeColor, False)
 
-                        If AppDefaults.ShowGridLines Then
-                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.HeaderBackColor, False)
+                        If AppDefaults.UseAlternatingRowColor Then
+                            .AlternatingBackColor = globalFunctions.StringToColor(AppDefaults.GridAlternatingBackColor, False)
                         Else
                             .AlternatingBackColor = .BackColor
                         End If
@@ -477,7 +473,7 @@ Partial Public Class XMLView
                 btnOpenTo.Visible = True
                 editMode = 1
                 Try
-                    If AppDefaults.IsModified Then
+                    If AppDefaults.HideViewPage Then
                         TabXML.Controls.Remove(Tab1)
                     Else
                         If Not TabXML.Controls.Contains(Tab1) Then
@@ -488,7 +484,7 @@ Partial Public Class XMLView
                 Catch exEdit As Exception
                 End Try
                 Try
-                    If AppDefaults.ShowFormulaBar Then
+                    If AppDefaults.HideScriptPage Then
                         TabXML.Controls.Remove(Tab2)
                     Else
                         If Not TabXML.Controls.Contains(Tab2) Then
@@ -507,7 +503,7 @@ Partial Public Class XMLView
                 Refresh()
 
 
-                If Not AppDefaults.IsModified Then
+                If Not AppDefaults.HideViewPage Then
 
                     Try
                         TabXML.Controls(StringConstants.strTab3Key).Enabled = True
@@ -524,12 +520,12 @@ Partial Public Class XMLView
                     isDirty = True
 
                     ' A schema is kept in the encoding its declaration names, as a document is.
-                    AppDefaults.ErrorLogPath = StringConstants.strT2
+                    AppDefaults.DocumentEncoding = StringConstants.strT2
                     Using declReader As New XmlTextReader(filename)
-                        If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.ErrorLogPath = declReader.GetAttribute("encoding")
+                        If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.DocumentEncoding = declReader.GetAttribute("encoding")
                     End Using
 
-                    If Not AppDefaults.AllowDragDrop Then tvSchema.Visible = True
+                    If Not AppDefaults.HideSchemaTree Then tvSchema.Visible = True
 
                     Dim schemaFile As String
 
@@ -597,7 +593,7 @@ Partial Public Class XMLView
                 Catch ex As Exception
                     EndCircularProgress()
 
-                    If Not AppDefaults.AllowDragDrop Then
+                    If Not AppDefaults.HideSchemaTree Then
                         tvSchema.Nodes.Clear()
                         tvSchema.Refresh()
                     End If
@@ -619,7 +615,7 @@ Partial Public Class XMLView
             Else
                 ' Any other extension opens as plain UTF-8 text only, with validation and the
                 ' schema tree turned off.
-                AppDefaults.ErrorLogPath = StringConstants.strT2
+                AppDefaults.DocumentEncoding = StringConstants.strT2
                 isUtf16 = False
                 btnAssignTo.Visible = False
                 editMode = 2
@@ -681,7 +677,7 @@ Partial Public Class XMLView
             LoadSchemaTree()
 
             OpenProgress.Value = 97
-            If Not AppDefaults.AllowDragDrop Then
+            If Not AppDefaults.HideSchemaTree Then
                 ' tvSchema.Nodes(0) must exist. An empty node collection throws, and the outer
                 ' handler then skips the toolbar reset below.
                 BuildSchemaTreeSafely(schema, tvSchema.Nodes(0))

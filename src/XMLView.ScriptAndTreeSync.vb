@@ -53,7 +53,7 @@ Partial Public Class XMLView
             ValidateXML(False)
             EventHandlerOFF(False)
         End If
-        If editMode = 1 And AppDefaults.ShowLineNumbers And _schemaTreeFocused And Not AppDefaults.AllowDragDrop Then
+        If editMode = 1 And AppDefaults.ScriptFollowsTree And _schemaTreeFocused And Not AppDefaults.HideSchemaTree Then
             Try
                 Dim schemaObject As System.Xml.Schema.XmlSchemaObject
                 Dim objectText As XmlSchemaObjectAsString
@@ -71,7 +71,7 @@ Partial Public Class XMLView
     End Sub
 
     Private Sub OnScriptModifiedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.ModifiedChanged
-        AppDefaults.WordWrap = True
+        AppDefaults.DocumentChanged = True
     End Sub
 
     Private Sub OnScriptGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles rchTextBox.GotFocus
@@ -86,7 +86,7 @@ Partial Public Class XMLView
         If rchTextBox.Modified And editMode = 1 Then
             RefreshValidation(True)
         End If
-        If editMode = 1 And AppDefaults.HighlightSyntax And _scriptFocused Then
+        If editMode = 1 And AppDefaults.TreeFollowsScript And _scriptFocused Then
             Dim caretLine As Integer
             Dim lastPassedLine As Integer
             Dim startNode As System.Windows.Forms.TreeNode

@@ -94,9 +94,9 @@ Partial Public Class XMLView
                     eventsOff = True
                     rchTextBox.Text = InDeclaredEncoding(sw.ToString)
                     eventsOff = wasOff
-                    AppDefaults.WordWrap = True
+                    AppDefaults.DocumentChanged = True
                 End If
-                If Not schemaFileMode And Not AppDefaults.AllowDragDrop Then
+                If Not schemaFileMode And Not AppDefaults.HideSchemaTree Then
                     LoadSchemaTree()
                     BuildSchemaTreeSafely(schema, tvSchema.Nodes(0))
                     tvSchema.ExpandAll()
