@@ -39,11 +39,11 @@ Partial Public Class StringConstants
     Public Shared strTab6Key As String = "Tab1"
 
     ' XmlDeclaration properties read by name, and the defaults when they are empty.
-    Public Shared strDeclVersion As String = "Encoding"
-    Public Shared strDeclEncoding As String = "Version"
-    Public Shared strT2 As String = "UTF-8"
-    Public Shared strT8 As String = "1.0"
-    Public Shared strT9 As String = "UTF-16"
+    Public Shared strDeclEncodingProperty As String = "Encoding"
+    Public Shared strDeclVersionProperty As String = "Version"
+    Public Shared strDefaultEncoding As String = "UTF-8"
+    Public Shared strDefaultVersion As String = "1.0"
+    Public Shared strUnicodeEncoding As String = "UTF-16"
 
     ' A prolog entry of DBTreeView.TopStrings is NodeType & strT10 & Name & strT11 & Value & strT12,
     ' followed for a DOCTYPE by its external identifier.

@@ -182,19 +182,19 @@ Partial Public Class XMLView
 
                         ' The declaration properties are read late-bound by the names in
                         ' StringConstants, and an empty value falls back to a default constant.
-                        AppDefaults.ErrorLogPath = CallByName(decl, StringConstants.strDeclVersion, CallType.Get).ToString
-                        If AppDefaults.ErrorLogPath = String.Empty Then AppDefaults.ErrorLogPath = StringConstants.strT2
+                        AppDefaults.ErrorLogPath = CallByName(decl, StringConstants.strDeclEncodingProperty, CallType.Get).ToString
+                        If AppDefaults.ErrorLogPath = String.Empty Then AppDefaults.ErrorLogPath = StringConstants.strDefaultEncoding
 
-                        AppDefaults.TemplateName = CallByName(decl, StringConstants.strDeclEncoding, CallType.Get).ToString
-                        If AppDefaults.TemplateName = String.Empty Then AppDefaults.TemplateName = StringConstants.strT8
+                        AppDefaults.TemplateName = CallByName(decl, StringConstants.strDeclVersionProperty, CallType.Get).ToString
+                        If AppDefaults.TemplateName = String.Empty Then AppDefaults.TemplateName = StringConstants.strDefaultVersion
                     Else
-                        AppDefaults.ErrorLogPath = StringConstants.strT2
+                        AppDefaults.ErrorLogPath = StringConstants.strDefaultEncoding
                     End If
 
                     ' isLoading selects Unicode loading and byte-order-mark stripping below. With
                     ' no XML declaration the document is UTF-8, and TemplateName keeps the value
                     ' from the previous file.
-                    isLoading = UCase(AppDefaults.ErrorLogPath) = StringConstants.strT9
+                    isLoading = UCase(AppDefaults.ErrorLogPath) = StringConstants.strUnicodeEncoding
 
 
                     xmlReadr = New XmlTextReader(filename)
@@ -526,7 +526,7 @@ Partial Public Class XMLView
                     isDirty = True
 
                     ' A schema is kept in the encoding its declaration names, as a document is.
-                    AppDefaults.ErrorLogPath = StringConstants.strT2
+                    AppDefaults.ErrorLogPath = StringConstants.strDefaultEncoding
                     Using declReader As New XmlTextReader(filename)
                         If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.ErrorLogPath = declReader.GetAttribute("encoding")
                     End Using
@@ -622,7 +622,7 @@ Partial Public Class XMLView
             Else
                 ' Any other extension opens as plain UTF-8 text only, with validation and the
                 ' schema tree turned off.
-                AppDefaults.ErrorLogPath = StringConstants.strT2
+                AppDefaults.ErrorLogPath = StringConstants.strDefaultEncoding
                 isLoading = False
                 btnAssignTo.Visible = False
                 editMode = 2
