@@ -36,8 +36,8 @@ Partial Public Class DBTreeView
             Modified = False
             ReDim TopStringsEdit(UBound(TopStrings), 3)
             For i As Integer = 0 To UBound(TopStrings)
-                Dim parts() As String = Split(Replace(Replace(TopStrings(i) & "", StringConstants.strT11, StringConstants.strT10), _
-                        StringConstants.strT12, StringConstants.strT10), StringConstants.strT10, 4)
+                Dim parts() As String = Split(Replace(Replace(TopStrings(i) & "", StringConstants.strPrologValueMark, StringConstants.strPrologNameMark), _
+                        StringConstants.strPrologEndMark, StringConstants.strPrologNameMark), StringConstants.strPrologNameMark, 4)
                 If parts.Length = 4 Then
                     For j As Integer = 0 To 3
                         TopStringsEdit(i, j) = parts(j)

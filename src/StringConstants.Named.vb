@@ -45,22 +45,24 @@ Partial Public Class StringConstants
     Public Shared strDefaultVersion As String = "1.0"
     Public Shared strUnicodeEncoding As String = "UTF-16"
 
-    ' A prolog entry of DBTreeView.TopStrings is NodeType & strT10 & Name & strT11 & Value & strT12,
-    ' followed for a DOCTYPE by its external identifier.
-    Public Shared strT10 As String = "|N|"
-    Public Shared strT11 As String = "|V|"
-    Public Shared strT12 As String = "|E|"
-    Public Shared strT13 As String = "PUBLIC "
-    Public Shared strT14 As String = "PUBLIC"
-    Public Shared strT15 As String = """ """
-    Public Shared strT16 As String = "SYSTEM"
-    Public Shared strT17 As String = " """""
-    Public Shared strT18 As String = "PUBLIC "
-    Public Shared strT19 As String = "PUBLIC"
-    Public Shared strT20 As String = """"""
-    Public Shared strT21 As String = "SYSTEM "
-    Public Shared strT22 As String = "SYSTEM"
-    Public Shared strT23 As String = """"""
+    ' A prolog entry of DBTreeView.TopStrings is NodeType & strPrologNameMark & Name &
+    ' strPrologValueMark & Value & strPrologEndMark, followed for a DOCTYPE by its external
+    ' identifier: PUBLIC with both ids, else PUBLIC with the public id, else SYSTEM with the
+    ' system id, each with an empty quoted id removed.
+    Public Shared strPrologNameMark As String = "|N|"
+    Public Shared strPrologValueMark As String = "|V|"
+    Public Shared strPrologEndMark As String = "|E|"
+    Public Shared strDocTypePublicKeyword As String = "PUBLIC "
+    Public Shared strDocTypePublicAttribute As String = "PUBLIC"
+    Public Shared strDocTypeIdSeparator As String = """ """
+    Public Shared strDocTypeSystemAttribute As String = "SYSTEM"
+    Public Shared strDocTypeEmptySystemId As String = " """""
+    Public Shared strDocTypePublicOnlyKeyword As String = "PUBLIC "
+    Public Shared strDocTypePublicOnlyAttribute As String = "PUBLIC"
+    Public Shared strDocTypeEmptyPublicId As String = """"""
+    Public Shared strDocTypeSystemOnlyKeyword As String = "SYSTEM "
+    Public Shared strDocTypeSystemOnlyAttribute As String = "SYSTEM"
+    Public Shared strDocTypeEmptySystemOnlyId As String = """"""
 
     ' An xml-stylesheet instruction's reference, found in its upper-cased value.
     Public Shared strT24 As String = "HREF"

@@ -213,9 +213,9 @@ Partial Public Class XMLView
                             Case XmlNodeType.Whitespace
                             Case Else
                                 ReDim Preserve myData(intCounter)
-                                myData(intCounter) = xmlReadr.NodeType.ToString & StringConstants.strT10 _
-                                        & xmlReadr.Name.ToString & StringConstants.strT11 _
-                                        & xmlReadr.Value & StringConstants.strT12
+                                myData(intCounter) = xmlReadr.NodeType.ToString & StringConstants.strPrologNameMark _
+                                        & xmlReadr.Name.ToString & StringConstants.strPrologValueMark _
+                                        & xmlReadr.Value & StringConstants.strPrologEndMark
                                 ' GetAttribute returns Nothing for an absent attribute, so
                                 ' .ToString throws and the next form is tried. If the third form
                                 ' is also absent, the exception leaves the scan and TopStrings is
@@ -223,17 +223,17 @@ Partial Public Class XMLView
                                 If xmlReadr.NodeType = XmlNodeType.DocumentType And xmlReadr.HasAttributes Then
                                     Try
 
-                                        myData(intCounter) += StringConstants.strT13 _
-                                                & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT14).ToString & StringConstants.strT15 _
-                                                            & xmlReadr.GetAttribute(StringConstants.strT16).ToString & """", StringConstants.strT17, "")
+                                        myData(intCounter) += StringConstants.strDocTypePublicKeyword _
+                                                & Replace("""" & xmlReadr.GetAttribute(StringConstants.strDocTypePublicAttribute).ToString & StringConstants.strDocTypeIdSeparator _
+                                                            & xmlReadr.GetAttribute(StringConstants.strDocTypeSystemAttribute).ToString & """", StringConstants.strDocTypeEmptySystemId, "")
                                     Catch exEntity As Exception
                                         Try
 
-                                            myData(intCounter) += StringConstants.strT18 _
-                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT19).ToString & """", StringConstants.strT20, "")
+                                            myData(intCounter) += StringConstants.strDocTypePublicOnlyKeyword _
+                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strDocTypePublicOnlyAttribute).ToString & """", StringConstants.strDocTypeEmptyPublicId, "")
                                         Catch exPublic As Exception
-                                            myData(intCounter) += StringConstants.strT21 _
-                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT22).ToString & """", StringConstants.strT23, "")
+                                            myData(intCounter) += StringConstants.strDocTypeSystemOnlyKeyword _
+                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strDocTypeSystemOnlyAttribute).ToString & """", StringConstants.strDocTypeEmptySystemOnlyId, "")
                                         End Try
                                     End Try
                                 ElseIf xmlReadr.NodeType = XmlNodeType.ProcessingInstruction Then
