@@ -29,8 +29,8 @@ Partial Public Class StringConstants
     Public Shared strTempSchemaExtn As String = ".xsd"
 
     ' Tooltips of btnOpenTo in XML mode and in schema mode.
-    Public Shared strT6 As String = "Open XSD in separate window"
-    Public Shared strT4 As String = "Create XML from XSD"
+    Public Shared strOpenXsdTip As String = "Open XSD in separate window"
+    Public Shared strCreateXmlTip As String = "Create XML from XSD"
 
     ' Tab pages enabled and shown before the browser preview; Tab1 is the View tab.
     Public Shared strTab1Key As String = "Tab1"
@@ -65,8 +65,8 @@ Partial Public Class StringConstants
     Public Shared strDocTypeEmptySystemOnlyId As String = """"""
 
     ' An xml-stylesheet instruction's reference, found in its upper-cased value.
-    Public Shared strT24 As String = "HREF"
-    Public Shared strT25 As String = ".XSL"
+    Public Shared strStylesheetHref As String = "HREF"
+    Public Shared strStylesheetExtn As String = ".XSL"
 
     ' A schema file holds the XSD namespace; the prefix is the text between "<" and the schema tag.
     Public Shared strSchemaMarker As String = "http://www.w3.org/2001/XMLSchema"

@@ -90,7 +90,7 @@ Partial Public Class XMLView
                 btnAssignTo.Visible = True
                 btnOpenTo.Visible = True
                 btnOpenTo.Image = EmbeddedImages.StringImage(EmbeddedImages.gifOpenTo)
-                BtnTips.SetToolTip(btnOpenTo, StringConstants.strT6)
+                BtnTips.SetToolTip(btnOpenTo, StringConstants.strOpenXsdTip)
                 btnAssignFrom.Visible = True
                 editMode = 0
                 Try
@@ -245,9 +245,9 @@ Partial Public Class XMLView
                                     ' - x characters: with x = 7 and y = 20 it reads 13 characters
                                     ' from position 11. Quotes, apostrophes, spaces and "=" are
                                     ' then stripped.
-                                    x = InStr(UCase(xmlReadr.Value), StringConstants.strT24)
+                                    x = InStr(UCase(xmlReadr.Value), StringConstants.strStylesheetHref)
                                     If x > 0 Then
-                                        y = InStr(UCase(xmlReadr.Value), StringConstants.strT25)
+                                        y = InStr(UCase(xmlReadr.Value), StringConstants.strStylesheetExtn)
                                         If y > 0 Then
                                             Temp_ = Replace(Replace(Replace(Replace(Mid(xmlReadr.Value, x + 4, y - x), "=", ""), """", ""), " ", ""), "'", "")
                                             ' The referenced name replaces the file name in the
@@ -475,7 +475,7 @@ Partial Public Class XMLView
             ElseIf Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strSchemaExtn Then
 
                 btnOpenTo.Image = EmbeddedImages.StringImage(EmbeddedImages.gifxsdxml)
-                BtnTips.SetToolTip(btnOpenTo, StringConstants.strT4)
+                BtnTips.SetToolTip(btnOpenTo, StringConstants.strCreateXmlTip)
                 btnOpenTo.Visible = True
                 editMode = 1
                 Try
