@@ -32,11 +32,12 @@ Partial Public Class StringConstants
     Public Shared strOpenXsdTip As String = "Open XSD in separate window"
     Public Shared strCreateXmlTip As String = "Create XML from XSD"
 
-    ' Tab pages enabled and shown before the browser preview; Tab1 is the View tab.
-    Public Shared strTab1Key As String = "Tab1"
-    Public Shared strTab5Key As String = "Tab1"
-    Public Shared strTab3Key As String = "Tab1"
-    Public Shared strTab6Key As String = "Tab1"
+    ' Tab pages enabled and shown before the browser preview of a document and of a schema; Tab1
+    ' is the View tab.
+    Public Shared strXmlEnabledTabKey As String = "Tab1"
+    Public Shared strXmlShownTabKey As String = "Tab1"
+    Public Shared strSchemaEnabledTabKey As String = "Tab1"
+    Public Shared strSchemaShownTabKey As String = "Tab1"
 
     ' XmlDeclaration properties read by name, and the defaults when they are empty.
     Public Shared strDeclEncodingProperty As String = "Encoding"

@@ -146,8 +146,8 @@ Partial Public Class XMLView
                         Try
                             ' Controls(key) returns Nothing for an unknown name, so the
                             ' NullReferenceException skips the browser preview and is reported.
-                            TabXML.Controls(StringConstants.strTab1Key).Enabled = True
-                            TabXML.Controls(StringConstants.strTab5Key).Visible = True
+                            TabXML.Controls(StringConstants.strXmlEnabledTabKey).Enabled = True
+                            TabXML.Controls(StringConstants.strXmlShownTabKey).Visible = True
                             IEXMLBrowser.Navigate(filename)
                         Catch ex1 As Exception
                             BottomPanelActivate(ex1.Message, 0, 0)
@@ -512,8 +512,8 @@ Partial Public Class XMLView
                 If Not AppDefaults.IsModified Then
 
                     Try
-                        TabXML.Controls(StringConstants.strTab3Key).Enabled = True
-                        TabXML.Controls(StringConstants.strTab6Key).Visible = True
+                        TabXML.Controls(StringConstants.strSchemaEnabledTabKey).Enabled = True
+                        TabXML.Controls(StringConstants.strSchemaShownTabKey).Visible = True
                         IEXMLBrowser.Navigate(filename)
                     Catch ex1 As Exception
                         BottomPanelActivate(ex1.Message, 0, 0)
