@@ -73,7 +73,7 @@ Partial Public Class StringConstants
     Public Shared strSchemaMarker As String = "http://www.w3.org/2001/XMLSchema"
     Public Shared strSchemaTag As String = ":schema"
     ' Comments, which a schema rewrite would lose, become annotation documentation.
-    Public Shared strNamespaceMarker As String = "<!--"
+    Public Shared strCommentMarker As String = "<!--"
     Public Shared strOpenTag1 As String = "<!--"
     Public Shared strOpenTagMid1 As String = ":annotation><"
     Public Shared strOpenTagEnd1 As String = ":documentation>"

@@ -557,7 +557,7 @@ Partial Public Class XMLView
                             Dim intTagEnd As Integer = InStr(strContent, StringConstants.strSchemaTag)
                             Dim intTagStart As Integer = InStrRev(Mid(strContent, 1, intTagEnd), "<")
                             NameSpaceName = Mid(strContent, intTagStart + 1, intTagEnd - intTagStart - 1)
-                            If InStr(strContent, StringConstants.strNamespaceMarker) > 0 Then
+                            If InStr(strContent, StringConstants.strCommentMarker) > 0 Then
                                 ' Rewritten tags go to the temp file only when the namespace
                                 ' marker is present; otherwise the original file is read
                                 ' unchanged.
