@@ -16,10 +16,10 @@ Partial Public Class StringConstants
     Public Shared strColNumber As String = "Col"
     Public Shared strAscii As String = "ASCII"
     Public Shared strRowsCount As String = "Rows"
-    Public Shared strRowsCount3 As String = "Rows: "
+    Public Shared strRowsCountPrefix As String = "Rows: "
 
     ' Compared with the upper-cased last four characters of a file name.
-    Public Shared strFileExtn2 As String = ".XML"
+    Public Shared strXmlExtn As String = ".XML"
     Public Shared strSchemaExtn As String = ".XSD"
 
     ' Temporary files in the user data folder.

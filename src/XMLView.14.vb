@@ -35,13 +35,13 @@ Partial Public Class XMLView
             ScriptFromData()
         ElseIf editMode = 0 And rchTextBox.Modified Then
             EventHangerOFF(True)
-            PopulateTabs(rchTextBox.Text, 0, StringConstants.strFileExtn2)
+            PopulateTabs(rchTextBox.Text, 0, StringConstants.strXmlExtn)
             EventHangerOFF(False)
         ElseIf TabXML.SelectedTab Is Tab3 AndAlso ds IsNot Nothing AndAlso XMLTrVw.DataSet Is ds AndAlso ds.HasChanges Then
             XMLTrVw.DataSet = ds
             XMLTrVw.Modified = True
         End If
-        If TabXML.SelectedTab Is Tab3 Then XMLTrVw.lblRows.Text = StringConstants.strRowsCount3 & XMLTrVw.DataSetRecordsCount(XMLTrVw.DataSet)
+        If TabXML.SelectedTab Is Tab3 Then XMLTrVw.lblRows.Text = StringConstants.strRowsCountPrefix & XMLTrVw.DataSetRecordsCount(XMLTrVw.DataSet)
     End Sub
 
     ''' <summary>
@@ -271,7 +271,7 @@ Partial Public Class XMLView
     Private Sub TreeRowsChanged(ByVal table As Integer, ByVal row As Integer)
         XMLTrVw.DataSet = XMLTrVw.DataSet
         XMLTrVw.Modified = True
-        lblRowsCount.Text = StringConstants.strRowsCount3 & XMLTrVw.DataSetRecordsCount(XMLTrVw.DataSet)
+        lblRowsCount.Text = StringConstants.strRowsCountPrefix & XMLTrVw.DataSetRecordsCount(XMLTrVw.DataSet)
         XMLTrVw.lblRows.Text = lblRowsCount.Text
         Dim tableNode As TreeNode = XMLTrVw.DBtrVw.Nodes(table)
         XMLTrVw.DBtrVw.SelectedNode = If(row < tableNode.Nodes.Count, tableNode.Nodes(row), tableNode)

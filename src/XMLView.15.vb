@@ -29,9 +29,9 @@ Partial Public Class XMLView
         Try
             Dim tbl As DataTable = CurrentTable()
             If tbl Is Nothing Then
-                lblRowsCount.Text = StringConstants.strRowsCount3 & XMLTrVw.DataSetRecordsCount(ds)
+                lblRowsCount.Text = StringConstants.strRowsCountPrefix & XMLTrVw.DataSetRecordsCount(ds)
             Else
-                lblRowsCount.Text = StringConstants.strRowsCount3 & DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember).Count
+                lblRowsCount.Text = StringConstants.strRowsCountPrefix & DGXML.BindingContext(DGXML.DataSource, DGXML.DataMember).Count
             End If
             Dim onOff As String = IIf(tbl Is Nothing, "", "1")
             btnTblDesign.Tag = onOff : btnPrintGrid.Tag = onOff : btnFilter.Tag = onOff

@@ -86,7 +86,7 @@ Partial Public Class XMLView
             btnAssignFrom.Visible = False
             Refresh()
 
-            If Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strFileExtn2 Then
+            If Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strXmlExtn Then
                 btnAssignTo.Visible = True
                 btnOpenTo.Visible = True
                 btnOpenTo.Image = EmbeddedImages.StringImage(EmbeddedImages.gifOpenTo)
@@ -764,7 +764,7 @@ Partial Public Class XMLView
             btnTreeFont.Image = EmbeddedImages.StringImage(EmbeddedImages.gifFont)
             btnTreeFont.Tag = "1"
 
-            lblRowsCount.Text = StringConstants.strRowsCount3 & XMLTrVw.DataSetRecordsCount(ds)
+            lblRowsCount.Text = StringConstants.strRowsCountPrefix & XMLTrVw.DataSetRecordsCount(ds)
 
             XMLTrVw.lblRows.Text = lblRowsCount.Text
 
