@@ -48,15 +48,15 @@ Partial Public Class DBTreeView
             DBtrVw.Nodes.Clear()
             For Each t As DataTable In data.Tables
                 Dim tableNode As TreeNode = DBtrVw.Nodes.Add(t.TableName)
-                tableNode.Tag = t.TableName & StringConstants.FC_l1
+                tableNode.Tag = t.TableName & StringConstants.strTableTagMark
                 For r As Integer = 0 To t.Rows.Count - 1
                     Dim rowNode As TreeNode = tableNode.Nodes.Add(t.TableName & " " & (r + 1))
-                    rowNode.Tag = tableNode.Tag & StringConstants.FC_l2 & r
+                    rowNode.Tag = tableNode.Tag & StringConstants.strRowTagMark & r
                     ' Columns that only join nested tables are not shown.
                     For c As Integer = 0 To t.Columns.Count - 1
                         If t.Columns(c).ColumnMapping <> MappingType.Hidden Then
-                            rowNode.Nodes.Add(t.Rows(r)(c).ToString).Tag = rowNode.Tag & StringConstants.FC_l3 & c _
-                                    & StringConstants.FC_l4 & t.Columns(c).ColumnName
+                            rowNode.Nodes.Add(t.Rows(r)(c).ToString).Tag = rowNode.Tag & StringConstants.strColumnTagMark & c _
+                                    & StringConstants.strFieldTagMark & t.Columns(c).ColumnName
                         End If
                     Next
                 Next
@@ -78,8 +78,8 @@ Partial Public Class DBTreeView
     ''' A node's Tag in its parts: table, "", row, column, field name, as far as the node has them.
     ''' </summary>
     Private Function TagParts(ByVal node As TreeNode) As String()
-        Return Split(Replace(Replace(Replace(node.Tag & "", StringConstants.FC_l2, StringConstants.FC_l1), _
-                StringConstants.FC_l3, StringConstants.FC_l1), StringConstants.FC_l4, StringConstants.FC_l1), StringConstants.FC_l1)
+        Return Split(Replace(Replace(Replace(node.Tag & "", StringConstants.strRowTagMark, StringConstants.strTableTagMark), _
+                StringConstants.strColumnTagMark, StringConstants.strTableTagMark), StringConstants.strFieldTagMark, StringConstants.strTableTagMark), StringConstants.strTableTagMark)
     End Function
 
     ''' <summary>

@@ -88,11 +88,12 @@ Partial Public Class StringConstants
     Public Shared strCloseTagMid2 As String = ""
     Public Shared strCloseTagEnd2 As String = ""
 
-    ' A DBTreeView field node's Tag: table & FC_l1 & FC_l2 & row & FC_l3 & column & FC_l4 & field.
-    Public Shared FC_l1 As String = "|t|"
-    Public Shared FC_l2 As String = "|r|"
-    Public Shared FC_l3 As String = "|c|"
-    Public Shared FC_l4 As String = "|f|"
+    ' A DBTreeView field node's Tag: table & strTableTagMark & strRowTagMark & row &
+    ' strColumnTagMark & column & strFieldTagMark & field.
+    Public Shared strTableTagMark As String = "|t|"
+    Public Shared strRowTagMark As String = "|r|"
+    Public Shared strColumnTagMark As String = "|c|"
+    Public Shared strFieldTagMark As String = "|f|"
 
     ' The late-bound walk to the host: the parent property, then the method that makes a new file
     ' holding the document's data with its schema inside it.

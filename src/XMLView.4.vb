@@ -68,8 +68,8 @@ Partial Public Class XMLView
         Dim t As String
         ' Keeps only the part after the last dot, e.g. "a.b.Items" gives "Items"; a name without a
         ' dot is used whole.
-        t = Mid(tbl, IIf(InStrRev(tbl, ".") > 0, InStrRev(tbl, ".") + 1, 1)) & StringConstants.FC_l1
-        tempstr = StringConstants.FC_l2 & row & StringConstants.FC_l3 & col & StringConstants.FC_l4 & fld
+        t = Mid(tbl, IIf(InStrRev(tbl, ".") > 0, InStrRev(tbl, ".") + 1, 1)) & StringConstants.strTableTagMark
+        tempstr = StringConstants.strRowTagMark & row & StringConstants.strColumnTagMark & col & StringConstants.strFieldTagMark & fld
         CheckNode(XMLTrVw.DBtrVw.Nodes, t, tempstr, val)
     End Sub
 
