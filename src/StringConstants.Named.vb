@@ -97,8 +97,8 @@ Partial Public Class StringConstants
 
     ' The late-bound walk to the host: the parent property, then the method that makes a new file
     ' holding the document's data with its schema inside it.
-    Public Shared avo As String = "Parent"
-    Public Shared avq As String = "createNewFileWithSchema"
+    Public Shared strParentProperty As String = "Parent"
+    Public Shared strNewFileWithSchemaMethod As String = "createNewFileWithSchema"
 
     ' RTF control words for the highlight colour table.
     Public Shared sp As String = "\colortbl"

@@ -215,12 +215,12 @@ Partial Public Class XMLView
         Try
             Dim tmpX As Object = TabXML.TabPages(selectedTab)
             Do
-                ' Each pass reads the member named by StringConstants.avo from the current object
-                ' and tries the method named by avq with argument 1. The first success ends the
+                ' Each pass reads the member named by StringConstants.strParentProperty from the current object
+                ' and tries the method named by strNewFileWithSchemaMethod with argument 1. The first success ends the
                 ' loop. A failed read ends it silently through the outer handler.
-                tmpX = CallByName(tmpX, StringConstants.avo, CallType.Get)
+                tmpX = CallByName(tmpX, StringConstants.strParentProperty, CallType.Get)
                 Try
-                    CallByName(tmpX, StringConstants.avq, CallType.Method, 1)
+                    CallByName(tmpX, StringConstants.strNewFileWithSchemaMethod, CallType.Method, 1)
                     Exit Do
                 Catch ex As Exception
                 End Try
