@@ -177,11 +177,11 @@ Public Class RSRichTextBox
 
             RTF.Append(Mid(strRTF, 1, non + 1))
 
-            non2 = InStr(non, strRTF, StringConstants.sp, CompareMethod.Binary)
+            non2 = InStr(non, strRTF, StringConstants.strRtfColorTable, CompareMethod.Binary)
 
             ' Without a match, a fixed prefix is written and the new colour gets index 1.
             If non2 = 0 Then
-                RTF.Append(StringConstants.ᝠᜂ)
+                RTF.Append(StringConstants.strRtfColorTableStart)
 
                 non3 = non
 
@@ -206,27 +206,27 @@ Public Class RSRichTextBox
                 RTF.Append(tempTxt)
             End If
 
-            RTF.Append(StringConstants.ᝢᜂ & Trim(val.R.ToString))
-            RTF.Append(StringConstants.ᝤᜂ & Trim(val.G.ToString))
-            RTF.Append(StringConstants.ᝦᜂ & Trim(val.B.ToString))
+            RTF.Append(StringConstants.strRtfRed & Trim(val.R.ToString))
+            RTF.Append(StringConstants.strRtfGreen & Trim(val.G.ToString))
+            RTF.Append(StringConstants.strRtfBlue & Trim(val.B.ToString))
 
             RTF.Append(";")
 
 
             RTF.Append("}")
-            RTF.Append(StringConstants.ᝨᜂ & Trim(counter2.ToString))
+            RTF.Append(StringConstants.strRtfHighlight & Trim(counter2.ToString))
 
             ' Skips the table's closing brace that was already re-emitted above.
             tempTxt = Mid(strRTF, non3 + 2, strRTF.Length - non3 - 1)
 
             nextrecord = 1
 
-            ' Copies the rest, dropping each StringConstants.ᝪᜂ with the following characters
-            ' found in StringConstants.ᝬᜂ. A single trailing space is dropped too, since it ends
-            ' an RTF control word.
+            ' Copies the rest, dropping each StringConstants.strRtfOldHighlight with the following
+            ' characters found in StringConstants.strDigits. A single trailing space is dropped too,
+            ' since it ends an RTF control word.
             Do
 
-                Section1 = InStr(nextrecord, tempTxt, StringConstants.ᝪᜂ, CompareMethod.Binary)
+                Section1 = InStr(nextrecord, tempTxt, StringConstants.strRtfOldHighlight, CompareMethod.Binary)
 
                 If Section1 = 0 Then
                     RTF.Append(Mid(tempTxt, nextrecord, tempTxt.Length - nextrecord))
@@ -243,7 +243,7 @@ Public Class RSRichTextBox
                             Exit Do
                         End If
 
-                    Loop Until InStr(1, StringConstants.ᝬᜂ, Mid(tempTxt, non4 + 1, 1), CompareMethod.Binary) = 0
+                    Loop Until InStr(1, StringConstants.strDigits, Mid(tempTxt, non4 + 1, 1), CompareMethod.Binary) = 0
 
                     RTF.Append(Mid(tempTxt, nextrecord, Section1 - nextrecord))
 

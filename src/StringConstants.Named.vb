@@ -101,14 +101,14 @@ Partial Public Class StringConstants
     Public Shared strNewFileWithSchemaMethod As String = "createNewFileWithSchema"
 
     ' RTF control words for the highlight colour table.
-    Public Shared sp As String = "\colortbl"
-    Public Shared ᝠᜂ As String = "{\colortbl ;"
-    Public Shared ᝢᜂ As String = "\red"
-    Public Shared ᝤᜂ As String = "\green"
-    Public Shared ᝦᜂ As String = "\blue"
-    Public Shared ᝨᜂ As String = "\highlight"
-    Public Shared ᝪᜂ As String = "\highlight"
-    Public Shared ᝬᜂ As String = "0123456789"
+    Public Shared strRtfColorTable As String = "\colortbl"
+    Public Shared strRtfColorTableStart As String = "{\colortbl ;"
+    Public Shared strRtfRed As String = "\red"
+    Public Shared strRtfGreen As String = "\green"
+    Public Shared strRtfBlue As String = "\blue"
+    Public Shared strRtfHighlight As String = "\highlight"
+    Public Shared strRtfOldHighlight As String = "\highlight"
+    Public Shared strDigits As String = "0123456789"
 
     ' Image file suffixes, in the order the save dialog lists them.
     Public Shared ᥤ As String = ".emf"
