@@ -253,19 +253,19 @@ Namespace FenlaRen
 
             Dim strLower As String = sFile.ToLower
             Dim imgType As System.Drawing.Imaging.ImageFormat
-            If strLower.EndsWith(StringConstants.ᥤ) Then
+            If strLower.EndsWith(StringConstants.strEmfExtn) Then
                 imgType = Imaging.ImageFormat.Emf
-            ElseIf strLower.EndsWith(StringConstants.ᥦ) Then
+            ElseIf strLower.EndsWith(StringConstants.strExifExtn) Then
                 imgType = Imaging.ImageFormat.Exif
-            ElseIf strLower.EndsWith(StringConstants.ᥨ) Then
+            ElseIf strLower.EndsWith(StringConstants.strGifExtn) Then
                 imgType = Imaging.ImageFormat.Gif
-            ElseIf strLower.EndsWith(StringConstants.ᥪ) OrElse strLower.EndsWith(StringConstants.ᥬ) Then
+            ElseIf strLower.EndsWith(StringConstants.strJpgExtn) OrElse strLower.EndsWith(StringConstants.strJpegExtn) Then
                 imgType = Imaging.ImageFormat.Jpeg
-            ElseIf strLower.EndsWith(StringConstants.rp) Then
+            ElseIf strLower.EndsWith(StringConstants.strPngExtn) Then
                 imgType = Imaging.ImageFormat.Png
-            ElseIf strLower.EndsWith(StringConstants.ᥰ) OrElse strLower.EndsWith(StringConstants.ᥲ) Then
+            ElseIf strLower.EndsWith(StringConstants.strTiffExtn) OrElse strLower.EndsWith(StringConstants.strTifExtn) Then
                 imgType = Imaging.ImageFormat.Tiff
-            ElseIf strLower.EndsWith(StringConstants.ᜂᜂ) Then
+            ElseIf strLower.EndsWith(StringConstants.strWmfExtn) Then
                 imgType = Imaging.ImageFormat.Wmf
             Else
                 imgType = Imaging.ImageFormat.Bmp

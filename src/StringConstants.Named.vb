@@ -111,14 +111,14 @@ Partial Public Class StringConstants
     Public Shared strDigits As String = "0123456789"
 
     ' Image file suffixes, in the order the save dialog lists them.
-    Public Shared ᥤ As String = ".emf"
-    Public Shared ᥦ As String = ".exif"
-    Public Shared ᥨ As String = ".gif"
-    Public Shared ᥪ As String = ".jpg"
-    Public Shared ᥬ As String = ".jpeg"
-    Public Shared rp As String = ".png"
-    Public Shared ᥰ As String = ".tiff"
-    Public Shared ᥲ As String = ".tif"
-    Public Shared ᜂᜂ As String = ".wmf"
+    Public Shared strEmfExtn As String = ".emf"
+    Public Shared strExifExtn As String = ".exif"
+    Public Shared strGifExtn As String = ".gif"
+    Public Shared strJpgExtn As String = ".jpg"
+    Public Shared strJpegExtn As String = ".jpeg"
+    Public Shared strPngExtn As String = ".png"
+    Public Shared strTiffExtn As String = ".tiff"
+    Public Shared strTifExtn As String = ".tif"
+    Public Shared strWmfExtn As String = ".wmf"
 
 End Class
