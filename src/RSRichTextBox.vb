@@ -147,17 +147,17 @@ Public Class RSRichTextBox
     ''' </summary>
     Public Shadows WriteOnly Property SelectionBackColor() As Color
         Set(ByVal val As Color)
-            Dim non As Integer
-            Dim non2 As Integer
-            Dim non3 As Integer
-            Dim non4 As Integer
+            Dim headerEnd As Integer
+            Dim colorTableStart As Integer
+            Dim colorTableEnd As Integer
+            Dim wordEnd As Integer
             Dim n As Integer
-            Dim counter2 As Integer
+            Dim colorIndex As Integer
             Dim RTF As System.Text.StringBuilder
             Dim strRTF As String
-            Dim nextrecord As Integer
-            Dim tempTxt As String
-            Dim Section1 As Integer
+            Dim copyFrom As Integer
+            Dim rtfPart As String
+            Dim highlightPos As Integer
             ' Mono's RichTextBox reads no \highlight and does not keep the text through an RTF round
             ' trip, so there the control's own member takes the colour.
             If Type.GetType("Mono.Runtime") IsNot Nothing Then MyBase.SelectionBackColor = val : Exit Property
@@ -169,41 +169,41 @@ Public Class RSRichTextBox
 
             strRTF = Me.SelectedRtf
 
-            counter2 = 0
+            colorIndex = 0
 
             ' Everything up to and including the first "}}" is copied unchanged. Mid is 1-based,
-            ' so non + 1 characters include both braces.
-            non = InStr(1, strRTF, "}}", CompareMethod.Binary)
+            ' so headerEnd + 1 characters include both braces.
+            headerEnd = InStr(1, strRTF, "}}", CompareMethod.Binary)
 
-            RTF.Append(Mid(strRTF, 1, non + 1))
+            RTF.Append(Mid(strRTF, 1, headerEnd + 1))
 
-            non2 = InStr(non, strRTF, StringConstants.strRtfColorTable, CompareMethod.Binary)
+            colorTableStart = InStr(headerEnd, strRTF, StringConstants.strRtfColorTable, CompareMethod.Binary)
 
             ' Without a match, a fixed prefix is written and the new colour gets index 1.
-            If non2 = 0 Then
+            If colorTableStart = 0 Then
                 RTF.Append(StringConstants.strRtfColorTableStart)
 
-                non3 = non
+                colorTableEnd = headerEnd
 
-                counter2 = 1
+                colorIndex = 1
             Else
 
 
-                non3 = InStr(non2, strRTF, "}", CompareMethod.Binary)
-                non3 = non3 - 1
+                colorTableEnd = InStr(colorTableStart, strRTF, "}", CompareMethod.Binary)
+                colorTableEnd = colorTableEnd - 1
 
-                tempTxt = Mid(strRTF, non + 2, non3 - non - 1)
+                rtfPart = Mid(strRTF, headerEnd + 2, colorTableEnd - headerEnd - 1)
 
 
-                ' Each ';' ends one entry, so counter2 is the index the appended colour will take.
+                ' Each ';' ends one entry, so colorIndex is the index the appended colour will take.
                 ' Two entries give index 2.
-                For n = 1 To tempTxt.Length
-                    If Mid(tempTxt, n, 1) = ";" Then
-                        counter2 = counter2 + 1
+                For n = 1 To rtfPart.Length
+                    If Mid(rtfPart, n, 1) = ";" Then
+                        colorIndex = colorIndex + 1
                     End If
                 Next
 
-                RTF.Append(tempTxt)
+                RTF.Append(rtfPart)
             End If
 
             RTF.Append(StringConstants.strRtfRed & Trim(val.R.ToString))
@@ -214,40 +214,40 @@ Public Class RSRichTextBox
 
 
             RTF.Append("}")
-            RTF.Append(StringConstants.strRtfHighlight & Trim(counter2.ToString))
+            RTF.Append(StringConstants.strRtfHighlight & Trim(colorIndex.ToString))
 
             ' Skips the table's closing brace that was already re-emitted above.
-            tempTxt = Mid(strRTF, non3 + 2, strRTF.Length - non3 - 1)
+            rtfPart = Mid(strRTF, colorTableEnd + 2, strRTF.Length - colorTableEnd - 1)
 
-            nextrecord = 1
+            copyFrom = 1
 
             ' Copies the rest, dropping each StringConstants.strRtfOldHighlight with the following
             ' characters found in StringConstants.strDigits. A single trailing space is dropped too,
             ' since it ends an RTF control word.
             Do
 
-                Section1 = InStr(nextrecord, tempTxt, StringConstants.strRtfOldHighlight, CompareMethod.Binary)
+                highlightPos = InStr(copyFrom, rtfPart, StringConstants.strRtfOldHighlight, CompareMethod.Binary)
 
-                If Section1 = 0 Then
-                    RTF.Append(Mid(tempTxt, nextrecord, tempTxt.Length - nextrecord))
+                If highlightPos = 0 Then
+                    RTF.Append(Mid(rtfPart, copyFrom, rtfPart.Length - copyFrom))
                     Exit Do
                 Else
-                    non4 = Section1 + 9
+                    wordEnd = highlightPos + 9
 
                     Do
-                        non4 = non4 + 1
+                        wordEnd = wordEnd + 1
 
-                        If Mid(tempTxt, non4 + 1, 1) = " " Then
+                        If Mid(rtfPart, wordEnd + 1, 1) = " " Then
                             ' Skip the current space.
-                            non4 = non4 + 1
+                            wordEnd = wordEnd + 1
                             Exit Do
                         End If
 
-                    Loop Until InStr(1, StringConstants.strDigits, Mid(tempTxt, non4 + 1, 1), CompareMethod.Binary) = 0
+                    Loop Until InStr(1, StringConstants.strDigits, Mid(rtfPart, wordEnd + 1, 1), CompareMethod.Binary) = 0
 
-                    RTF.Append(Mid(tempTxt, nextrecord, Section1 - nextrecord))
+                    RTF.Append(Mid(rtfPart, copyFrom, highlightPos - copyFrom))
 
-                    nextrecord = non4 + 1
+                    copyFrom = wordEnd + 1
 
                 End If
 
@@ -262,8 +262,8 @@ Public Class RSRichTextBox
         Me.SuspendLayout()
         Dim searchpos As Integer = 0
         Dim SearchOption As RichTextBoxFinds
-        Dim SearchLenght As Integer
-        Dim onesent As Integer
+        Dim SearchLength As Integer
+        Dim foundAt As Integer
         If SearchText Is Nothing Then
             Exit Sub
         Else
@@ -290,17 +290,17 @@ Public Class RSRichTextBox
                     End Select
             End Select
 
-            SearchLenght = SearchText.Length
+            SearchLength = SearchText.Length
             Do
                 ' Find selects the match, so the next line colours exactly that text. It returns
                 ' -1 when nothing more is found.
-                onesent = Find(SearchText, searchpos, SearchOption)
-                If onesent > -1 Then
+                foundAt = Find(SearchText, searchpos, SearchOption)
+                If foundAt > -1 Then
                     ' Goes through the shadowed setter above, not the base RichTextBox property.
                     Me.SelectionBackColor = HighlightColor
                 End If
-                searchpos = onesent + SearchLenght
-            Loop Until onesent = -1
+                searchpos = foundAt + SearchLength
+            Loop Until foundAt = -1
 
             Me.ResumeLayout()
 
