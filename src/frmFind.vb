@@ -1,15 +1,15 @@
 Namespace FenlaRen
 Public Class frmFind
     Private Shared efFindList As New ArrayList()
-    Dim frmPrms As New ImagingVariables
+    Dim imageResources As New ImagingVariables
     Public Result As Boolean
     Private Sub frmFind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) _
               Handles MyBase.Load
         Try
             ' Passing an empty string only rebuilds both drop-down lists from the stored history;
             ' nothing is added.
-            ClearFindList("")
-            ClearReplList("")
+            UpdateFindList("")
+            UpdateReplList("")
 
             cbxFind.Text = AppDefaults.ExportFolder
             cbxReplace.Text = AppDefaults.BackupFolder
@@ -26,7 +26,7 @@ Public Class frmFind
                 Height = btnReplaceAll.Top + btnReplaceAll.Height + 7 + SystemInformation.CaptionHeight + SystemInformation.Border3DSize.Height * 2
                 Label2.Visible = False
                 cbxReplace.Visible = False
-                btnReplace.Image = frmPrms.StringImage(frmPrms.ReplGif)
+                btnReplace.Image = imageResources.StringImage(imageResources.ReplGif)
                 btnReplaceAll.Visible = False
                 btnClose.Top = btnReplace.Top + btnReplace.Height + 7
             Else
@@ -63,11 +63,11 @@ Public Class frmFind
                 ' The previous term goes into the history only when the user changed it, and
                 ' ConfirmExit is reset only then.
                 If AppDefaults.ExportFolder <> cbxFind.Text Then
-                    ClearFindList(AppDefaults.ExportFolder)
+                    UpdateFindList(AppDefaults.ExportFolder)
                     AppDefaults.ConfirmExit = False
                 End If
                 AppDefaults.ExportFolder = cbxFind.Text
-                If AppDefaults.BackupFolder <> cbxReplace.Text Then ClearReplList(AppDefaults.BackupFolder)
+                If AppDefaults.BackupFolder <> cbxReplace.Text Then UpdateReplList(AppDefaults.BackupFolder)
                 AppDefaults.BackupFolder = cbxReplace.Text
                 ' Top is stored in MinWidth and Left in MinHeight; frmFind_Load reads them back
                 ' the same way, so the two must stay paired.
@@ -91,11 +91,11 @@ Public Class frmFind
         Try
             AppDefaults.RecentFileCount = 2
             If AppDefaults.ExportFolder <> cbxFind.Text Then
-                ClearFindList(AppDefaults.ExportFolder)
+                UpdateFindList(AppDefaults.ExportFolder)
                 AppDefaults.ConfirmExit = False
             End If
             AppDefaults.ExportFolder = cbxFind.Text
-            If AppDefaults.BackupFolder <> cbxReplace.Text Then ClearReplList(AppDefaults.BackupFolder)
+            If AppDefaults.BackupFolder <> cbxReplace.Text Then UpdateReplList(AppDefaults.BackupFolder)
             AppDefaults.BackupFolder = cbxReplace.Text
             AppDefaults.MinWidth = Me.Top
             AppDefaults.MinHeight = Me.Left
@@ -113,7 +113,7 @@ Public Class frmFind
         Try
             AppDefaults.RecentFileCount = 0
             If AppDefaults.ExportFolder <> cbxFind.Text Then
-                ClearFindList(AppDefaults.ExportFolder)
+                UpdateFindList(AppDefaults.ExportFolder)
                 AppDefaults.ConfirmExit = False
             End If
             AppDefaults.ExportFolder = cbxFind.Text
@@ -147,7 +147,7 @@ Public Class frmFind
     Private Sub chbMatch_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbMatch.CheckStateChanged
         AppDefaults.ShowStatusBar = chbMatch.Checked
     End Sub
-    Private Sub chbUp_CheckBoxCheckChanged(ByVal sender As Object, _
+    Private Sub chbUp_CheckStateChanged(ByVal sender As Object, _
                ByVal e As System.EventArgs) Handles chbUp.CheckStateChanged
         AppDefaults.AutoSave = chbUp.Checked
     End Sub
@@ -155,7 +155,7 @@ Public Class frmFind
     ''' The history is one string in which every entry is followed by the three-character separator
     ''' " ^" &amp; Chr(28). A new term is prepended only if it is not already present.
     ''' </summary>
-    Private Function ClearFindList(Optional ByVal Text As String = "") As Object
+    Private Function UpdateFindList(Optional ByVal Text As String = "") As Object
         Try
             Dim Exist As Boolean = False
             Dim IndexExist As Integer
@@ -194,9 +194,9 @@ Public Class frmFind
         End Try
     End Function
     ''' <summary>
-    ''' Same scheme as ClearFindList, applied to LastFolder and cbxReplace.
+    ''' Same scheme as UpdateFindList, applied to LastFolder and cbxReplace.
     ''' </summary>
-    Private Function ClearReplList(Optional ByVal Text As String = "") As Object
+    Private Function UpdateReplList(Optional ByVal Text As String = "") As Object
         Try
             Dim Exist As Boolean = False
             Dim IndexExist As Integer
