@@ -41,7 +41,7 @@ Public Class frmOptions
 
         ' Setting Checked raises CheckedChanged only when the value changes, so the enable rule is
         ' applied explicitly here.
-        Call cbxShowVisibleClick()
+        Call cbxHide_CheckedChanged()
 
         ' If all four pages are stored as hidden, View is unhidden and locked. This writes the
         ' setting at once, even if the dialog is cancelled.
@@ -106,7 +106,7 @@ Public Class frmOptions
     ''' For example, View, Script and Tree checked gives 3, so Grid is disabled. All boxes are
     ''' re-enabled first, so unchecking one frees the others.
     ''' </summary>
-    Private Sub cbxShowVisibleClick() Handles cbxHideView.CheckedChanged, cbxHideScript.CheckedChanged, cbxHideTree.CheckedChanged, cbxHideGrid.CheckedChanged
+    Private Sub cbxHide_CheckedChanged() Handles cbxHideView.CheckedChanged, cbxHideScript.CheckedChanged, cbxHideTree.CheckedChanged, cbxHideGrid.CheckedChanged
         Dim intAccum As Integer = 0
 
         Try
