@@ -111,15 +111,15 @@ Public Class XmlSchemaObjectAsString
             ' Nothing is removed and an empty string comes back unless Length and Start are both
             ' positive.
             If Length > 0 And Start > 0 Then
-                Dim ds As String
-                ds = Mid(rtbMain.Text, Start, Length)
+                Dim removedText As String
+                removedText = Mid(rtbMain.Text, Start, Length)
                 rtbMain.SelectionStart = Start
                 rtbMain.SelectionLength = Length
                 ' With Start = 5 and Length = 3 this keeps characters 1 to 4 and everything from 8
                 ' on.
                 rtbMain.Text = Mid(rtbMain.Text, 1, Start - 1) & Mid(rtbMain.Text, Start + Length)
                 rtbMain.Refresh()
-                Delete = ds
+                Delete = removedText
             Else
                 Delete = ""
             End If
@@ -150,9 +150,6 @@ Public Class XmlSchemaObjectAsString
 
                 If TagType = 1 Then
                     'Ïîïûòàéñÿ ïîäîáðàòü!
-                    Dim DlgMsg As frmPasteMsg
-                    DlgMsg = New frmPasteMsg
-
                     With New frmPasteMsg
                         .Text = strtype & " Element"
                         .Label1.Text = "Select one:" & vbCrLf & strtype & " - Save the element without changes." & vbCrLf & "Insert in tag - Insert the element in the current element."
