@@ -1,15 +1,16 @@
 Namespace FenlaRen
 ''' <summary>
 ''' The Tree tab: each table of the DataSet, its rows, and each row's field values, with the
-''' record count below. A field node's Tag is table &amp; FC_l1 &amp; FC_l2 &amp; row &amp; FC_l3 &amp;
-''' column &amp; FC_l4 &amp; field name, the form CheckNode looks for; an edit of a field node goes
-''' into the DataSet at once.
+''' record count below. A field node's Tag is table &amp; strTableTagMark &amp; strRowTagMark &amp;
+''' row &amp; strColumnTagMark &amp; column &amp; strFieldTagMark &amp; field name, the form CheckNode
+''' looks for; an edit of a field node goes into the DataSet at once.
 ''' </summary>
 Partial Public Class DBTreeView
 
     ''' <summary>
-    ''' The document's prolog, one entry per node: NodeType &amp; strT10 &amp; Name &amp; strT11 &amp;
-    ''' Value &amp; strT12, and for a DOCTYPE its external identifier after them.
+    ''' The document's prolog, one entry per node: NodeType &amp; strPrologNameMark &amp; Name &amp;
+    ''' strPrologValueMark &amp; Value &amp; strPrologEndMark, and for a DOCTYPE its external
+    ''' identifier after them.
     ''' </summary>
     Public TopStrings(0) As Object
     ''' <summary>
@@ -36,8 +37,8 @@ Partial Public Class DBTreeView
             Modified = False
             ReDim TopStringsEdit(UBound(TopStrings), 3)
             For i As Integer = 0 To UBound(TopStrings)
-                Dim parts() As String = Split(Replace(Replace(TopStrings(i) & "", StringConstants.strT11, StringConstants.strT10), _
-                        StringConstants.strT12, StringConstants.strT10), StringConstants.strT10, 4)
+                Dim parts() As String = Split(Replace(Replace(TopStrings(i) & "", StringConstants.strPrologValueMark, StringConstants.strPrologNameMark), _
+                        StringConstants.strPrologEndMark, StringConstants.strPrologNameMark), StringConstants.strPrologNameMark, 4)
                 If parts.Length = 4 Then
                     For j As Integer = 0 To 3
                         TopStringsEdit(i, j) = parts(j)
@@ -48,15 +49,15 @@ Partial Public Class DBTreeView
             DBtrVw.Nodes.Clear()
             For Each t As DataTable In data.Tables
                 Dim tableNode As TreeNode = DBtrVw.Nodes.Add(t.TableName)
-                tableNode.Tag = t.TableName & StringConstants.FC_l1
+                tableNode.Tag = t.TableName & StringConstants.strTableTagMark
                 For r As Integer = 0 To t.Rows.Count - 1
                     Dim rowNode As TreeNode = tableNode.Nodes.Add(t.TableName & " " & (r + 1))
-                    rowNode.Tag = tableNode.Tag & StringConstants.FC_l2 & r
+                    rowNode.Tag = tableNode.Tag & StringConstants.strRowTagMark & r
                     ' Columns that only join nested tables are not shown.
                     For c As Integer = 0 To t.Columns.Count - 1
                         If t.Columns(c).ColumnMapping <> MappingType.Hidden Then
-                            rowNode.Nodes.Add(t.Rows(r)(c).ToString).Tag = rowNode.Tag & StringConstants.FC_l3 & c _
-                                    & StringConstants.FC_l4 & t.Columns(c).ColumnName
+                            rowNode.Nodes.Add(t.Rows(r)(c).ToString).Tag = rowNode.Tag & StringConstants.strColumnTagMark & c _
+                                    & StringConstants.strFieldTagMark & t.Columns(c).ColumnName
                         End If
                     Next
                 Next
@@ -78,8 +79,8 @@ Partial Public Class DBTreeView
     ''' A node's Tag in its parts: table, "", row, column, field name, as far as the node has them.
     ''' </summary>
     Private Function TagParts(ByVal node As TreeNode) As String()
-        Return Split(Replace(Replace(Replace(node.Tag & "", StringConstants.FC_l2, StringConstants.FC_l1), _
-                StringConstants.FC_l3, StringConstants.FC_l1), StringConstants.FC_l4, StringConstants.FC_l1), StringConstants.FC_l1)
+        Return Split(Replace(Replace(Replace(node.Tag & "", StringConstants.strRowTagMark, StringConstants.strTableTagMark), _
+                StringConstants.strColumnTagMark, StringConstants.strTableTagMark), StringConstants.strFieldTagMark, StringConstants.strTableTagMark), StringConstants.strTableTagMark)
     End Function
 
     ''' <summary>

@@ -84,11 +84,11 @@ Partial Public Class XMLView
             btnAssignFrom.Visible = False
             Refresh()
 
-            If Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strFileExtn2 Then
+            If Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strXmlExtn Then
                 btnAssignTo.Visible = True
                 btnOpenTo.Visible = True
                 btnOpenTo.Image = EmbeddedImages.StringImage(EmbeddedImages.gifOpenTo)
-                BtnTips.SetToolTip(btnOpenTo, StringConstants.strT6)
+                BtnTips.SetToolTip(btnOpenTo, StringConstants.strOpenXsdTip)
                 btnAssignFrom.Visible = True
                 editMode = 0
                 Try
@@ -144,8 +144,8 @@ Partial Public Class XMLView
                         Try
                             ' Controls(key) returns Nothing for an unknown name, so the
                             ' NullReferenceException skips the browser preview and is reported.
-                            TabXML.Controls(StringConstants.strTab1Key).Enabled = True
-                            TabXML.Controls(StringConstants.strTab5Key).Visible = True
+                            TabXML.Controls(StringConstants.strXmlEnabledTabKey).Enabled = True
+                            TabXML.Controls(StringConstants.strXmlShownTabKey).Visible = True
                             IEXMLBrowser.Navigate(filename)
                         Catch ex1 As Exception
                             BottomPanelActivate(ex1.Message, 0, 0)
@@ -180,19 +180,19 @@ Partial Public Class XMLView
 
                         ' The declaration properties are read late-bound by the names in
                         ' StringConstants, and an empty value falls back to a default constant.
-                        AppDefaults.DocumentEncoding = CallByName(decl, StringConstants.strDeclVersion, CallType.Get).ToString
-                        If AppDefaults.DocumentEncoding = String.Empty Then AppDefaults.DocumentEncoding = StringConstants.strT2
+                        AppDefaults.DocumentEncoding = CallByName(decl, StringConstants.strDeclEncodingProperty, CallType.Get).ToString
+                        If AppDefaults.DocumentEncoding = String.Empty Then AppDefaults.DocumentEncoding = StringConstants.strDefaultEncoding
 
-                        AppDefaults.DocumentVersion = CallByName(decl, StringConstants.strDeclEncoding, CallType.Get).ToString
-                        If AppDefaults.DocumentVersion = String.Empty Then AppDefaults.DocumentVersion = StringConstants.strT8
+                        AppDefaults.DocumentVersion = CallByName(decl, StringConstants.strDeclVersionProperty, CallType.Get).ToString
+                        If AppDefaults.DocumentVersion = String.Empty Then AppDefaults.DocumentVersion = StringConstants.strDefaultVersion
                     Else
-                        AppDefaults.DocumentEncoding = StringConstants.strT2
+                        AppDefaults.DocumentEncoding = StringConstants.strDefaultEncoding
                     End If
 
                     ' isUtf16 selects Unicode loading and byte-order-mark stripping below. With
                     ' no XML declaration the document is UTF-8, and DocumentVersion keeps the value
                     ' from the previous file.
-                    isUtf16 = UCase(AppDefaults.DocumentEncoding) = StringConstants.strT9
+                    isUtf16 = UCase(AppDefaults.DocumentEncoding) = StringConstants.strUnicodeEncoding
 
 
                     xmlReadr = New XmlTextReader(filename)
@@ -211,9 +211,9 @@ Partial Public Class XMLView
                             Case XmlNodeType.Whitespace
                             Case Else
                                 ReDim Preserve prologEntries(intCounter)
-                                prologEntries(intCounter) = xmlReadr.NodeType.ToString & StringConstants.strT10 _
-                                        & xmlReadr.Name & StringConstants.strT11 _
-                                        & xmlReadr.Value & StringConstants.strT12
+                                prologEntries(intCounter) = xmlReadr.NodeType.ToString & StringConstants.strPrologNameMark _
+                                        & xmlReadr.Name & StringConstants.strPrologValueMark _
+                                        & xmlReadr.Value & StringConstants.strPrologEndMark
                                 ' GetAttribute returns Nothing for an absent attribute, so
                                 ' .ToString throws and the next form is tried. If the third form
                                 ' is also absent, the exception leaves the scan and TopStrings is
@@ -221,17 +221,17 @@ Partial Public Class XMLView
                                 If xmlReadr.NodeType = XmlNodeType.DocumentType And xmlReadr.HasAttributes Then
                                     Try
 
-                                        prologEntries(intCounter) += StringConstants.strT13 _
-                                                & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT14).ToString & StringConstants.strT15 _
-                                                            & xmlReadr.GetAttribute(StringConstants.strT16).ToString & """", StringConstants.strT17, "")
+                                        prologEntries(intCounter) += StringConstants.strDocTypePublicKeyword _
+                                                & Replace("""" & xmlReadr.GetAttribute(StringConstants.strDocTypePublicAttribute).ToString & StringConstants.strDocTypeIdSeparator _
+                                                            & xmlReadr.GetAttribute(StringConstants.strDocTypeSystemAttribute).ToString & """", StringConstants.strDocTypeEmptySystemId, "")
                                     Catch exEntity As Exception
                                         Try
 
-                                            prologEntries(intCounter) += StringConstants.strT18 _
-                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT19).ToString & """", StringConstants.strT20, "")
+                                            prologEntries(intCounter) += StringConstants.strDocTypePublicOnlyKeyword _
+                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strDocTypePublicOnlyAttribute).ToString & """", StringConstants.strDocTypeEmptyPublicId, "")
                                         Catch exPublic As Exception
-                                            prologEntries(intCounter) += StringConstants.strT21 _
-                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strT22).ToString & """", StringConstants.strT23, "")
+                                            prologEntries(intCounter) += StringConstants.strDocTypeSystemOnlyKeyword _
+                                    & Replace("""" & xmlReadr.GetAttribute(StringConstants.strDocTypeSystemOnlyAttribute).ToString & """", StringConstants.strDocTypeEmptySystemOnlyId, "")
                                         End Try
                                     End Try
                                 ElseIf xmlReadr.NodeType = XmlNodeType.ProcessingInstruction Then
@@ -244,9 +244,9 @@ Partial Public Class XMLView
                                     ' xslPos = 20 it reads 13 characters
                                     ' from position 11. Quotes, apostrophes, spaces and "=" are
                                     ' then stripped.
-                                    hrefPos = InStr(UCase(xmlReadr.Value), StringConstants.strT24)
+                                    hrefPos = InStr(UCase(xmlReadr.Value), StringConstants.strStylesheetHref)
                                     If hrefPos > 0 Then
-                                        xslPos = InStr(UCase(xmlReadr.Value), StringConstants.strT25)
+                                        xslPos = InStr(UCase(xmlReadr.Value), StringConstants.strStylesheetExtn)
                                         If xslPos > 0 Then
                                             stylesheetName = Replace(Replace(Replace(Replace(Mid(xmlReadr.Value, hrefPos + 4, xslPos - hrefPos), "=", ""), """", ""), " ", ""), "'", "")
                                             ' The referenced name replaces the file name in the
@@ -469,7 +469,7 @@ Partial Public Class XMLView
             ElseIf Strings.Right(UCase(Trim(filename)), 4) = StringConstants.strSchemaExtn Then
 
                 btnOpenTo.Image = EmbeddedImages.StringImage(EmbeddedImages.gifxsdxml)
-                BtnTips.SetToolTip(btnOpenTo, StringConstants.strT4)
+                BtnTips.SetToolTip(btnOpenTo, StringConstants.strCreateXmlTip)
                 btnOpenTo.Visible = True
                 editMode = 1
                 Try
@@ -506,8 +506,8 @@ Partial Public Class XMLView
                 If Not AppDefaults.HideViewPage Then
 
                     Try
-                        TabXML.Controls(StringConstants.strTab3Key).Enabled = True
-                        TabXML.Controls(StringConstants.strTab6Key).Visible = True
+                        TabXML.Controls(StringConstants.strSchemaEnabledTabKey).Enabled = True
+                        TabXML.Controls(StringConstants.strSchemaShownTabKey).Visible = True
                         IEXMLBrowser.Navigate(filename)
                     Catch ex1 As Exception
                         BottomPanelActivate(ex1.Message, 0, 0)
@@ -520,7 +520,7 @@ Partial Public Class XMLView
                     isDirty = True
 
                     ' A schema is kept in the encoding its declaration names, as a document is.
-                    AppDefaults.DocumentEncoding = StringConstants.strT2
+                    AppDefaults.DocumentEncoding = StringConstants.strDefaultEncoding
                     Using declReader As New XmlTextReader(filename)
                         If declReader.Read() AndAlso declReader.NodeType = XmlNodeType.XmlDeclaration Then AppDefaults.DocumentEncoding = declReader.GetAttribute("encoding")
                     End Using
@@ -551,10 +551,9 @@ Partial Public Class XMLView
                             Dim intTagEnd As Integer = InStr(strContent, StringConstants.strSchemaTag)
                             Dim intTagStart As Integer = InStrRev(Mid(strContent, 1, intTagEnd), "<")
                             NameSpaceName = Mid(strContent, intTagStart + 1, intTagEnd - intTagStart - 1)
-                            If InStr(strContent, StringConstants.strNamespaceMarker) > 0 Then
-                                ' Rewritten tags go to the temp file only when the namespace
-                                ' marker is present; otherwise the original file is read
-                                ' unchanged.
+                            If InStr(strContent, StringConstants.strCommentMarker) > 0 Then
+                                ' Rewritten tags go to the temp file only when a comment is
+                                ' present; otherwise the original file is read unchanged.
                                 strContent = Replace(Replace(strContent, StringConstants.strOpenTag1, _
                                         "<" & NameSpaceName & StringConstants.strOpenTagMid1 & NameSpaceName & StringConstants.strOpenTagEnd1), _
                                         StringConstants.strCloseTag1, _
@@ -615,7 +614,7 @@ Partial Public Class XMLView
             Else
                 ' Any other extension opens as plain UTF-8 text only, with validation and the
                 ' schema tree turned off.
-                AppDefaults.DocumentEncoding = StringConstants.strT2
+                AppDefaults.DocumentEncoding = StringConstants.strDefaultEncoding
                 isUtf16 = False
                 btnAssignTo.Visible = False
                 editMode = 2
@@ -757,7 +756,7 @@ Partial Public Class XMLView
             btnTreeFont.Image = EmbeddedImages.StringImage(EmbeddedImages.gifFont)
             btnTreeFont.Tag = "1"
 
-            lblRowsCount.Text = StringConstants.strRowsCount3 & XMLTrVw.DataSetRecordsCount(ds)
+            lblRowsCount.Text = StringConstants.strRowsCountPrefix & XMLTrVw.DataSetRecordsCount(ds)
 
             XMLTrVw.lblRows.Text = lblRowsCount.Text
 

@@ -68,8 +68,8 @@ Partial Public Class XMLView
         Dim tableMarker As String
         ' Keeps only the part after the last dot, e.g. "a.b.Items" gives "Items"; a name without a
         ' dot is used whole.
-        tableMarker = Mid(tbl, IIf(InStrRev(tbl, ".") > 0, InStrRev(tbl, ".") + 1, 1)) & StringConstants.FC_l1
-        cellTag = StringConstants.FC_l2 & row & StringConstants.FC_l3 & col & StringConstants.FC_l4 & fld
+        tableMarker = Mid(tbl, IIf(InStrRev(tbl, ".") > 0, InStrRev(tbl, ".") + 1, 1)) & StringConstants.strTableTagMark
+        cellTag = StringConstants.strRowTagMark & row & StringConstants.strColumnTagMark & col & StringConstants.strFieldTagMark & fld
         CheckNode(XMLTrVw.DBtrVw.Nodes, tableMarker, cellTag, val)
     End Sub
 

@@ -214,12 +214,12 @@ Partial Public Class XMLView
         Try
             Dim ancestor As Object = TabXML.TabPages(selectedTab)
             Do
-                ' Each pass reads the member named by StringConstants.avo from the current object
-                ' and tries the method named by avq with argument 1. The first success ends the
+                ' Each pass reads the member named by StringConstants.strParentProperty from the current object
+                ' and tries the method named by strNewFileWithSchemaMethod with argument 1. The first success ends the
                 ' loop. A failed read ends it silently through the outer handler.
-                ancestor = CallByName(ancestor, StringConstants.avo, CallType.Get)
+                ancestor = CallByName(ancestor, StringConstants.strParentProperty, CallType.Get)
                 Try
-                    CallByName(ancestor, StringConstants.avq, CallType.Method, 1)
+                    CallByName(ancestor, StringConstants.strNewFileWithSchemaMethod, CallType.Method, 1)
                     Exit Do
                 Catch ex As Exception
                 End Try
